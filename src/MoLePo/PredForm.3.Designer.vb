@@ -1,0 +1,6 @@
+Namespace MoLePo
+Partial Class PredForm
+    Inherits System.Windows.Forms.Form
+
+End Class
+End Namespace
