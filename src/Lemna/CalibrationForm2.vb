@@ -305,7 +305,7 @@ Public Class CalibrationForm2
 
         ' Copies Werte + 1 values starting at item 1 of EingeleseneDaten.
         For i = 0 To Werte
-            Temperature(i) = EingeleseneDaten.Item(i + 1)
+            Temperature(i) = EingeleseneDaten(i + 1)
         Next
     End Sub
 
@@ -325,7 +325,7 @@ Public Class CalibrationForm2
         IrridationTextBox.Multiline = False
 
         For i = 0 To Werte
-            Irradation(i) = EingeleseneDaten.Item(i + 1)
+            Irradation(i) = EingeleseneDaten(i + 1)
         Next
     End Sub
 
@@ -345,7 +345,7 @@ Public Class CalibrationForm2
         PhosphateTextBox.Multiline = False
 
         For i = 0 To Werte
-            PhosphateConc(i) = EingeleseneDaten.Item(i + 1)
+            PhosphateConc(i) = EingeleseneDaten(i + 1)
         Next
     End Sub
 
@@ -364,7 +364,7 @@ Public Class CalibrationForm2
         NitrateTextBox.Multiline = False
 
         For i = 0 To Werte
-            NitrateConc(i) = EingeleseneDaten.Item(i + 1)
+            NitrateConc(i) = EingeleseneDaten(i + 1)
         Next
     End Sub
 

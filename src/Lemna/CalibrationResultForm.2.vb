@@ -16,29 +16,35 @@ Partial Public Class CalibrationResultForm
     ''' <summary>
     ''' Holds the report lines captured when printing starts. iArraySize is their count.
     ''' </summary>
-    Dim sData() As String
+    Dim sData(10000) As String
     Dim iArraySize As Integer
 
 
+    ''' <summary>
+    ''' This must stay above the arrays that use it. Field initializers run in declaration order, so
+    ''' moving it lower would size them with 0 instead of 7. The value 7 gives eight slots per
+    ''' entry, indices 0 to 7.
+    ''' </summary>
+    Dim StatistischeMittel As Integer = 7
     ''' <summary>
     ''' Indexed as (statistic, concentration, study). The statistic index is 0 ChiSquare, 1
     ''' ChiSquareModelError, 2 RSquare, 3 ModelEfficiency, 4 AbsoluteDeviation, 5
     ''' QuadraticDeviation, 6 ScaledRootMeanSquaredError, 7 ScaledTotalError. The study and overall
     ''' arrays use the same statistic order.
     ''' </summary>
-    Dim StatisticResultArray(,,) As Double
-    Dim StatisticStudyResultArray(,) As Double
-    Dim StatisticAllArray() As Double
+    Dim StatisticResultArray(StatistischeMittel, AnzahlKonzentrationen, NumberStudies) As Double
+    Dim StatisticStudyResultArray(StatistischeMittel, NumberStudies) As Double
+    Dim StatisticAllArray(StatistischeMittel) As Double
     Dim StatisticData As StringBuilder
     ''' <summary>
     ''' One entry per study, counted from 1.
     ''' </summary>
-    Dim NumObs() As Integer
+    Dim NumObs(NumberStudies) As Integer
     ''' <summary>
     ''' Indexed as (interval, concentration, study), with studies counted from 1.
     ''' </summary>
-    Dim GrowthRatesArrayObs(,,) As Object
-    Dim GrowthRatesArrayPred(,,) As Object
+    Dim GrowthRatesArrayObs(50, 30, NumberStudies) As Object
+    Dim GrowthRatesArrayPred(50, 30, NumberStudies) As Object
 
     ''' <summary>
     ''' Fits every study and stores goodness-of-fit statistics at three levels: per concentration,
@@ -264,7 +270,7 @@ Partial Public Class CalibrationResultForm
         End Using
     End Sub
 
-    Private Sub CalibrationResultForm_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub CalibrationResultForm_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Test.Show()
     End Sub
 
@@ -272,7 +278,7 @@ Partial Public Class CalibrationResultForm
     ''' Reruns the model for each study to build the report, fills the parameter grid from calisol,
     ''' and computes the statistics right away only when there is a single study.
     ''' </summary>
-    Private Sub Form4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         ' Change the cursor of type Button to type Hand.
         For Each ctrl As Control In Me.Controls

@@ -3,8 +3,8 @@ Partial Public Class CalibrationResultForm
     Inherits System.Windows.Forms.Form
 
     Private Legende As Boolean
-    Private Hilfslinien() As Boolean
-    Private Zwischenablage As RichTextBox
+    Dim Hilfslinien(1) As Boolean
+    Dim Zwischenablage As New RichTextBox
     Private iPageNum, iOffset As Integer
 
     Private Sub PrintDocument1_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage

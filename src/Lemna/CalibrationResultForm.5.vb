@@ -5,7 +5,6 @@ Namespace Lemna
 Partial Public Class CalibrationResultForm
     Inherits System.Windows.Forms.Form
 
-    Private StatistischeMittel As Integer
     Private stoppen As Boolean
 
     Private Sub LogScaleToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LogScaleToolStripMenuItem.Click

@@ -852,5 +852,14 @@ Partial Public Class CalibrationResultForm
     End Sub
 
 
+    ''' <summary>
+    ''' Objective for the profile steps with fitting: the calibration objective
+    ''' Test.ZielfunktionswertAlle (with list item 7 checked the negative log-likelihood, as for
+    ''' Optimalwert) at the first 8 values of x. The profiled parameter is held by its bounds.
+    ''' </summary>
+    Public Function LikelihoodX(ByVal x() As Double) As Double
+        Return Test.ZielfunktionswertAlle(New Double() {x(0), x(1), x(2), x(3), x(4), x(5), x(6), x(7)})
+    End Function
+
 End Class
 End Namespace

@@ -15,7 +15,7 @@ Partial Public Class CalibrationResultForm
     ''' The first row contains the calibration results of the original calibration.
     ''' </summary>
     ''' <remarks></remarks>
-    Dim MCResult(,) As Double
+    Dim MCResult(10000, 10) As Double
     ''' <summary>
     ''' Rows with column 4 unchecked get equal lower and upper bounds from column 1, which pins that
     ''' parameter to its value. Checked rows take their bounds from columns 2 and 3.

@@ -3,8 +3,33 @@ Imports Microsoft.SolverFoundation.Solvers
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports Accord.Math
 Namespace Lemna
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class CalibrationResultForm
     Inherits System.Windows.Forms.Form
+
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' The Finally makes sure the base form is always disposed, even if disposing the component
+        ' list throws.
+        Try
+            ' The list is Nothing when the designer added no components, and it must only be
+            ' disposed on an explicit Dispose call.
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
 
     Friend WithEvents FittingLLCheckbox As CheckBox
     Friend WithEvents ChangeColorToolStripMenuItem As ToolStripMenuItem

@@ -1025,7 +1025,7 @@ Public Class NeueCaliForm
     End Sub
 
     Private Sub CancelButton2_Click(sender As Object, e As EventArgs) Handles CancelButton2.Click
-        NEUCaliForm.Show()
+        Owner.Show()
         Close()
     End Sub
 

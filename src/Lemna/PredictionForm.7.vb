@@ -17,7 +17,7 @@ Namespace Lemna
 Partial Public Class PredictionForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Neither database view has been opened yet, so InsertButton_Click copies nothing until
         ' one has been shown.
         DATABASE(0) = False

@@ -7,8 +7,35 @@ Imports Microsoft.SolverFoundation.Services
 
 
 Namespace Lemna
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class PredictionForm
     Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' The Finally makes sure the base Dispose still runs and frees the window handle even if
+        ' disposing the component list throws.
+        Try
+            ' When disposing is False the call comes from the finalizer, and other managed objects
+            ' must not be touched there. components stays Nothing when the designer added no
+            ' components that need disposal.
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
+
+    Public DATABASE(0 To 1) As Boolean 'Check if a given data is in the Database already
 
     Friend WithEvents UBTextBox As System.Windows.Forms.TextBox
     Friend WithEvents ScaleComboBox As System.Windows.Forms.ComboBox

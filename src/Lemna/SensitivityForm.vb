@@ -835,7 +835,7 @@ Public Class SensitivityForm
                         sb.Append(MatrixZZ(zz).ToString("0.00000") & vbTab)
                         Daten(LaufindexSimulation, zz) = MatrixZZ(zz)
                     Next
-                    Kumulativmatrix(LaufindexSimulation) = Test.ZielfunktionswertAlle(Kpw, Permeability, MaxEffect, EC50, HillCoefficient, MetabolicDegradation, kstar)
+                    Kumulativmatrix(LaufindexSimulation) = Test.ZielfunktionswertAlle({Kpw, Permeability, MaxEffect, EC50, HillCoefficient, MetabolicDegradation, kstar, kdam})
                     ' Log-likelihood term is (n/2) · ln(objective). Example: n = 20 and objective
                     ' 0.5 give 10 · ln 0.5 = -6.93. An objective of 0 gives -Infinity and a
                     ' negative one gives NaN.
@@ -923,7 +923,7 @@ Public Class SensitivityForm
                 Test.ObjCheckedListBox.SetItemChecked(7, True)
 
 
-                Kumulativ = Test.ZielfunktionswertAlle(calisol(2), calisol(3), calisol(4), calisol(5), calisol(6), calisol(7), calisol(8))
+                Kumulativ = Test.ZielfunktionswertAlle({calisol(2), calisol(3), calisol(4), calisol(5), calisol(6), calisol(7), calisol(8), calisol(9)})
 
                 ' write calibration values to optimization results
 

@@ -209,7 +209,7 @@ Partial Public Class Test
             For TimePointCounter = 0 To NumberTimePoints(StudyCounter) - 1
                 ' Column 0 holds the time that serves as the x value for interpolation below, so
                 ' it is copied along with the five data columns.
-                For Data = 0 To 5
+                For Data As Integer = 0 To 5
                     CleanEnvrionmentalMatrix(TimePointCounter, Data, StudyCounter) = EnvrionmentalMatrix(TimePointCounter, Data, StudyCounter)
                 Next
             Next

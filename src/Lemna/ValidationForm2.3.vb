@@ -405,27 +405,33 @@ Partial Public Class ValidationForm2
     End Sub
 
     ''' <summary>
+    ''' Must stay declared above the arrays that use it. Field initializers run in order, so the
+    ''' arrays read its value when they are created, and changing it later does not resize them.
+    ''' </summary>
+    Dim StatistischeMittel As Integer = 7
+
+    ''' <summary>
     ''' The layout is statistic index 0 to 7, then concentration, then study from 1. The statistic
     ''' order is ChiSquare, ChiSquare with model error, RSquare, model efficiency, absolute
     ''' deviation, quadratic deviation, scaled RMSE and scaled total error. These arrays must be
     ''' allocated before CalculatingStatistics runs.
     ''' </summary>
-    Private StatisticResultArray As Double(,,)
-    Private StatisticStudyResultArray As Double(,)
-    Private StatisticAllArray As Double()
+    Dim StatisticResultArray(StatistischeMittel, AnzahlKonzentrationen, NumberStudies) As Double
+    Dim StatisticStudyResultArray(StatistischeMittel, NumberStudies) As Double
+    Dim StatisticAllArray(StatistischeMittel) As Double
     Private StatisticData As StringBuilder
 
     ''' <summary>
     ''' This needs an entry for every study number from 1 to NumberStudies.
     ''' </summary>
-    Private NumObs As Integer()
+    Dim NumObs(NumberStudies) As Integer
 
     ''' <summary>
     ''' The layout is (interval, concentration, study). The first dimension needs at least
     ''' AnzahlMesspunkte - 1 entries.
     ''' </summary>
-    Private GrowthRatesArrayObs As Object(,,)
-    Private GrowthRatesArrayPred As Object(,,)
+    Dim GrowthRatesArrayObs(120, 10, NumberStudies) As Object
+    Dim GrowthRatesArrayPred(120, 10, NumberStudies) As Object
 
     ''' <summary>
     ''' Computes fit statistics for each study and concentration curve, for each study pooled, and

@@ -7,8 +7,6 @@ Namespace Lemna
 Partial Public Class ValidationForm2
     Inherits System.Windows.Forms.Form
 
-    Dim StatistischeMittel As Integer
-
     ''' <summary>
     ''' Fills the per-concentration statistics grid and the growth-rate grid for one study.
     ''' StudyIndex is the third index of both result arrays, and the caller passes the combo box

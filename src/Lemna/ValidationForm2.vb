@@ -2,8 +2,29 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Imports System.Drawing.Printing
 
 Namespace Lemna
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class ValidationForm2
     Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' Finally makes the base Dispose run even if disposing the components throws.
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
 
 #Region "Beschreibung"
     'Zweites Fenster zum Validierungsmodus, allerdings werden hier alle gefitteten und validerten RS angezeigt
@@ -48,7 +69,7 @@ Partial Public Class ValidationForm2
 
 #Region "Deklarationen"
     Public Legende As Boolean 'ist Legende ein- oder ausgeschaltet
-    Public Hilfslinien() As Boolean
+    Public Hilfslinien(1) As Boolean
     Public LogScale As Boolean
 #End Region
 
@@ -81,11 +102,11 @@ Partial Public Class ValidationForm2
         bm.Dispose()
     End Sub
 
-    Private Sub ValidationForm2_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub ValidationForm2_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Test.Show()
     End Sub
 
-    Private Sub Form11_Load(sender As Object, e As EventArgs)
+    Private Sub Form11_Load(sender As Object, e As EventArgs) Handles Me.Load
         'Change Cursors to hand in the whole form
         For Each ctrl As Windows.Forms.Control In Me.Controls
             ' Only exact types match, so subclasses keep their cursor. Only direct children of the

@@ -11,28 +11,8 @@ Imports System.Data.SQLite
 Imports System.Math
 
 Namespace MoLePo
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class CalibrationResultForm
     Inherits System.Windows.Forms.Form
-
-    'Form overrides dispose to clean up the component list.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' The Finally makes sure the base form is always disposed, even if disposing the component
-        ' list throws.
-        Try
-            ' The list is Nothing when the designer added no components, and it must only be
-            ' disposed on an explicit Dispose call.
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
-
-    'Required by the Windows Form Designer
-    Private components As System.ComponentModel.IContainer
 
     ''' <summary>
     ''' With WithEvents, handlers declared with Handles attach when InitializeComponent assigns
@@ -105,9 +85,7 @@ Partial Public Class CalibrationResultForm
     ''' <summary>
     ''' This holds two flags, indices 0 and 1.
     ''' </summary>
-    Dim Hilfslinien(1) As Boolean
 
-    Dim Zwischenablage As New RichTextBox
 
     'zum Drucken
     Dim iPageNum As Integer
@@ -115,38 +93,24 @@ Partial Public Class CalibrationResultForm
     ''' <summary>
     ''' In VB the bound is the highest index, so this holds 10001 lines, 0 to 10000.
     ''' </summary>
-    Dim sData(10000) As String
     Dim iArraySize As Integer
 
     Dim LogScale As Boolean
 
-    ''' <summary>
-    ''' This must stay above the arrays that use it. Field initializers run in declaration order, so
-    ''' moving it lower would size them with 0 instead of 7. The value 7 gives eight slots per
-    ''' entry, indices 0 to 7.
-    ''' </summary>
-    Dim StatistischeMittel As Integer = 7
 
     ''' <summary>
     ''' All of these arrays are sized once, when the form instance is created. A later change to the
     ''' bounds does not resize them.
     ''' </summary>
-    Dim StatisticResultArray(StatistischeMittel, AnzahlKonzentrationen, NumberStudies) As Double
-    Dim StatisticStudyResultArray(StatistischeMittel, NumberStudies) As Double
-    Dim StatisticAllArray(StatistischeMittel) As Double
     Dim StatisticData As StringBuilder
-    Dim NumObs(NumberStudies) As Integer
 
     ''' <summary>
     ''' Each array is 51 by 31 by (NumberStudies + 1). Elements start as Nothing until filled.
     ''' </summary>
-    Dim GrowthRatesArrayObs(50, 30, NumberStudies) As Object
-    Dim GrowthRatesArrayPred(50, 30, NumberStudies) As Object
 
     ''' <summary>
     ''' This holds 10001 rows by 11 columns, and every element starts at 0.
     ''' </summary>
-    Dim MCResult(10000, 10) As Double
     Dim NumSimulations As Integer
     Dim OldResult As Double
 
@@ -155,8 +119,5 @@ Partial Public Class CalibrationResultForm
     ''' </summary>
     Dim stoppen As Boolean = False
 
-    Public Sub New()
-        InitializeComponent()
-    End Sub
 End Class
 End Namespace

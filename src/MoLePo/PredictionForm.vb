@@ -7,7 +7,6 @@ Imports Microsoft.Solver.Foundation
 Imports System.Data.SQLite
 
 Namespace MoLePo
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class PredictionForm
     Inherits System.Windows.Forms.Form
 
@@ -15,29 +14,7 @@ Partial Public Class PredictionForm
     ''' InitializeComponent has to run before any control is touched, because every WithEvents
     ''' control field below stays Nothing until it creates and assigns them.
     ''' </summary>
-    Public Sub New()
-        InitializeComponent()
-    End Sub
 
-    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' The Finally makes sure the base Dispose still runs and frees the window handle even if
-        ' disposing the component list throws.
-        Try
-            ' When disposing is False the call comes from the finalizer, and other managed objects
-            ' must not be touched there. components stays Nothing when the designer added no
-            ' components that need disposal.
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
-
-    'Wird vom Windows Form-Designer benötigt.
-    Private components As System.ComponentModel.IContainer
 
     ''' <summary>
     ''' Handlers declared with a Handles clause are attached when one of these WithEvents fields is
@@ -140,7 +117,6 @@ Partial Public Class PredictionForm
     ''' The array has exactly two entries, indexes 0 and 1. Both start as False until code sets
     ''' them, so any other index raises IndexOutOfRangeException.
     ''' </summary>
-    Public DATABASE(0 To 1) As Boolean 'Check if a given data is in the Database already
 
 End Class
 End Namespace

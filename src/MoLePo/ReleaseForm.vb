@@ -2,6 +2,7 @@ Imports System.Data.SQLite
 
 Namespace MoLePo
 Public Class ReleaseForm
+    Dim Quelle As String = IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
     Private Sub ReleaseForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Copyright.Text = My.Forms.Infoscreen.Copyright.Text
         ApplicationTitle.Text = My.Forms.Infoscreen.ApplicationTitle.Text

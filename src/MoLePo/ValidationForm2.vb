@@ -4,29 +4,10 @@ Imports System.Drawing.Printing
 Imports System.ComponentModel
 
 Namespace MoLePo
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class ValidationForm2
     Inherits System.Windows.Forms.Form
 
-    Public Sub New()
-        InitializeComponent()
-    End Sub
 
-    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' Finally makes the base Dispose run even if disposing the components throws.
-        Try
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
-
-    'Wird vom Windows Form-Designer benötigt.
-    Private components As System.ComponentModel.IContainer
 
     Friend WithEvents CaliChart As System.Windows.Forms.DataVisualization.Charting.Chart
     Friend WithEvents CancelButton3 As System.Windows.Forms.Button
@@ -67,30 +48,18 @@ Partial Public Class ValidationForm2
     ''' <summary>
     ''' Declares two flags (indexes 0 and 1), not one.
     ''' </summary>
-    Public Hilfslinien(1) As Boolean
     Public LogScale As Boolean
-    ''' <summary>
-    ''' Must stay declared above the arrays that use it. Field initializers run in order, so the
-    ''' arrays read its value when they are created, and changing it later does not resize them.
-    ''' </summary>
-    Dim StatistischeMittel As Integer = 7
     ''' <summary>
     ''' Each bound is an upper index, so every dimension has one more slot than its value. With 7
     ''' here, that gives 8 statistic slots (0 to 7).
     ''' </summary>
-    Dim StatisticResultArray(StatistischeMittel, AnzahlKonzentrationen, NumberStudies) As Double
-    Dim StatisticStudyResultArray(StatistischeMittel, NumberStudies) As Double
-    Dim StatisticAllArray(StatistischeMittel) As Double
     Dim StatisticData As StringBuilder
-    Dim NumObs(NumberStudies) As Integer
     ''' <summary>
     ''' Gives 121 × 11 × (NumberStudies + 1) slots. As Object, each slot stays Nothing until it is
     ''' assigned.
     ''' </summary>
-    Dim GrowthRatesArrayObs(120, 10, NumberStudies) As Object
     ''' <summary>
     ''' Uses the same bounds as GrowthRatesArrayObs, so one index triple addresses both arrays.
     ''' </summary>
-    Dim GrowthRatesArrayPred(120, 10, NumberStudies) As Object
 End Class
 End Namespace
