@@ -41,7 +41,7 @@ Public Class CalibrationForm1
         '---------------------------------------------------------------------
         ViewDataProperties = True
         ' The database is looked up next to the executable, not in the working directory.
-        Dim Dir As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Dim Dir As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
         Dim conn As New SQLiteConnection("Data Source=" & Dir)
         Dim cmd As New SQLiteCommand
         Dim da As New SQLiteDataAdapter
@@ -131,7 +131,7 @@ Public Class CalibrationForm1
         '--------------------------------------------------------------------------------------------------------
         'Save Changed Data into Database
         '--------------------------------------------------------------------------------------------------------
-        Dim Dir As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Dim Dir As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
         Dim conn As New SQLiteConnection("Data Source=" & Dir)
 
         Try
@@ -464,7 +464,7 @@ Public Class CalibrationForm1
     End Sub
 
     Private Sub SaveChangesButton_Click(sender As Object, e As EventArgs) Handles SaveChangesButton.Click
-        Dim Dir As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Dim Dir As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
 
         Dim conn As New SQLiteConnection("Data Source=" & Dir)
         ' Which table is written depends on the view last loaded: the properties list through

@@ -26,7 +26,7 @@ Public Class CalibrationForm2
         TabControl1.TabPages(2).Text = "TKTD Data"
 
 
-        Quelle = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Quelle = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
 
         Dim BindingSource3 = New BindingSource
         Dim BindingSource4 = New BindingSource
@@ -137,7 +137,6 @@ Public Class CalibrationForm2
         ExperimentelleDataGrid.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.None
         ExperimentelleDataGrid.AutoResizeRowHeadersWidth(DataGridViewRowHeadersWidthSizeMode.AutoSizeToFirstHeader)
 
-        GrowthGrid.DataSource = BindingSource3
 
         Dim myData1 As New DataTable
         Dim da As New SQLiteDataAdapter
@@ -151,6 +150,7 @@ Public Class CalibrationForm2
         da.Fill(myData1)
 
         BindingSource3.DataSource = myData1
+        GrowthGrid.DataSource = BindingSource3
 
         dbCmd.Dispose()
         dbConn.Close()
@@ -170,7 +170,6 @@ Public Class CalibrationForm2
         Dim myData2 As New DataTable
         Dim dad As New SQLiteDataAdapter
 
-        TKDataGrid.DataSource = BindingSource4
 
         myData2.Clear()
         dbConn.Open()
@@ -179,6 +178,7 @@ Public Class CalibrationForm2
         dad.SelectCommand = dbCmd
         dad.Fill(myData2)
         BindingSource4.DataSource = myData2
+        TKDataGrid.DataSource = BindingSource4
 
 
 
@@ -393,7 +393,7 @@ Public Class CalibrationForm2
         ProgressBar1.Dock = DockStyle.Bottom
         Me.Cursor = Cursors.WaitCursor
         ProgressBar1.Value = 0
-        Quelle = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Quelle = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
 
         ' Must run before the solver is started, because it fills the globals, bounds and hourly
         ' arrays that the objective reads.

@@ -31,7 +31,7 @@ Public Class ExpDataEinlesenForm
         ' Build the path to the data source file.
         Quelle = System.IO.Path.GetDirectoryName(
                 System.Windows.Forms.Application.ExecutablePath) &
-                "\Data\" & "Modeleingabedaten.sqlite"
+                "/Data/" & "Modeleingabedaten.sqlite"
 
         'READ ALL RECORDS FROM CALIBRATION PROPERTIES#####################################################
         'EXPERIMENTAL DATA:
@@ -101,7 +101,7 @@ Public Class ExpDataEinlesenForm
 
         Quelle = System.IO.Path.GetDirectoryName(
                 System.Windows.Forms.Application.ExecutablePath) &
-                "\Data\" & "Modeleingabedaten.sqlite"
+                "/Data/" & "Modeleingabedaten.sqlite"
 
         'EXPERIMENTELLE DATEN ÜBERNEHMEN ########################################################
         'CHECK IF AT LEAST ONE BOX IS CLICKED: ############################################################

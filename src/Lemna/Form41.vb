@@ -241,7 +241,7 @@ Public Class Form41
         Dim AktuellerPfad As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath)
         ' The database is looked up in the Data folder beside the executable, not in the working
         ' directory.
-        Dim database2 As String = AktuellerPfad & "\Data\" & "Modeleingabedaten.sqlite"
+        Dim database2 As String = AktuellerPfad & "/Data/" & "Modeleingabedaten.sqlite"
         Dim conn2 As New SQLiteConnection("Data Source=" & database2)
         Dim cmd2 As New SQLiteCommand
         Dim da2 As New SQLiteDataAdapter

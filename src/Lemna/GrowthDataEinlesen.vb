@@ -23,7 +23,7 @@ Public Class GrowthDataEinlesen
         Dim path As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
         ' Every handler opens its own connection to Data\Modeleingabedaten.sqlite beside the
         ' executable and closes it again.
-        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "\Data\Modeleingabedaten.sqlite")
+        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "/Data/Modeleingabedaten.sqlite")
         Dim sqlCom As New SQLiteCommand()
         myData = New DataTable()
         '################################################################
@@ -89,7 +89,7 @@ Public Class GrowthDataEinlesen
         '################################################################
         '################ connect to GrowthSpeziesDatabase ##############
         Dim path As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
-        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "\Data\Modeleingabedaten.sqlite")
+        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "/Data/Modeleingabedaten.sqlite")
         Dim sqlCom As New SQLiteCommand()
         myData = New DataTable()
         '################################################################
@@ -123,7 +123,7 @@ Public Class GrowthDataEinlesen
         '################################################################
         '################ connect to GrowthSpeziesDatabase ##############
         Dim path As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
-        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "\Data\Modeleingabedaten.sqlite")
+        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "/Data/Modeleingabedaten.sqlite")
         Dim BindingSource1 As New System.Windows.Forms.BindingSource
         Dim sqlCom As New SQLiteCommand()
         Dim myDat As New DataTable()
@@ -188,7 +188,7 @@ Public Class GrowthDataEinlesen
             '################################################################
             '################ connect to GrowthSpeziesDatabase ##############
             Dim path As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
-            Dim SQLConnec As New SQLiteConnection("Data Source=" + path + "\Data\Modeleingabedaten.sqlite")
+            Dim SQLConnec As New SQLiteConnection("Data Source=" + path + "/Data/Modeleingabedaten.sqlite")
             Dim BindingSource1 As New System.Windows.Forms.BindingSource
             Dim sqlCom As New SQLiteCommand()
             Dim myDat As New DataTable()
@@ -232,7 +232,7 @@ Public Class GrowthDataEinlesen
             '################################################################
             '################ connect to GrowthSpeziesDatabase ##############
             Dim path As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
-            Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "\Data\Modeleingabedaten.sqlite")
+            Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "/Data/Modeleingabedaten.sqlite")
             Dim BindingSource1 As New System.Windows.Forms.BindingSource
             Dim sqlCom As New SQLiteCommand()
             Dim myDat As New DataTable()
@@ -371,7 +371,7 @@ Public Class GrowthDataEinlesen
         '################ connect to GrowthSpeziesDatabase ##############
         Dim path As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
         myData = New DataTable()
-        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "\Data\Modeleingabedaten.sqlite")
+        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "/Data/Modeleingabedaten.sqlite")
         Dim sqlCom As New SQLiteCommand()
         '################################################################
 
@@ -425,7 +425,7 @@ Public Class GrowthDataEinlesen
         Dim path As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
         Dim sqlCom As New SQLiteCommand()
         Dim sqlDataAdapt As New SQLiteDataAdapter
-        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "\Data\Modeleingabedaten.sqlite")
+        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "/Data/Modeleingabedaten.sqlite")
         Dim BindingSource1 As New System.Windows.Forms.BindingSource
         myData = New DataTable
         '################################################################
@@ -521,7 +521,7 @@ Public Class GrowthDataEinlesen
         '################################################################
         '################ connect to GrowthSpeziesDatabase ##############
         Dim path As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
-        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "\Data\Modeleingabedaten.sqlite")
+        Dim SQLConnection As New SQLiteConnection("Data Source=" + path + "/Data/Modeleingabedaten.sqlite")
         Dim sqlCom As New SQLiteCommand()
         Dim ValueCol As String = ""
 

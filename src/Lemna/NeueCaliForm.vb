@@ -46,7 +46,7 @@ Public Class NeueCaliForm
             TreatmentComboBox.SelectedIndex = 0
 
             ' The parameter database is expected in a Data folder next to the executable.
-            Quelle = IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+            Quelle = IO.Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
             Dim TableA As New BindingSource
             Dim TableB As New BindingSource
 
@@ -55,7 +55,6 @@ Public Class NeueCaliForm
 
 
             'growth parameters in druckbare Form
-            GrowthGrid.DataSource = TableA
             Dim myTable As New Data.DataTable
             Dim myAdapter As New SQLiteDataAdapter()
             Dim myCommand As New SQLiteCommand()
@@ -70,6 +69,7 @@ Public Class NeueCaliForm
             myAdapter.SelectCommand = myCommand
             myAdapter.Fill(myTable)
             TableA.DataSource = myTable
+            GrowthGrid.DataSource = TableA
             myCommand.Dispose()
             myConnection.Close()
 
@@ -98,7 +98,6 @@ Public Class NeueCaliForm
             Dim myTableB As New Data.DataTable
             Dim myAdapterB As New SQLiteDataAdapter()
 
-            TKDataGrid.DataSource = TableB
 
             myTableB.Clear()
 
@@ -112,6 +111,7 @@ Public Class NeueCaliForm
             myAdapterB.Fill(myTableB)
 
             TableB.DataSource = myTableB
+            TKDataGrid.DataSource = TableB
 
 
             myCommand.Dispose()

@@ -30,7 +30,7 @@ Partial Public Class PredForm
 
         ' The database is looked up in the Data folder beside the executable, not in the working
         ' directory.
-        Dim dbPfad As String = Path.GetDirectoryName(Application.ExecutablePath) + "\Data\Modeleingabedaten.sqlite"
+        Dim dbPfad As String = Path.GetDirectoryName(Application.ExecutablePath) + "/Data/Modeleingabedaten.sqlite"
         Dim myConnection As New SQLite.SQLiteConnection("Data Source=" & dbPfad)
         Dim cmd As New SQLiteCommand()
         myData = New System.Data.DataTable()
@@ -92,7 +92,6 @@ Partial Public Class PredForm
         ' ### GrowthGrid Control Design ###
         GrowthGrid.Visible = True
         TKDataGrid.Visible = True
-        GrowthGrid.DataSource = GrowthGridBindingSource
         Dim GrowthGridDataTable As New DataTable
         Try
             Dim SQLdataAdapter As New SQLiteDataAdapter
@@ -102,6 +101,7 @@ Partial Public Class PredForm
             SQLdataAdapter.SelectCommand = cmd
             SQLdataAdapter.Fill(GrowthGridDataTable)
             GrowthGridBindingSource.DataSource = GrowthGridDataTable
+            GrowthGrid.DataSource = GrowthGridBindingSource
             cmd.Dispose()
             myConnection.Close()
         Catch ex As Exception
@@ -117,7 +117,6 @@ Partial Public Class PredForm
         ' ### TKDataGrid Control Design ###
         Dim TKDataGridTable As New DataTable
         Dim TKDataGridTableAdapter As New SQLiteDataAdapter
-        TKDataGrid.DataSource = TKDataGridBindingSource
         Try
             TKDataGridTable.Clear()
             myConnection.Open()
@@ -125,6 +124,7 @@ Partial Public Class PredForm
             TKDataGridTableAdapter.SelectCommand = cmd
             TKDataGridTableAdapter.Fill(TKDataGridTable)
             TKDataGridBindingSource.DataSource = TKDataGridTable
+            TKDataGrid.DataSource = TKDataGridBindingSource
             cmd.Dispose()
             myConnection.Close()
         Catch ex As Exception

@@ -23,7 +23,7 @@ Partial Public Class PredictionForm
         DATABASE(0) = False
         DATABASE(1) = False
         'Open database connection and show available data
-        Dim filename As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Dim filename As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
         Dim ConnStr As String = "Data Source=" & filename
         Dim myConnection = New SQLiteConnection(ConnStr)
         Dim Command = New SQLiteCommand()
@@ -111,7 +111,6 @@ Partial Public Class PredictionForm
 
         GrowthGrid.Visible = True
         TKDataGrid.Visible = True
-        GrowthGrid.DataSource = bind
         Dim dt = New DataTable()
         Try
             Dim da = New SQLiteDataAdapter
@@ -121,6 +120,7 @@ Partial Public Class PredictionForm
             da.SelectCommand = Command
             da.Fill(dt)
             bind.DataSource = dt
+            GrowthGrid.DataSource = bind
             Command.Dispose()
             myConnection.Close()
         Catch ex2 As Exception
@@ -139,7 +139,6 @@ Partial Public Class PredictionForm
 
         Dim dt2 = New DataTable()
         Dim da3 = New SQLiteDataAdapter()
-        TKDataGrid.DataSource = bind2
         Try
             dt2.Clear()
             myConnection.Open()
@@ -147,6 +146,7 @@ Partial Public Class PredictionForm
             da3.SelectCommand = Command
             da3.Fill(dt2)
             bind2.DataSource = dt2
+            TKDataGrid.DataSource = bind2
             Command.Dispose()
             myConnection.Close()
         Catch ex3 As Exception
@@ -398,9 +398,8 @@ Partial Public Class PredictionForm
 
         ExitButton.Text = "CANCEL"
 
-        DataGridView1.DataSource = TK
 
-        Dim filename As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Dim filename As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
         Dim ConnStr As String = "Data Source=" & filename
         Dim myConnection = New SQLiteConnection(ConnStr)
         Dim Command = New SQLiteCommand()
@@ -417,6 +416,7 @@ Partial Public Class PredictionForm
         da.SelectCommand = Command
         da.Fill(myData)
         TK.DataSource = myData
+        DataGridView1.DataSource = TK
         Command.Dispose()
         myConnection.Close()
         DataGridView1.Visible = True
@@ -596,7 +596,7 @@ Partial Public Class PredictionForm
 
     Private Sub SaveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
 
-        Dim filename As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Dim filename As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
         Dim ConnStr As String = "Data Source=" & filename
         Dim myConnection = New SQLiteConnection(ConnStr)
         Dim TK As New BindingSource
@@ -622,7 +622,7 @@ Partial Public Class PredictionForm
 
     Private Sub RestoreButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestoreButton.Click
 
-        Dim filename As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Dim filename As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
         Dim ConnStr As String = "Data Source=" & filename
         Dim myConnection = New SQLiteConnection(ConnStr)
         Dim Command = New SQLiteCommand()

@@ -310,14 +310,13 @@ Partial Public Class PredictionForm
         ExitButton.Text = "CANCEL"
 
 
-        DataGridView1.DataSource = BS
 
 
         Dim dbFileName As String
         Dim conn As System.Data.SQLite.SQLiteConnection
         Dim sqlcmd As New System.Data.SQLite.SQLiteCommand
         ' The database is looked up in the Data folder next to the executable.
-        dbFileName = Path.GetDirectoryName(Application.ExecutablePath) + "\Data\Modeleingabedaten.sqlite"
+        dbFileName = Path.GetDirectoryName(Application.ExecutablePath) + "/Data/Modeleingabedaten.sqlite"
 
         conn = New SQLite.SQLiteConnection("Data Source=" & dbFileName)
 
@@ -338,6 +337,7 @@ Partial Public Class PredictionForm
             sdAdapter.Fill(myData)
 
             BS.DataSource = myData
+            DataGridView1.DataSource = BS
             sqlcmd.Dispose()
             conn.Close()
         Catch ex As Exception
@@ -598,7 +598,7 @@ Partial Public Class PredictionForm
 
         Dim dbFileName As String
         Dim conn As System.Data.SQLite.SQLiteConnection
-        dbFileName = Path.GetDirectoryName(Application.ExecutablePath) + "\Data\Modeleingabedaten.sqlite"
+        dbFileName = Path.GetDirectoryName(Application.ExecutablePath) + "/Data/Modeleingabedaten.sqlite"
 
         conn = New SQLite.SQLiteConnection("Data Source=" & dbFileName)
 
@@ -668,7 +668,7 @@ Partial Public Class PredictionForm
 
             Dim dbFileName As String
             Dim conn As System.Data.SQLite.SQLiteConnection
-            dbFileName = Path.GetDirectoryName(Application.ExecutablePath) + "\Data\Modeleingabedaten.sqlite"
+            dbFileName = Path.GetDirectoryName(Application.ExecutablePath) + "/Data/Modeleingabedaten.sqlite"
 
             conn = New SQLite.SQLiteConnection("Data Source=" & dbFileName)
 

@@ -10,7 +10,7 @@ Partial Public Class PredictionForm
         ' Each list entry N is stored as column ValueN of GrowthDatenbank, so the selected index
         ' picks the column to show.
         If GrowthDataBaseListBox.SelectedIndex > -1 Then
-            Dim SelItem As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+            Dim SelItem As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
 
             Dim m_dbConnection As New SQLiteConnection("Data Source=" & SelItem)
 
@@ -112,7 +112,7 @@ Partial Public Class PredictionForm
         GrowthDataBaseListBox.Items.Remove(GrowthDataBaseListBox.SelectedItem)
         GrowthDataBaseListBox.Items.Insert(NewIndex, NewName)
 
-        Dim SelItem2 As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Dim SelItem2 As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
         myData = New DataTable
         Dim m_dbConnection As New SQLiteConnection("Data Source=" & SelItem2)
         Dim command As New SQLiteCommand
@@ -158,7 +158,7 @@ Partial Public Class PredictionForm
             values.Add(GrowthDataBaseGrid.Item(2, i).Value.ToString)
         Next
         Dim cmd As SQLiteCommand
-        Dim SelItem2 As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Dim SelItem2 As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
         cmd = New SQLiteCommand
         Dim da As New SQLiteDataAdapter
         Dim m_dbConnection As New SQLiteConnection("Data Source=" & SelItem2)

@@ -33,7 +33,7 @@ Public Class TKTDDataEinlesenForm
 
 
         'DATEN aus der .sqlite in ein datatable schreiben
-        quelle = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        quelle = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
         Dim myConnection As New SQLiteConnection("Data Source=" + quelle)
 
         myData = New DataTable
@@ -118,7 +118,7 @@ Public Class TKTDDataEinlesenForm
             ' wins.
             Select Case True
                 Case Me.Owner Is ValidationForm1
-                    Dim quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+                    Dim quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
 
                     If ParametersListView.CheckedItems.Count = 0 Then
                         MsgBox("No parameter set selected.", MsgBoxStyle.Information, "Exercise")
@@ -144,7 +144,7 @@ Public Class TKTDDataEinlesenForm
 
                 Case Me.Owner Is BlendsForm
 
-                    Dim quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+                    Dim quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
 
                     If ParametersListView.CheckedItems.Count = 0 Then
                         MsgBox("No parameter set selected.", MsgBoxStyle.Information, "Exercise")
@@ -176,7 +176,7 @@ Public Class TKTDDataEinlesenForm
                     End If
 
                 Case Me.Owner Is NeueCaliForm
-                    Dim quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+                    Dim quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
                     If ParametersListView.CheckedItems.Count = 0 Then
                         MsgBox("No parameter set selected.", MsgBoxStyle.Information, "Exercise")
                     End If
@@ -194,7 +194,7 @@ Public Class TKTDDataEinlesenForm
                         MsgBox("Please select only one parameter set.", MsgBoxStyle.Information, "Exercise")
                     End If
                 Case Me.Owner Is Test
-                    Dim quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+                    Dim quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
                     If ParametersListView.CheckedItems.Count = 0 Then
                         MsgBox("No parameter set selected.", MsgBoxStyle.Information, "Exercise")
                     End If
@@ -209,7 +209,7 @@ Public Class TKTDDataEinlesenForm
                         Test.DatenAustausch()
                     End If
                 Case Me.Owner Is PredForm
-                    Dim quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+                    Dim quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
                     If ParametersListView.CheckedItems.Count = 0 Then
                         MsgBox("No parameter set selected.", MsgBoxStyle.Information, "Exercise")
                     End If

@@ -31,8 +31,7 @@ Public Class TKTDParameterDataForm
         DataGridView2.MultiSelect = True
         'Show parameters of substances to choose from for calibration
         'Call SQL database and save corresponding parameters
-        Me.DataGridView1.DataSource = myBindingSource
-        Dim Quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Dim Quelle As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
 
         Dim myConn As New SQLiteConnection("Data Source=" & Quelle)
         Dim mycommand As New SQLiteCommand
@@ -78,6 +77,7 @@ Public Class TKTDParameterDataForm
                          calisol(8).ToString,
                          calisol(9).ToString, "calibrated " & Date.Now.ToString})
         myBindingSource.DataSource = myData
+        Me.DataGridView1.DataSource = myBindingSource
 
         mycommand.Dispose()
         myConn.Close()
@@ -156,7 +156,7 @@ Public Class TKTDParameterDataForm
 
     Private Sub SaveButton_Click(sender As Object, e As EventArgs) Handles SaveButton.Click
         ' The database file sits in the Data folder next to the executable, as in Load.
-        Quelle = Path.GetDirectoryName(Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Quelle = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
 
         Dim myConn As New SQLiteConnection("Data Source=" & Quelle)
         Dim myAdapter As SQLiteDataAdapter

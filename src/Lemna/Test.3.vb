@@ -86,14 +86,13 @@ Partial Public Class Test
             Button1.Visible = True
             ' The parameter database is expected in the Data folder next to the executable. It is
             ' only opened outside Kappa mode.
-            Quelle = (System.IO.Path.GetDirectoryName(Application.ExecutablePath)) & "\Data\Modeleingabedaten.sqlite"
+            Quelle = (System.IO.Path.GetDirectoryName(Application.ExecutablePath)) & "/Data/Modeleingabedaten.sqlite"
             '################################################################3
             Dim GrowthBindingSource As New BindingSource
             Dim TKBindingSource As New BindingSource
             ' The connection is opened and closed around each of the two queries, and the same
             ' command variable is reused for the second one.
             Dim connection As New SQLiteConnection(("Data Source=" + Quelle)) ' Here Ist the Database 
-            GrowthGrid.DataSource = GrowthBindingSource
             Dim dtGrowth As New DataTable()
             Dim sqlDaGrowth As New SQLiteDataAdapter
             Dim sqlcmdGrowth As New SQLiteCommand
@@ -103,17 +102,18 @@ Partial Public Class Test
             sqlDaGrowth.SelectCommand = sqlcmdGrowth
             sqlDaGrowth.Fill(dtGrowth)
             GrowthBindingSource.DataSource = dtGrowth
+            GrowthGrid.DataSource = GrowthBindingSource
             sqlcmdGrowth.Dispose()
             connection.Close()
             Dim dtTK As New DataTable()
             Dim sqlDaTK As New SQLiteDataAdapter
-            TKDataGrid.DataSource = TKBindingSource
             dtTK.Clear()
             connection.Open()
             sqlcmdGrowth = New SQLiteCommand("SELECT Parameter,Value, Unit, Description FROM TKParameter", connection)
             sqlDaTK.SelectCommand = sqlcmdGrowth
             sqlDaTK.Fill(dtTK)
             TKBindingSource.DataSource = dtTK
+            TKDataGrid.DataSource = TKBindingSource
             sqlcmdGrowth.Dispose()
             connection.Close()
             ' Column indexes follow the SELECT order: 0 Parameter, 1 Value, 2 Unit, 3 Description.

@@ -55,7 +55,7 @@ Public Class ValidationForm1
         End With
         expDataEingelesen = False
         ' The database is expected in a Data folder beside the executable.
-        Quelle = Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\Data\Modeleingabedaten.sqlite"
+        Quelle = Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
 
         ' die BindingSource-Objekte gestatten den Zugriff auf Datenquellen
         Dim BindingSource1 As New BindingSource()
@@ -63,7 +63,6 @@ Public Class ValidationForm1
         Dim BindingSource2 As New BindingSource()
 
         'Die Datenquelle für das GrowthGrid ist gesetzt
-        GrowthGrid.DataSource = BindingSource1
 
         ' Die Verbindung zur Datenbank wird erstellt.
         Dim Verbindung As New SQLiteConnection("Data Source=" & Quelle)
@@ -91,6 +90,7 @@ Public Class ValidationForm1
 
         ' Die Werte werden an GrowthGrid übergeben
         BindingSource1.DataSource = ObjDatenTabelleAnzeigen
+        GrowthGrid.DataSource = BindingSource1
 
         'Die Verbindung wird geschlossen
         BefehlAnzeigen.Dispose()
@@ -114,7 +114,6 @@ Public Class ValidationForm1
         ' Anzeige der Temperaturparameter in TKDataGrid
         Dim ObjDatenTabelleAnzeigen2 As New DataTable
         Dim ObjDataAdapterAnzeigen2 As New SQLiteDataAdapter
-        TKDataGrid.DataSource = BindingSource2
 
         ObjDatenTabelleAnzeigen2.Clear()
 
@@ -130,6 +129,7 @@ Public Class ValidationForm1
 
         ' Die Werte werden an TKDataGrid übergeben
         BindingSource2.DataSource = ObjDatenTabelleAnzeigen2
+        TKDataGrid.DataSource = BindingSource2
 
         'Die Verbindung wird geschlossen
         BefehlAnzeigen.Dispose()
