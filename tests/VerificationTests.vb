@@ -1,0 +1,194 @@
+Imports Lemna
+Imports System.Windows.Forms.DataVisualization.Charting
+
+''' <summary>
+''' Verification: Infoscreen > Verification > Test > Start Verification > ValidationForm2, on the
+''' two studies in tests/Verification. Their fronds were simulated with Kpw 3.5, P 0.04, Emax 1,
+''' EC50int 30, b 2 (the database values, EC50int typed as 30) and 6% noise. Study 2 has missing
+''' values: concentrations on days 1, 3, 5, 6 (empty), fronds at 100 µg/L on day 1 (-999), at
+''' 400 µg/L on day 5 and of the control on day 4 (empty).
+''' </summary>
+Public Class VerificationTests
+    Implements IDisposable
+
+    ''' <summary>Measured fronds of study 1, per concentration, days 0 to 7.</summary>
+    Private Shared ReadOnly Study1Fronds As Double(,) = {
+        {12, 16, 23, 26, 41, 50, 73, 96},
+        {12, 16, 20, 28, 36, 52, 65, 84},
+        {12, 15, 19, 21, 27, 27, 32, 38},
+        {12, 13, 13, 11, 12, 12, 10, 11}}
+
+    Private ReadOnly OutDir As String = Path.Combine(Path.GetTempPath(), "VerificationTests-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(OutDir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In {My.MyProject.Forms.m_ValidationForm2, My.MyProject.Forms.m_Test}
+            If f IsNot Nothing AndAlso Not f.IsDisposed Then f.Close()
+        Next
+        Directory.Delete(OutDir, True)
+    End Sub
+
+    ''' <summary>
+    ''' Infoscreen > Verification; EC50int typed as 30 in the TK grid; the studies added with Add
+    ''' Study; Start Verification. Returns the result form.
+    ''' </summary>
+    Private Shared Function StartVerification(ParamArray Studies As String()) As ValidationForm2
+        Dim start = My.MyProject.Forms.Infoscreen
+        start.Show()
+        start.VerificationButton.PerformClick()
+        Dim t = My.MyProject.Forms.Test
+        t.TKDataGrid.Item(1, 3).Value = "30"
+        Dim dataDir = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "Verification")
+        For Each study In Studies
+            AnswerNextDialog(Path.GetFullPath(Path.Combine(dataDir, study)))
+            t.AddStudyButton.PerformClick()
+        Next
+        t.StartButton.PerformClick()
+        Return My.MyProject.Forms.ValidationForm2
+    End Function
+
+    ''' <summary>
+    ''' Answers the next file or folder dialog the program shows, as a user would: types Path (when
+    ''' given) into its file name box and presses its default button.
+    ''' </summary>
+    Private Shared Sub AnswerNextDialog(Optional Path As String = Nothing)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms
+                    If f.GetType().Name = "DialogForm" AndAlso f.Visible Then
+                        timer.Dispose()
+                        If Path IsNot Nothing Then
+                            AllControls(f).OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = Path
+                        End If
+                        CType(f.AcceptButton, Button).PerformClick()
+                        Return
+                    End If
+                Next
+            End Sub
+        timer.Start()
+    End Sub
+
+    Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
+    Private Shared Function Ys(s As Series) As Double()
+        Return s.Points.Select(Function(p) p.YValues(0)).ToArray()
+    End Function
+
+    Private Shared Function Xs(s As Series) As Double()
+        Return s.Points.Select(Function(p) p.XValue).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub StartVerificationRunsTheModelWithTheTKValuesOfTheGrid()
+        Dim v = StartVerification("Study1.xlsx", "Study2.xlsx")
+        Dim t = My.MyProject.Forms.Test
+
+        Assert.Equal(2, NumberStudies)
+        Assert.Equal(30.0, EC50)
+        Assert.Equal(3.5, Kpw)
+        Assert.Equal(3, NumParam)
+        Assert.True(v.Visible)
+        Assert.Same(t, v.Owner)
+        Assert.False(t.Visible)
+        ' Study 1 is loaded: its control grows at about 0.30/d, plus the respiration rate 0.05/d.
+        Assert.InRange(MaxPhotoRate, 0.33, 0.37)
+        For conc = 0 To 3
+            For day = 0 To 7
+                Assert.InRange(ErgebnisMatrix(24 * day, conc) / Study1Fronds(conc, day), 0.85, 1.15)
+            Next
+        Next
+        Assert.True(ErgebnisMatrix(168, 0) > ErgebnisMatrix(168, 1))
+        Assert.True(ErgebnisMatrix(168, 1) > ErgebnisMatrix(168, 2))
+        Assert.True(ErgebnisMatrix(168, 2) > ErgebnisMatrix(168, 3))
+    End Sub
+
+    <Fact>
+    Public Sub ResultFormDrawsTheChosenChartForTheChosenStudy()
+        Dim v = StartVerification("Study1.xlsx", "Study2.xlsx")
+        Dim chart = v.CaliChart
+
+        Assert.Equal(0, v.OptionsComboBox.SelectedIndex)
+        Assert.Equal("External Concentration Profile", chart.Titles(0).Text)
+        Assert.Equal(8, chart.Series.Count)
+        Assert.Equal(160.0, Ys(chart.Series(7))(0))
+        Assert.Equal(137.71, Ys(chart.Series(7))(3))
+
+        v.OptionsComboBox.SelectedIndex = 1
+        Assert.Equal("Internal Concentration (µg/L)", chart.ChartAreas(0).AxisY.Title)
+        Assert.Equal(4, chart.Series.Count)
+        Assert.False(v.ExpDataCheckedListBox.Visible)
+        Assert.Equal(intConcMatrix(168, 3), Ys(chart.Series(3)).Last())
+
+        v.OptionsComboBox.SelectedIndex = 2
+        Assert.True(v.GrowthGroupBox.Visible)
+        Assert.Equal("Number of Fronds", chart.ChartAreas(0).AxisY.Title)
+        Assert.Equal({12.0, 16, 23, 26, 41, 50, 73, 96}, Ys(chart.Series(1)))
+        Assert.Equal(ErgebnisMatrix(168, 0), Ys(chart.Series(0)).Last())
+        v.RadioButton2.Checked = True
+        Assert.Equal("Biomass (dry) [g dw/m²]", chart.ChartAreas(0).AxisY.Title)
+        Assert.Equal(9.6, Ys(chart.Series(1)).Last(), 6)
+        v.RadioButton3.Checked = True
+        Assert.Equal("Frond Area [cm²]", chart.ChartAreas(0).AxisY.Title)
+        Assert.Equal(AperBM * 9.6, Ys(chart.Series(1)).Last(), 6)
+        v.RadioButton1.Checked = True
+
+        v.ConcListBox.SetItemChecked(1, False)
+        v.ConcListBox.SelectedIndex = 1
+        Assert.False(chart.Series(2).Enabled)
+        Assert.False(chart.Series(3).Enabled)
+        v.ExpDataCheckedListBox.SetItemChecked(0, False)
+        v.ExpDataCheckedListBox.SelectedIndex = 0
+        Assert.False(chart.Series(1).Enabled)
+        Assert.True(chart.Series(0).Enabled)
+
+        v.OptionsComboBox.SelectedIndex = 3
+        Assert.Equal("Effect (%)", chart.ChartAreas(0).AxisY.Title)
+        Assert.InRange(Ys(chart.Series(3)).Last(), 80, 95)
+
+        v.StudyComboBox.SelectedIndex = 1
+        Assert.StartsWith("VS2", v.StudyNameTextBox.Text)
+        Assert.Equal(4, v.ConcListBox.CheckedItems.Count)
+        Assert.InRange(Ys(chart.Series(3)).Last(), 85, 95)
+    End Sub
+
+    <Fact>
+    Public Sub CancelReturnsToTest()
+        Dim v = StartVerification("Study1.xlsx")
+        v.CancelButton3.PerformClick()
+        Assert.True(v.IsDisposed)
+        Assert.True(My.MyProject.Forms.Test.Visible)
+        Assert.Equal("Verification", My.MyProject.Forms.Test.Text)
+    End Sub
+
+    ''' <summary>
+    ''' Hand check (python) of the goodness-of-fit measures on five pairs, and the model error's
+    ''' chi-square quantile from the table (4 degrees of freedom) and above it (58, true 95%
+    ''' quantile 76.778).
+    ''' </summary>
+    <Fact>
+    Public Sub StatisicsMatchAHandCheck()
+        Dim obs = {16.0, 23, 26, 41, 50}
+        Dim calc = {16.1, 21.7, 29.2, 39.2, 52.7}
+        Dim s As New Statisics(obs, calc, 5)
+        Assert.Equal(0.692774, s.ChiSquare(), 6)
+        Assert.Equal(6.206981, s.ChiSquareModelError(2), 5)
+        Assert.Equal(0.976452, s.RSquare(), 6)
+        Assert.Equal(0.970999, s.ModelEfficiency(), 6)
+        Assert.Equal(9.1, s.AbsoluteDeviation(obs, calc, 5), 9)
+        Assert.Equal(22.47, s.QuadraticDeviation(obs, calc, 5), 9)
+        Assert.Equal(0.067946, s.ScaledRootMeanSquaredError(), 6)
+        Assert.Equal(0.058333, s.ScaledTotalError(), 6)
+        Assert.Equal(Math.Log(23 / 16.0), s.GrowthRate(0, 1, {0.0, 1}, obs), 12)
+
+        Dim err = Function(quantile As Double) 100 * Math.Sqrt(22.47 / 31.2 ^ 2 / quantile)
+        Assert.Equal(err(9.487729), s.ChiSquareModelError(4), 5)
+        Assert.Equal(err(76.778), s.ChiSquareModelError(58), 3)
+    End Sub
+
+End Class
