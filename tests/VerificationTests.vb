@@ -158,6 +158,42 @@ Public Class VerificationTests
     End Sub
 
     <Fact>
+    Public Sub ReportWritesEveryStudyAndStatisticsThatMatchAHandCheck()
+        Dim v = StartVerification("Study1.xlsx", "Study2.xlsx")
+        AnswerNextDialog(Path.Combine(OutDir, "TxtOutputFile_Verification.txt"))
+        v.ReportButton.PerformClick()
+
+        Dim report = File.ReadAllText(Path.Combine(OutDir, "TxtOutputFile_Verification.txt"))
+        Assert.Contains("Study" & vbTab & "VS1" & vbTab, report)
+        Assert.Contains("Study" & vbTab & "VS2" & vbTab, report)
+        Dim details = File.ReadAllText(Path.Combine(OutDir, "StatisticDetails.txt")).Replace(vbCrLf, vbLf)
+        Assert.Contains("Study 1 - Conc 0" & vbLf & "Time" & vbTab & "Observed" & vbTab & "Calculated" & vbLf & "1" & vbTab & "16" & vbTab, details)
+        Assert.Contains("Study 2 - Conc 3" & vbLf, details)
+        ' Hand check (python) of study 1 from the pairs in StatisticDetails.txt: per concentration
+        ' days 1 to 7, 4 degrees of freedom; the study pools concentrations 1 to 3.
+        Dim stats1 = File.ReadAllText(Path.Combine(OutDir, "Statistics_Study1.txt"))
+        For Each row In {"Chi-Quadrat	0.753	0.447	0.659	0.311	",
+                         "Model Error (χ²)	3.650	3.753	5.511	5.059	",
+                         "Coefficient of Determination	0.995	0.996	0.978	0.582	",
+                         "Model efficiency	0.995	0.993	0.950	0.551	",
+                         "Absolute Residuals	11.882	10.379	8.406	3.593	",
+                         "Squared Residuals	27.242	24.703	18.845	3.333	",
+                         "Scaled Root Mean Squared Error	0.042	0.044	0.064	0.059	",
+                         "Scaled Total Error	0.037	0.034	0.047	0.044	",
+                         "Chi-Quadrat	1.417	1.335	2.752	",
+                         "Model Error (χ²)	4.762	4.446	4.769	"}
+            Assert.Contains(row, stats1)
+        Next
+        Dim stats2 = File.ReadAllText(Path.Combine(OutDir, "Statistics_Study2.txt"))
+        Assert.Contains("Study" & vbTab & "VS2", stats2)
+        Assert.Contains("Chi-Quadrat	0.766	0.759	0.296	0.280	", stats2)
+        Assert.Equal("1.417", v.StatistikStudyDataGrid.Item(0, 0).Value)
+        Assert.Equal("All Data", v.StatistikStudyDataGrid.Columns(2).HeaderText)
+        ' The chosen study is loaded again after the report.
+        Assert.StartsWith("VS1", actStudyname)
+    End Sub
+
+    <Fact>
     Public Sub CancelReturnsToTest()
         Dim v = StartVerification("Study1.xlsx")
         v.CancelButton3.PerformClick()

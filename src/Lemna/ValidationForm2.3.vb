@@ -149,7 +149,6 @@ Partial Public Class ValidationForm2
             For BackUpStudy = 1 To NumberStudies Step 1
                 Test.PasseDatenAn(BackUpStudy)
                 GrowthModel()
-                Test.ReportTextBox.Text = ""
                 'Momentan in TestTXTAusgabe die einzelnen Wachstumsraten einzufügen
                 If Test.FormatComboBox.SelectedIndex = 0 Then
                     Test.ReportTextBox.Text = Test.ReportTextBox.Text + TestTXTAusgabe(1, 1).ToString
@@ -160,8 +159,9 @@ Partial Public Class ValidationForm2
             Using writ As New StreamWriter(saveFileDialog1.FileName)
                 writ.Write(Test.ReportTextBox.Text)
             End Using
-            ' This opens the written report with the program associated with its extension.
-            Process.Start(Path.GetFullPath(saveFileDialog1.FileName))
+            ' This opens the written report with the program associated with its extension. Mono
+            ' starts no program for a document and throws; the statistics below are written anyway.
+            Try : Process.Start(Path.GetFullPath(saveFileDialog1.FileName)) : Catch ex As System.ComponentModel.Win32Exception : End Try
             'Calculate Statistics and save as Txt
             For BackUpStudy = 1 To NumberStudies Step 1
                 ' The step is reset before each model run.
@@ -185,6 +185,8 @@ Partial Public Class ValidationForm2
 
             'Save Paths for next default 
             RememberMyLastPath = Path.GetDirectoryName(saveFileDialog1.FileName)
+            ' The loops above leave the last study loaded; the chosen study is loaded again.
+            StudyComboBox_SelectedIndexChanged(sender, e)
         End If
     End Sub
 

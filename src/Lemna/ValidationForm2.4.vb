@@ -216,8 +216,8 @@ Partial Public Class ValidationForm2
     End Sub
 
     ''' <summary>
-    ''' The report header takes its study name from StudyIndex. The per-concentration grid is filled
-    ''' for the study currently selected in StudyComboBox.
+    ''' The report header takes its study name from StudyIndex, and the per-concentration grid is
+    ''' filled for that study.
     ''' </summary>
     Sub PrintStatistics(ByVal StudyIndex As Integer, ByVal FileName As String)
 
@@ -245,7 +245,7 @@ Partial Public Class ValidationForm2
         ' which depends on the per-study grid's row labels.
         CalculatingStatistics()
 
-        DGVStatisticArray(StudyComboBox.SelectedIndex + 1)
+        DGVStatisticArray(StudyIndex)
         DGVStatisticStudyArray()
 
 
