@@ -203,6 +203,36 @@ Public Class VerificationTests
     End Sub
 
     ''' <summary>
+    ''' Missing values (-999 and empty cells) are filled in for the exposure and the control growth
+    ''' rate, and left out of the measured points, the statistics and the report.
+    ''' </summary>
+    <Fact>
+    Public Sub StudyWithMissingValuesLeavesThemOut()
+        Dim v = StartVerification("Study2.xlsx")
+        ' Day 1 between 100 (day 0) and 60.65 (day 2) µg/L, interpolated exponentially.
+        Assert.Equal(100 * Math.Sqrt(0.6065), KonzentrationsMatrixExp(1, 2), 3)
+        Assert.Equal(-999.0, AnzahlFrondsExp(1, 2))
+        Assert.Equal(-999.0, AnzahlFrondsExp(4, 0))
+        Assert.InRange(MaxPhotoRate, 0.33, 0.37)
+
+        v.OptionsComboBox.SelectedIndex = 2
+        Assert.Equal({0.0, 2, 3, 4, 5, 6, 7}, Xs(v.CaliChart.Series(5)))
+        Assert.Equal({0.0, 1, 2, 3, 5, 6, 7}, Xs(v.CaliChart.Series(1)))
+        Assert.Equal({0.0, 1, 2, 3, 4, 6, 7}, Xs(v.CaliChart.Series(7)))
+
+        AnswerNextDialog(Path.Combine(OutDir, "TxtOutputFile_Verification.txt"))
+        v.ReportButton.PerformClick()
+        Dim report = File.ReadAllLines(Path.Combine(OutDir, "TxtOutputFile_Verification.txt"))
+        Assert.Contains(report, Function(l) l.StartsWith("4" & vbTab & "-" & vbTab & ErgebnisMatrix(96, 0).ToString("0.000") & vbTab & "32" & vbTab))
+        Assert.Contains(report, Function(l) l.StartsWith("5" & vbTab & "54" & vbTab))
+        Dim details = File.ReadAllText(Path.Combine(OutDir, "StatisticDetails.txt")).Replace(vbCrLf, vbLf)
+        Dim control = details.Substring(details.IndexOf("Study 1 - Conc 0"))
+        control = control.Substring(0, control.IndexOf(vbLf & vbLf))
+        Assert.Equal({"1", "2", "3", "5", "6", "7"}, control.Split(CChar(vbLf)).Skip(2).Select(Function(l) l.Split(CChar(vbTab))(0)))
+        Assert.Contains("Chi-Quadrat	0.766	0.759	0.296	0.280	", File.ReadAllText(Path.Combine(OutDir, "Statistics_Study1.txt")))
+    End Sub
+
+    ''' <summary>
     ''' Hand check (python) of the goodness-of-fit measures on five pairs, and the model error's
     ''' chi-square quantile from the table (4 degrees of freedom) and above it (58, true 95%
     ''' quantile 76.778).

@@ -1668,10 +1668,7 @@ Module Module1
         ' they are in the fit measures.
         For i = 1 To AnzahlMesspunkte - 1
             If Messpunkte(i) - Messpunkte(i - 1) > 0 Then
-                ' The time label and the line break depend only on the control column (j = 0).
-                ' When the control count at a time is not positive, that row's cells are written
-                ' without its own time label or line end.
-                If AnzahlFrondsExp(i, 0) > 0 Then output.Append(Messpunkte(i).ToString + vbTab)
+                output.Append(Messpunkte(i).ToString + vbTab)
             End If
             For j = 0 To AnzahlKonzentrationen - 1
                 If Messpunkte(i) - Messpunkte(i - 1) > 0 Then
@@ -1683,7 +1680,7 @@ Module Module1
                 End If
             Next j
             If Messpunkte(i) - Messpunkte(i - 1) > 0 Then
-                If AnzahlFrondsExp(i, 0) > 0 Then output.AppendLine()
+                output.AppendLine()
             End If
             If Test.SeperatorCheckBox.Checked Then output.AppendLine("--------------------------------------------------------------------------------------------")
         Next i
