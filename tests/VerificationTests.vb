@@ -194,6 +194,46 @@ Public Class VerificationTests
     End Sub
 
     <Fact>
+    Public Sub ChartToolsChangeTheChart()
+        Dim v = StartVerification("Study1.xlsx")
+        Dim area = Function() v.CaliChart.ChartAreas(0)
+        v.OptionsComboBox.SelectedIndex = 2
+
+        v.HToolStripMenuItem.PerformClick()
+        Assert.Equal("Show Legend", v.HToolStripMenuItem.Text)
+        Assert.DoesNotContain(v.CaliChart.Series.Cast(Of Series), Function(s) s.IsVisibleInLegend)
+        v.AxisToolStripMenuItem.PerformClick()
+        v.AxisYToolStripMenuItem.PerformClick()
+        Assert.False(area().AxisX.MajorGrid.Enabled)
+        Assert.False(area().AxisY.MajorGrid.Enabled)
+
+        Assert.True(v.LogScaleToolStripMenuItem.Available)
+        v.LogScaleToolStripMenuItem.PerformClick()
+        Assert.True(area().AxisY.IsLogarithmic)
+        Assert.Equal(10.0, area().AxisY.Minimum)
+        Assert.Equal(100.0, area().AxisY.Maximum)
+
+        v.FormatAxisToolStripMenuItem.PerformClick()
+        Dim format = My.MyProject.Forms.FormateAxisForm
+        Assert.Equal(7.0, format.FormatDataGridView(1, 1).Value)
+        format.FormatDataGridView(1, 1).Value = "5"
+        format.OKButton.PerformClick()
+        Assert.Equal(5.0, area().AxisX.Maximum)
+        format.Close()
+
+        v.OptionsComboBox.SelectedIndex = 1
+        v.ChangeColorToolStripMenuItem.PerformClick()
+        Dim colors = My.MyProject.Forms.ChangeColorConcForm
+        Assert.Equal(4, colors.ConcColorDataGridView.RowCount)
+        colors.ConcColorDataGridView.Item(2, 3).Style.BackColor = Color.Magenta
+        colors.OKButton.PerformClick()
+        Assert.Equal(Color.Magenta, v.CaliChart.Series(3).Color)
+        v.OptionsComboBox.SelectedIndex = 2
+        Assert.Equal(Color.Magenta, v.CaliChart.Series(6).Color)
+        Assert.Equal(Color.Magenta, v.CaliChart.Series(7).Color)
+    End Sub
+
+    <Fact>
     Public Sub CancelReturnsToTest()
         Dim v = StartVerification("Study1.xlsx")
         v.CancelButton3.PerformClick()

@@ -67,12 +67,11 @@ Public Class ChangeColorConcForm
         End If
         If Me.Owner Is ValidationForm2 Then
             For j = 0 To AnzahlKonzentrationen - 1
-                ' Each concentration owns two adjacent series. For example, concentration 1 colors
-                ' series 2 and 3.
-                ValidationForm2.CaliChart.Series(2 * j).Color = NewColorVector(j)
-                ValidationForm2.CaliChart.Series(2 * j + 1).Color = NewColorVector(j)
                 PredColorVector(j) = NewColorVector(j)
             Next
+            ' The redraw colours each view: two series per concentration in views 0 and 2, one in
+            ' views 1 and 3.
+            ValidationForm2.ZeichneDiagramm()
         End If
         If Me.Owner Is PredictionResultForm Then
             For j = 0 To NumofSeries - 1
