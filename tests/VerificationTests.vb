@@ -234,6 +234,36 @@ Public Class VerificationTests
     End Sub
 
     <Fact>
+    Public Sub SaveCopyAndSaveAllWriteTheCharts()
+        Dim v = StartVerification("Study1.xlsx", "Study2.xlsx")
+        Dim jpeg = Path.Combine(OutDir, "Exposure_Study 1.jpeg")
+        AnswerNextDialog(jpeg)
+        v.SpeichernToolStripButton.PerformClick()
+        Using saved = Image.FromFile(jpeg)
+            Assert.Equal(Imaging.ImageFormat.Jpeg, saved.RawFormat)
+            Assert.Equal(v.CaliChart.Width, saved.Width)
+        End Using
+
+        v.KopierenToolStripButton.PerformClick()
+        Assert.True(Clipboard.ContainsImage())
+
+        Dim folder = Directory.CreateDirectory(Path.Combine(OutDir, "all")).FullName
+        RememberMyLastPath = folder
+        AnswerNextDialog()
+        v.SaveAllToolStripButton1.PerformClick()
+        For Each study In {"1", "2"}
+            For Each chart In {"Exposure", "Internal Concentration", "Growth", "Growth_logscale", "Effect"}
+                Assert.True(File.Exists(Path.Combine(folder, chart & "_Study" & study & ".jpeg")), chart & study)
+            Next
+        Next
+        Assert.Contains("Study" & vbTab & "VS1", File.ReadAllText(Path.Combine(folder, "Report_Verification_Study1.txt")))
+        Assert.Contains("Study" & vbTab & "VS2", File.ReadAllText(Path.Combine(folder, "Report_Verification_Study2.txt")))
+        Assert.Contains("Chi-Quadrat	0.766	0.759	0.296	0.280	", File.ReadAllText(Path.Combine(folder, "Statistics_Study2.txt")))
+        Assert.True(File.Exists(Path.Combine(folder, "StatisticDetails.txt")))
+        Assert.True(File.Exists(Path.Combine(folder, "ScriptFile.xlsx")))
+    End Sub
+
+    <Fact>
     Public Sub CancelReturnsToTest()
         Dim v = StartVerification("Study1.xlsx")
         v.CancelButton3.PerformClick()

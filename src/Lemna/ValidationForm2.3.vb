@@ -97,7 +97,7 @@ Partial Public Class ValidationForm2
         Using myStream2 As New System.IO.MemoryStream()
             CaliChart.SaveImage(myStream2, System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg)
             Using Aktplot As New Bitmap(myStream2)
-                Clipboard.SetImage(Aktplot)
+                Clipboard.SetImage(New Bitmap(Aktplot))
             End Using
         End Using
 
@@ -303,7 +303,7 @@ Partial Public Class ValidationForm2
                     LogScale = True
                     Select Case j
                         Case 2
-                            AktPath = saveFileDialog1.SelectedPath & "\" & OptionsComboBox.SelectedItem.ToString & "_logscale_Study" & i.ToString & ".jpeg"
+                            AktPath = saveFileDialog1.SelectedPath & "/" & OptionsComboBox.SelectedItem.ToString & "_logscale_Study" & i.ToString & ".jpeg"
                             'Save Graphic
                             Using myStream2 As New System.IO.MemoryStream()
                                 CaliChart.SaveImage(myStream2, System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg)
@@ -317,7 +317,7 @@ Partial Public Class ValidationForm2
                             ' before the linear chart is saved. Setting it back to True below
                             ' takes effect at the next option change.
                             ZeichneDiagramm()
-                            AktPath = saveFileDialog1.SelectedPath & "\" & OptionsComboBox.SelectedItem.ToString & "_Study" & i.ToString & ".jpeg"
+                            AktPath = saveFileDialog1.SelectedPath & "/" & OptionsComboBox.SelectedItem.ToString & "_Study" & i.ToString & ".jpeg"
                             'Save Graphic
                             Using myStream2 As New System.IO.MemoryStream()
 
@@ -331,7 +331,7 @@ Partial Public Class ValidationForm2
 
 
                         Case Else
-                            AktPath = saveFileDialog1.SelectedPath & "\" & OptionsComboBox.SelectedItem.ToString & "_Study" & i.ToString & ".jpeg"
+                            AktPath = saveFileDialog1.SelectedPath & "/" & OptionsComboBox.SelectedItem.ToString & "_Study" & i.ToString & ".jpeg"
                             Using myStream2 As New System.IO.MemoryStream()
                                 CaliChart.SaveImage(myStream2, System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg)
                                 Using Aktplot2 As New Bitmap(myStream2)
