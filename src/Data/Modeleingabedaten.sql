@@ -110,9 +110,9 @@ INSERT INTO GrowthDatenbank (Value0, Value1) VALUES
     (604,     604);      -- KiN
 
 -- Backups used by "Restore Database" in GrowthDataEinlesen.vb. Its restore batch recreates
--- GrowthDatenbank with the single column Value0 and then runs
--- "INSERT INTO GrowthDatenbank SELECT * FROM GrowthDatenbank_Sicherung", which only works while
--- the backup has exactly one column. So the backup holds the default set (Value0) and its name.
+-- GrowthDatenbank with the single column Value0 and fills it with
+-- "INSERT INTO GrowthDatenbank SELECT Value0 FROM GrowthDatenbank_Sicherung". So the backup holds
+-- the default set (Value0) and its name.
 CREATE TABLE GrowthDatenbank_Names_Sicherung (
     Names TEXT
 );

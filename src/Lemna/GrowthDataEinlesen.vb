@@ -82,8 +82,7 @@ Public Class GrowthDataEinlesen
         ' With the "/" format character, .NET inserts the current culture's date separator, so the
         ' name can contain dots or slashes depending on the system.
         Dim NameData As String = "New Data Set " + Date.Today.ToString("dd/MM/yyyy")
-        ' Only the name row is written here. The value column is added when the new entry is first
-        ' selected.
+        ' The name row and its value column (filled with 0) are written here.
         GrowthDataBaseListBox.Items.Add(NameData)
 
         '################################################################
@@ -100,7 +99,8 @@ Public Class GrowthDataEinlesen
             Dim ReadDatabase As New SQLiteDataAdapter()
             myData.Clear()
             SQLConnection.Open()
-            sqlCom = New SQLiteCommand("INSERT INTO GrowthDatenbank_Names  VALUES(@Names)", SQLConnection)
+            sqlCom = New SQLiteCommand("INSERT INTO GrowthDatenbank_Names  VALUES(@Names); ALTER TABLE GrowthDatenbank ADD Value" +
+                                       (GrowthDataBaseListBox.Items.Count - 1).ToString + " DOUBLE NOT NULL  DEFAULT 0", SQLConnection)
             sqlCom.Parameters.AddWithValue("@Names", NameData)
             ReadDatabase.SelectCommand = sqlCom
             ' Fill runs the whole command text. Statements that return no rows leave the table
@@ -135,12 +135,13 @@ Public Class GrowthDataEinlesen
             Dim ReadDatabase As New SQLiteDataAdapter()
             myDat.Clear()
             SQLConnection.Open()
-            sqlCom = New SQLiteCommand("ALTER TABLE GrowthDatenbank ADD Value" +
+            sqlCom = New SQLiteCommand("INSERT INTO GrowthDatenbank_Names VALUES(@Names); ALTER TABLE GrowthDatenbank ADD Value" +
                                         (GrowthDataBaseListBox.Items.Count - 1).ToString +
                                         " DOUBLE NOT NULL  DEFAULT 0; UPDATE GrowthDatenbank SET Value" +
                                         (GrowthDataBaseListBox.Items.Count - 1).ToString +
                                         " = Value" +
                                         GrowthDataBaseListBox.SelectedIndex.ToString, SQLConnection)
+            sqlCom.Parameters.AddWithValue("@Names", GrowthDataBaseListBox.Items(GrowthDataBaseListBox.Items.Count - 1))
             ReadDatabase.SelectCommand = sqlCom
             ReadDatabase.Fill(myDat)
             sqlCom.Dispose()
@@ -207,7 +208,8 @@ Public Class GrowthDataEinlesen
                                            ValueCol2 +
                                            " FROM tmpGrowthDatenbank; DROP TABLE tmpGrowthDatenbank; DELETE FROM GrowthDatenbank_Names WHERE rowid= " +
                                            (Loe + 1).ToString +
-                                           ";REINDEX GrowthDatenbank_Names", SQLConnec)
+                                           ";UPDATE GrowthDatenbank_Names SET rowid = rowid - 1 WHERE rowid > @Loe", SQLConnec)
+                sqlCom.Parameters.AddWithValue("@Loe", Loe + 1)
                 MsgBox(sqlCom.CommandText)
 
                 ReadDatabase.SelectCommand = sqlCom
@@ -285,8 +287,8 @@ Public Class GrowthDataEinlesen
                     Dim ReadDatabase As New SQLiteDataAdapter()
                     myDat2.Clear()
                     SQLConnection.Open()
-                    ' A set added with Add has no value column yet. It is created here, filled
-                    ' with 0, on first selection, and then read in the same batch.
+                    ' A set without a value column (a restored name after the first) gets it
+                    ' here, filled with 0, on first selection, and it is read in the same batch.
                     sqlCom = New SQLiteCommand("ALTER TABLE  GrowthDatenbank ADD Value" +
                                                 GrowthDataBaseListBox.SelectedIndex.ToString +
                                                 " DOUBLE NOT NULL  DEFAULT 0; SELECT T1.rowid, Parameter, T2.Value" +
@@ -357,12 +359,12 @@ Public Class GrowthDataEinlesen
         MeinItem0 = Me.GrowthDataBaseListBox.Items(MeinIntId0)
 
         '' nun die Indexposition bestimmen
-        MeinIntId0 = Me.GrowthDataBaseListBox.Items.IndexOf(MeinItem0)
+        MeinIntId0 = Me.GrowthDataBaseListBox.SelectedIndex
 
         ' Cancel and an empty entry both give an empty string, and that string is stored as the
         ' new name.
         Dim newName As String = InputBox("Edit This Item", , "")
-        Me.GrowthDataBaseListBox.Items.Remove(Me.GrowthDataBaseListBox.SelectedItem)
+        Me.GrowthDataBaseListBox.Items.RemoveAt(MeinIntId0)
         ' The new name goes back to the old position, so it still matches rowid MeinIntId0 + 1 and
         ' Value{MeinIntId0}.
         Me.GrowthDataBaseListBox.Items.Insert(MeinIntId0, newName)
@@ -544,7 +546,6 @@ Public Class GrowthDataEinlesen
                                        "CREATE TABLE GrowthDatenbank (Value0 DOUBLE NOT NULL  DEFAULT (0)); " +
                                        "INSERT INTO GrowthDatenbank SELECT Value0 FROM GrowthDatenbank_Sicherung; " +
                                        "DROP TABLE tmpGrowthDatenbank; " +
-                                       "INSERT INTO GrowthDatenbank SELECT * FROM GrowthDatenbank_Sicherung; " +
                                        "DELETE FROM GrowthDatenbank_Names; " +
                                        "INSERT INTO GrowthDatenbank_Names SELECT * FROM GrowthDatenbank_Names_Sicherung", SQLConnection)
 
@@ -577,6 +578,7 @@ Public Class GrowthDataEinlesen
 
         '################################################################
         '################ Listbox Datenset of Models ####################
+        GrowthDataBaseListBox.Items.Clear()
         For i = 0 To myData.Rows.Count - 1 Step 1
             GrowthDataBaseListBox.Items.Add(myData.Rows(i).Item(0).ToString)
         Next
