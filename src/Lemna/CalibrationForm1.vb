@@ -69,6 +69,7 @@ Public Class CalibrationForm1
         'make sure there is an experimental data set to choose from
         ExperimentalDataGrid.Visible = True
         ExperimentalDataButton.Visible = True
+        SaveChangesButton.Visible = True
 
         RowCounter = 1
         'db is filled according to database table - further processing necessary for Data grid

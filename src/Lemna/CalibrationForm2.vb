@@ -72,7 +72,9 @@ Public Class CalibrationForm2
         Dim da3 = New SQLiteDataAdapter
 
 
-        myData3.Clear()
+        ' A new table: under Mono a table bound before to a closed grid shows no rows in this one,
+        ' and the columns of a data set shown before go too.
+        myData3 = New DataTable
 
         dbConn.Open()
         ' An existing table keeps the columns it was created with, while the SELECT lists columns
@@ -93,6 +95,8 @@ Public Class CalibrationForm2
             For i = 1 To AnzahlMesspunkte - 1
                 inserter = inserter & "INSERT INTO " & Tabellenname & " DEFAULT VALUES;"
             Next i
+            ' Under Mono a grid bound to the table while it is refilled gets a blank extra row.
+            ExperimentelleDataGrid.DataSource = Nothing
             myData3.Clear()
             dbConn.Open()
 
@@ -1033,7 +1037,8 @@ Public Class CalibrationForm2
             End If
             Dim AnzahlSpalten As Integer = Me.ExperimentelleDataGrid.Columns.Count
 
-            ' Hide new row allowance to make this easier
+            ' The new row is hidden while pasting and shown again afterwards: ParameterEinlesen
+            ' leaves the last grid row out.
             Me.ExperimentelleDataGrid.AllowUserToAddRows = False
 
             ' Loop over all the lines
@@ -1075,6 +1080,7 @@ Public Class CalibrationForm2
 
 
             Next
+            Me.ExperimentelleDataGrid.AllowUserToAddRows = True
         Catch ex As System.FormatException
 
             ' Display error message

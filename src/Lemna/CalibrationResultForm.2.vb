@@ -387,7 +387,7 @@ Partial Public Class CalibrationResultForm
             If CalculateKappaButtonClick = True Then
                 ODE.GrowthModelMix()
             End If
-        Else
+        ElseIf NumberStudies = 1 Then
             Schrittweite = 24 / 576
             StudyComboBox.Visible = False
             CalculatingStatistics()

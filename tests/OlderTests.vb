@@ -1,0 +1,114 @@
+Imports Lemna
+Imports System.Data.SQLite
+
+''' <summary>
+''' The older calibration, validation and prediction screens, opened from Infoscreen as a user does.
+''' tests/Older/Study.csv is a study workbook (2 levels, days 0 to 7; level 2 misses its exposure
+''' on day 3).
+''' </summary>
+Public Class OlderTests
+    Implements IDisposable
+
+    Shared ReadOnly Study As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../Older/Study.csv"))
+    Shared ReadOnly Db As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data/Modeleingabedaten.sqlite")
+    ReadOnly _dbCopy As String = Path.GetTempFileName()
+    ReadOnly Start As Infoscreen = My.MyProject.Forms.Infoscreen
+
+    Public Sub New()
+        File.Copy(Db, _dbCopy, True)
+        Start.Show()
+    End Sub
+
+    ''' <summary>Closes what a test left open and puts the database back as it was.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ' Result forms first: closing them shows the forms they return to. Hidden forms count too.
+        With My.MyProject.Forms
+            Using New Dialogs()
+                For Each f As Form In {.m_ValidationForm2, .m_CalibrationResultForm, .m_PredictionResultForm,
+                                       .m_NeueCaliForm, .m_CalibrationForm2, .m_ExpDataEinlesenForm, .m_CalibrationForm1,
+                                       .m_ValidationForm1, .m_PredictionForm, .m_Test, .m_PredForm}
+                    If f IsNot Nothing AndAlso Not f.IsDisposed Then f.Close()
+                Next
+            End Using
+        End With
+        File.Copy(_dbCopy, Db, True)
+        File.Delete(_dbCopy)
+    End Sub
+
+    Private Shared Function DbText(sql As String) As String
+        Using cn As New SQLiteConnection("Data Source=" & Db), cmd As New SQLiteCommand(sql, cn)
+            cn.Open()
+            Return Convert.ToString(cmd.ExecuteScalar())
+        End Using
+    End Function
+
+    ''' <summary>Opens the study workbook through the menu of CalibrationForm1 or ValidationForm1.</summary>
+    Private Shared Function OpenTemplate(menu As ToolStripMenuItem) As NeueCaliForm
+        Using New Dialogs(Study)
+            menu.PerformClick()
+        End Using
+        Return My.MyProject.Forms.NeueCaliForm
+    End Function
+
+    <Fact>
+    Public Sub CalibrationForm1SavesTheCatalogueAndOpensANewDataSet()
+        Start.CalibrationForm1Button.PerformClick()
+        Dim c1 = My.MyProject.Forms.CalibrationForm1
+        CType(c1.ExperimentalDataGrid.DataSource, DataTable).Rows.Add(Nothing, "Test item", "Lemna minor", "Frond number", 4, 2, "older screens")
+        c1.ExperimentalDataGrid.CurrentCell = c1.ExperimentalDataGrid(1, 1)
+        Using d As New Dialogs()
+            c1.SaveChangesButton.PerformClick()
+            Assert.Equal({"All changes saved."}, d.Messages)
+        End Using
+        Assert.Equal("older screens", DbText("SELECT Reference FROM Calibration_properties WHERE rowid = 2"))
+
+        c1.ExperimentalDataButton.PerformClick()
+        Dim c2 = My.MyProject.Forms.CalibrationForm2
+        Assert.True(c2.Visible)
+        Assert.False(c1.Visible)
+        ' The new table Calibration_data1 has its 3 seeded rows (one less than the 4 times) and
+        ' the row for a new entry.
+        Assert.Equal("Calibration_data1", Tabellenname)
+        Assert.Equal("3", DbText("SELECT count(*) FROM Calibration_data1"))
+        Assert.Equal(4, c2.ExperimentelleDataGrid.RowCount)
+        Assert.Equal(6, c2.ExperimentelleDataGrid.ColumnCount)
+
+        ' Pasting three tab-separated lines fills the three rows; the new-entry row comes back.
+        Clipboard.SetText("0" & vbTab & "0" & vbTab & "12" & vbTab & "100" & vbTab & "12" & vbNewLine &
+                          "3" & vbTab & "0" & vbTab & "42" & vbTab & "100" & vbTab & "18" & vbNewLine &
+                          "7" & vbTab & "0" & vbTab & "226" & vbTab & "100" & vbTab & "19" & vbNewLine)
+        c2.ExperimentelleDataGrid.CurrentCell = c2.ExperimentelleDataGrid(1, 0)
+        c2.ToolStripMenuItem2.PerformClick()
+        Assert.Equal("226", c2.ExperimentelleDataGrid(3, 2).Value.ToString())
+        Assert.True(c2.ExperimentelleDataGrid.AllowUserToAddRows)
+
+        c2.CancelButton2.PerformClick()
+        Assert.True(c1.Visible)
+        c1.CancelButton2.PerformClick()
+        Assert.True(Start.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub CalibrationForm2FitsTheDataSetAndShowsTheResult()
+        Start.CalibrationForm1Button.PerformClick()
+        Dim c1 = My.MyProject.Forms.CalibrationForm1
+        c1.ExperimentalDataGrid.CurrentCell = c1.ExperimentalDataGrid(1, 0)
+        c1.ExperimentalDataButton.PerformClick()
+        Dim c2 = My.MyProject.Forms.CalibrationForm2
+        c2.TabControl1.SelectedIndex = 2
+        c2.StartButton.PerformClick()
+
+        ' Sample data set 0: 5 levels, days 0, 3, 5, 7. The fit lowers the sum of squares from the
+        ' database parameters (P 0.04, EC50 40) and stays inside the bounds.
+        Dim res = My.MyProject.Forms.CalibrationResultForm
+        Assert.True(res.Visible)
+        Assert.False(c2.Visible)
+        Assert.Equal(4, AnzahlMesspunkte)
+        Assert.Equal(5, AnzahlKonzentrationen)
+        Dim atStart = c2.Zielfunktionswert({0.04, 1, 40, 2})
+        Assert.True(calisol(1) < atStart, calisol(1) & " < " & atStart)
+        Assert.InRange(calisol(3), 0.0001, 1)
+        Assert.Equal(calisol(1).ToString, res.ObjFunVal.Text)
+    End Sub
+
+End Class
