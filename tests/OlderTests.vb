@@ -111,4 +111,54 @@ Public Class OlderTests
         Assert.Equal(calisol(1).ToString, res.ObjFunVal.Text)
     End Sub
 
+    <Fact>
+    Public Sub NeueCaliFormCalibratesTheStudyWorkbook()
+        Start.CalibrationForm1Button.PerformClick()
+        Dim n = OpenTemplate(My.MyProject.Forms.CalibrationForm1.ExcelTemplateToolStripMenuItem)
+        Assert.True(n.Visible)
+        Assert.Same(My.MyProject.Forms.CalibrationForm1, n.Owner)
+        Assert.Equal("Start Calibration", n.StartButton.Text)
+        ' The missing exposure of day 3 is interpolated between 100 (day 0) and 60 (day 5); the
+        ' empty environment column reads "-", later empty cells repeat the row above.
+        Assert.Equal("76", n.ExpDataGrid(4, 1).Value)
+        Assert.Equal("-", n.EnvironmentDataGrid(3, 0).Value)
+        Assert.Equal("25", n.EnvironmentDataGrid(1, 2).Value)
+        Assert.Equal("24", n.EnvironmentDataGrid(1, 3).Value)
+
+        n.StartButton.PerformClick()
+        ' The control's exponential rate (ln 226 - ln 12) / 7 d gives the photosynthesis rate;
+        ' the fitted TK-TD parameters bring level 2 to its measured 19 fronds on day 7.
+        Assert.Equal(0.47, MaxPhotoRate, 2)
+        Assert.Equal(19, ErgebnisMatrix(168, 1), 0)
+        Assert.True(My.MyProject.Forms.CalibrationResultForm.Visible)
+        Assert.Equal(2, My.MyProject.Forms.CalibrationResultForm.CaliChart.Series.Count \ 2)
+    End Sub
+
+    <Fact>
+    Public Sub NeueCaliFormValidatesTheStudyWorkbookAndReturnsToItsOpener()
+        Start.ValidationForm1Button.PerformClick()
+        Dim v1 = My.MyProject.Forms.ValidationForm1
+        Dim n = OpenTemplate(v1.TemplateToolStripMenuItem)
+        Assert.Same(v1, n.Owner)
+        Assert.False(v1.Visible)
+        n.AllCheckBox.Checked = True
+        n.StartButton.PerformClick()
+
+        ' ValidationForm1's statistics list keeps its eight entries and takes the ticks over.
+        Assert.Equal(8, v1.StatisticsCheckedListBox.Items.Count)
+        Assert.Equal(8, v1.StatisticsCheckedListBox.CheckedItems.Count)
+        Dim v2 = My.MyProject.Forms.ValidationForm2
+        Assert.True(v2.Visible)
+        Assert.Equal(4, v2.CaliChart.Series.Count)
+        Assert.Equal(169, v2.CaliChart.Series(0).Points.Count)
+        Assert.True(ErgebnisMatrix(168, 0) > ErgebnisMatrix(168, 1))
+
+        v2.CancelButton3.PerformClick()
+        Assert.True(n.Visible)
+        n.CancelButton2.PerformClick()
+        Assert.True(v1.Visible)
+        v1.CancelButton2.PerformClick()
+        Assert.True(Start.Visible)
+    End Sub
+
 End Class

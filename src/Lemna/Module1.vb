@@ -1268,7 +1268,7 @@ Module Module1
 
             output.AppendLine()
             output.Append("The external concentration data is ")
-            output.Append(Test.InterPolCextComboBox.SelectedItem.ToString)
+            output.Append(Test.InterPolCextComboBox.Text)
             output.Append(" interpolated.")
             output.AppendLine()
             output.Append(" The differential equations are solved approximately with Euler method and the absolute relative deviation is smaller than ")
@@ -1473,7 +1473,7 @@ Module Module1
             output.AppendLine()
         End If
         If Not CalculateKappaButtonClick Then
-            output.Append(Test.InterPolCextComboBox.SelectedItem.ToString)
+            output.Append(Test.InterPolCextComboBox.Text)
             output.Append(" Extrapolated External Concentration")
             output.AppendLine()
             output.AppendLine()
@@ -1701,10 +1701,10 @@ Module Module1
             If Test.SeperatorCheckBox.Checked Then output.AppendLine("--------------------------------------------------------------------------------------------")
             Dim bis_CbX, von_CbX, zähler1, zähler2 As Integer
 
-            ' CInt throws on combo text that is not a number. The two texts are used as days and
-            ' as row factors.
-            bis_CbX = CInt(Test.BisComboBox.Text)
-            von_CbX = CInt(Test.VonComboBox.Text)
+            ' Val gives 0 for an empty combo (Test not loaded, as when NeueCaliForm asks for the
+            ' report). The two texts are used as days and as row factors.
+            bis_CbX = Val(Test.BisComboBox.Text)
+            von_CbX = Val(Test.VonComboBox.Text)
             zähler1 = 0
             zähler2 = 0
             ' zähler1 and zähler2 stay 0 when the chosen day is not found with a positive control

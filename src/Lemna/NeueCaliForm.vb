@@ -379,8 +379,6 @@ Public Class NeueCaliForm
 
                 Case Owner Is My.Forms.m_ValidationForm1
 
-                    Dim temp As CheckedListBox = ValidationForm1.StatisticsCheckedListBox
-
 
                     'Switches if fixed photofactor or resparation is checked
                     If PhotoFactorCheckBox.Checked = True Then
@@ -397,19 +395,6 @@ Public Class NeueCaliForm
                     'Takes the variables from Growth and TKTD Datagrid which have influence to the simulation
                     ParameterEinlesen()
 
-
-                    'Füllt die Statistikliste
-                    With temp
-                        .Items.Add("Chi-Square Test")
-                        .Items.Add("Model Error")
-                        .Items.Add("Coefficient of Determination r²")
-                        .Items.Add("Model Efficiency")
-                        .Items.Add("Absolute Residuals")
-                        .Items.Add("Squared Residuals")
-                        .Items.Add("Scaled Root Mean Squared Error")
-                        .Items.Add("Scaled Total Error")
-                        .AutoSize = True
-                    End With
 
                     For i As Integer = 0 To StatisticsCheckedListBox.Items.Count - 1
                         ' Check states are copied by index, so both lists must hold the same items

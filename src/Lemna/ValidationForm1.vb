@@ -233,6 +233,7 @@ Public Class ValidationForm1
         EffectRateOut = 100
 
         Effect(0) = 1
+        Biomass(0) = InitialBiomass
         Dim Faktor, K As Double
         For Konzentration = 0 To AnzahlKonzentrationen - 1
 
@@ -386,6 +387,10 @@ Public Class ValidationForm1
         TempPerm = False
         delayedTDModel = False
         t(0) = 0
+        ' Hourly steps up to the last measured day.
+        Schrittweite = 1 / 24
+        AnzahlTage = Messpunkte(AnzahlMesspunkte - 1)
+        Schritte = CInt(AnzahlTage / Schrittweite)
 
 
         ' Unless a condition is marked variable, the text box value applies to every step.

@@ -75,10 +75,10 @@ Partial Public Class ValidationForm2
 
 #Region "Eventhandler"
     ''' <summary>
-    ''' Test is shown again before this window closes.
+    ''' The form that opened this one (Test, ValidationForm1 or NeueCaliForm) is shown again.
     ''' </summary>
     Private Sub CancelButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton3.Click
-        Test.Show()
+        Owner.Show()
         Me.Close()
     End Sub
 
@@ -103,7 +103,7 @@ Partial Public Class ValidationForm2
     End Sub
 
     Private Sub ValidationForm2_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Test.Show()
+        Owner.Show()
     End Sub
 
     Private Sub Form11_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -154,6 +154,12 @@ Partial Public Class ValidationForm2
             ODE.GrowthModel()  'solves growth model for increased stepwidth
         Else
             StudyComboBox.Visible = False
+            ' One data set from ValidationForm1 or NeueCaliForm: every level and the measured
+            ' points are shown.
+            For i As Integer = 0 To AnzahlKonzentrationen - 1
+                ConcListBox.Items.Add("Conc " & i.ToString, True)
+            Next
+            ExpDataCheckedListBox.Items.Add("Experimental Data", True)
         End If
 
         ConcListBox.AutoSize = True
