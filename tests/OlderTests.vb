@@ -161,4 +161,48 @@ Public Class OlderTests
         Assert.True(Start.Visible)
     End Sub
 
+    <Fact>
+    Public Sub ValidationForm1ValidatesADataSetOfTheDatabase()
+        Start.ValidationForm1Button.PerformClick()
+        Dim v1 = My.MyProject.Forms.ValidationForm1
+        v1.DatabaseMenuItem.PerformClick()
+        Dim ex = My.MyProject.Forms.ExpDataEinlesenForm
+        ex.ExpDataListView.Items(0).Checked = True
+        ex.OKButton.PerformClick()
+        Assert.Equal(11, v1.ExperimentalDataGrid.ColumnCount)
+
+        v1.ValidationButton.PerformClick()
+        ' Days 0 to 7 hourly; the control grows from 12 fronds at the database's growth rate
+        ' and 300 µg/L holds it near its start.
+        Assert.Equal(168, Schritte)
+        Assert.Equal(12, ErgebnisMatrix(0, 0), 6)
+        Assert.InRange(ErgebnisMatrix(168, 0), 100, 150)
+        Assert.InRange(ErgebnisMatrix(168, 4), 8, 12)
+        Dim v2 = My.MyProject.Forms.ValidationForm2
+        Assert.True(v2.Visible)
+        Assert.Equal(10, v2.CaliChart.Series.Count)
+        v2.Close()
+        Assert.True(v1.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub ValidationForm1ChecksItsInput()
+        Start.ValidationForm1Button.PerformClick()
+        Dim v1 = My.MyProject.Forms.ValidationForm1
+        v1.TemperatureTextBox.Text = "warm"
+        Using d As New Dialogs()
+            v1.ValidationButton.PerformClick()
+            Assert.Equal({"Please enter numeric values."}, d.Messages)
+        End Using
+        Assert.Equal(Color.YellowGreen, v1.TemperatureTextBox.BackColor)
+        Assert.NotEqual(Color.YellowGreen, v1.IrridationTextBox.BackColor)
+
+        v1.TemperatureTextBox.Text = "25"
+        Using d As New Dialogs()
+            v1.ValidationButton.PerformClick()
+            Assert.Equal({"Please enter experimental data."}, d.Messages)
+        End Using
+        Assert.True(v1.Visible)
+    End Sub
+
 End Class

@@ -11,6 +11,10 @@ Public Class ExpDataEinlesenForm
     Dim myCommand As New SQLiteCommand
     Dim myAdapter As New SQLiteDataAdapter
     Dim Tabellenname As String
+    ' Its own tables: the module's myData2 and myData3 hold CalibrationForm1's and
+    ' CalibrationForm2's data sets, with other columns.
+    Dim myData2 As New DataTable
+    Dim myData3 As New DataTable
 
     Private Sub Form9_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
