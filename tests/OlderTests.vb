@@ -205,4 +205,60 @@ Public Class OlderTests
         Assert.True(v1.Visible)
     End Sub
 
+    <Fact>
+    Public Sub PredictionFormPredictsWithASubstanceOfTheDatabaseAndExportsToExcel()
+        Start.PredictionFormButton.PerformClick()
+        Dim p = My.MyProject.Forms.PredictionForm
+        p.DatabaseMenuItem.PerformClick()
+        p.DataGridView1.CurrentCell = p.DataGridView1(1, 1)
+        p.InsertButton.PerformClick()
+        Assert.Equal(0.5, CDbl(p.TKDataGrid(1, 3).Value))
+        p.extConcTextBox.Text = "50"
+        p.DaysComboBox.SelectedItem = 7
+        p.StartButton.PerformClick()
+
+        ' Substance B (EC50int 0.5) at a constant 50 µg/L for 7 days.
+        Assert.True(My.MyProject.Forms.PredictionResultForm.Visible)
+        Assert.False(p.Visible)
+        Assert.Equal(168, Schritte)
+        Assert.InRange(ResultEffectMatrix(168, 1), 90, 100)
+
+        Dim book = Path.Combine(Path.GetTempPath(), "older-prediction.xlsx")
+        File.Delete(book)
+        Using New Dialogs(book)
+            p.ExcelDatei()
+        End Using
+        Dim xl As New Microsoft.Office.Interop.Excel.Application()
+        xl.Workbooks.Open(book)
+        Assert.Equal(50.0, xl.Worksheets(1).Range("C3").Value)
+        Assert.Equal(0.5, xl.Worksheets(1).Range("B34").Value)
+        Dim result = xl.Worksheets(2)
+        Assert.Equal("Effect (%)", result.Range("O1").Value)
+        Assert.Equal(7.0, result.Range("A170").Value)
+        Assert.Equal(ResultEffectMatrix(168, 1).ToString("0.00"), result.Range("O170").Text)
+        xl.Quit()
+        File.Delete(book)
+    End Sub
+
+    <Fact>
+    Public Sub PredictionFormSavesAndRestoresTheSubstanceDatabase()
+        Start.PredictionFormButton.PerformClick()
+        Dim p = My.MyProject.Forms.PredictionForm
+        p.DatabaseMenuItem.PerformClick()
+        p.DataGridView1(5, 0).Value = 41
+        p.DataGridView1.CurrentCell = p.DataGridView1(1, 1)
+        Using d As New Dialogs()
+            p.SaveButton.PerformClick()
+            Assert.Equal({"All changes saved."}, d.Messages)
+        End Using
+        Assert.Equal("41", DbText("SELECT EC50int FROM TKTDDatenbank WHERE rowid = 1"))
+        p.RestoreButton.PerformClick()
+        Assert.Equal("40", DbText("SELECT EC50int FROM TKTDDatenbank WHERE rowid = 1"))
+        Assert.Equal(40, CDbl(p.DataGridView1(5, 0).Value))
+        p.ExitButton.PerformClick()
+        Assert.True(p.TKDataGrid.Visible)
+        p.ExitButton.PerformClick()
+        Assert.True(Start.Visible)
+    End Sub
+
 End Class

@@ -135,7 +135,7 @@ Partial Public Class PredictionForm
             Ausgabe(i, 12) = Format(ErgebnisMatrix(i, 0), "0.000")
             ' Control area is control biomass times AperBM. For example, 2 × 3 = 6.
             Ausgabe(i, 13) = Format(ErgebnisMatrix(i, 0) * MassperFrond * AperBM, "0.000")
-            Ausgabe(i, 14) = Format(ResultEffectMatrix(i, 0), "0.00")
+            Ausgabe(i, 14) = Format(ResultEffectMatrix(i, 1), "0.00")
         Next
         ' The array goes to the sheet in one call as a block of Schritte + 1 rows and 15 columns.
         ' With Schritte = 100 it fills A2:O102.
