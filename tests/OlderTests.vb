@@ -66,20 +66,21 @@ Public Class OlderTests
         Dim c2 = My.MyProject.Forms.CalibrationForm2
         Assert.True(c2.Visible)
         Assert.False(c1.Visible)
-        ' The new table Calibration_data1 has its 3 seeded rows (one less than the 4 times) and
-        ' the row for a new entry.
+        ' The new table Calibration_data1 has a row for each of the 4 times; the grid adds the row
+        ' for a new entry.
         Assert.Equal("Calibration_data1", Tabellenname)
-        Assert.Equal("3", DbText("SELECT count(*) FROM Calibration_data1"))
-        Assert.Equal(4, c2.ExperimentelleDataGrid.RowCount)
+        Assert.Equal("4", DbText("SELECT count(*) FROM Calibration_data1"))
+        Assert.Equal(5, c2.ExperimentelleDataGrid.RowCount)
         Assert.Equal(6, c2.ExperimentelleDataGrid.ColumnCount)
 
-        ' Pasting three tab-separated lines fills the three rows; the new-entry row comes back.
+        ' Pasting four tab-separated lines fills the four rows; the new-entry row comes back.
         Clipboard.SetText("0" & vbTab & "0" & vbTab & "12" & vbTab & "100" & vbTab & "12" & vbNewLine &
                           "3" & vbTab & "0" & vbTab & "42" & vbTab & "100" & vbTab & "18" & vbNewLine &
+                          "5" & vbTab & "0" & vbTab & "98" & vbTab & "100" & vbTab & "18" & vbNewLine &
                           "7" & vbTab & "0" & vbTab & "226" & vbTab & "100" & vbTab & "19" & vbNewLine)
         c2.ExperimentelleDataGrid.CurrentCell = c2.ExperimentelleDataGrid(1, 0)
         c2.ToolStripMenuItem2.PerformClick()
-        Assert.Equal("226", c2.ExperimentelleDataGrid(3, 2).Value.ToString())
+        Assert.Equal("226", c2.ExperimentelleDataGrid(3, 3).Value.ToString())
         Assert.True(c2.ExperimentelleDataGrid.AllowUserToAddRows)
 
         c2.CancelButton2.PerformClick()

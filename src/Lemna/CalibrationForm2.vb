@@ -86,13 +86,13 @@ Public Class CalibrationForm2
         ExperimentelleDataGrid.DataSource = myData3
         dbCmd.Dispose()
         dbConn.Close()
-        ' A row count of 1 means the table is empty. It is then seeded with AnzahlMesspunkte − 1
-        ' empty rows, e.g. 7 for 8 points.
+        ' A row count of 1 means the table is empty. It is then seeded with one empty row per
+        ' point, e.g. 8 for 8 points (under Mono a row typed into the grid's new-entry row is lost).
         If ExperimentelleDataGrid.RowCount = 1 Then
             Dim dacmd As New SQLiteCommand
             Dim da21 As New SQLiteDataAdapter
             Dim inserter As String = ""
-            For i = 1 To AnzahlMesspunkte - 1
+            For i = 1 To AnzahlMesspunkte
                 inserter = inserter & "INSERT INTO " & Tabellenname & " DEFAULT VALUES;"
             Next i
             ' Under Mono a grid bound to the table while it is refilled gets a blank extra row.
