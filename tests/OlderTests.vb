@@ -110,6 +110,11 @@ Public Class OlderTests
         Assert.True(calisol(1) < atStart, calisol(1) & " < " & atStart)
         Assert.InRange(calisol(3), 0.0001, 1)
         Assert.Equal(calisol(1).ToString, res.ObjFunVal.Text)
+
+        res.CancelButton3.PerformClick()
+        Assert.True(c2.Visible)
+        c2.CancelButton2.PerformClick()
+        Assert.True(c1.Visible)
     End Sub
 
     <Fact>
@@ -131,8 +136,14 @@ Public Class OlderTests
         ' the fitted TK-TD parameters bring level 2 to its measured 19 fronds on day 7.
         Assert.Equal(0.47, MaxPhotoRate, 2)
         Assert.Equal(19, ErgebnisMatrix(168, 1), 0)
-        Assert.True(My.MyProject.Forms.CalibrationResultForm.Visible)
-        Assert.Equal(2, My.MyProject.Forms.CalibrationResultForm.CaliChart.Series.Count \ 2)
+        Dim res = My.MyProject.Forms.CalibrationResultForm
+        Assert.True(res.Visible)
+        Assert.Equal(2, res.CaliChart.Series.Count \ 2)
+
+        res.Close()
+        Assert.True(n.Visible)
+        n.CancelButton2.PerformClick()
+        Assert.True(My.MyProject.Forms.CalibrationForm1.Visible)
     End Sub
 
     <Fact>

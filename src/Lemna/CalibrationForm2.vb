@@ -487,7 +487,7 @@ Public Class CalibrationForm2
 
         ' Hides this form rather than closing it before the results form opens.
         Me.Hide()
-        CalibrationResultForm.Show()
+        CalibrationResultForm.Show(Me)
 
 
     End Sub

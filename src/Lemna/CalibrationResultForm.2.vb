@@ -271,7 +271,8 @@ Partial Public Class CalibrationResultForm
     End Sub
 
     Private Sub CalibrationResultForm_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Test.Show()
+        ' Test opens this form without an owner; CalibrationForm2 and NeueCaliForm own it.
+        If Owner Is Nothing Then Test.Show() Else Owner.Show()
     End Sub
 
     ''' <summary>
@@ -439,7 +440,7 @@ Partial Public Class CalibrationResultForm
     End Sub
 
     Private Sub CancelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton3.Click
-        Test.Show()
+        If Owner Is Nothing Then Test.Show() Else Owner.Show()
         Me.Close()
     End Sub
 

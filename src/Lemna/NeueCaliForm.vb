@@ -372,7 +372,7 @@ Public Class NeueCaliForm
 
                         StartButton.Text = "Start Calibration"
                         CaliProgressBar.Visible = False
-                        CalibrationResultForm.Show()
+                        CalibrationResultForm.Show(Me)
                     Else
                         Exit Sub
                     End If
