@@ -147,6 +147,20 @@ Public Class OlderTests
     End Sub
 
     <Fact>
+    Public Sub NeueCaliFormTakesTheStartValuesOfASubstanceFromTheDatabase()
+        Start.CalibrationForm1Button.PerformClick()
+        Dim n = OpenTemplate(My.MyProject.Forms.CalibrationForm1.ExcelTemplateToolStripMenuItem)
+        n.DataTabControl.SelectedIndex = 3
+        n.AddButton.PerformClick()
+        Dim db = My.MyProject.Forms.TKTDDataEinlesenForm
+        db.ParametersListView.Items(1).Checked = True
+        db.OKButton.PerformClick()
+        ' Substance B: Kp:w 0.8, and P, Emax, EC50int, b as the starting values of the fit.
+        Assert.Equal("0.8", n.KpwTextBox.Text)
+        Assert.Equal({0.009, 0.95, 0.5, 1.2}, Enumerable.Range(0, 4).Select(Function(i) CDbl(n.FitDataGrid(1, i).Value)))
+    End Sub
+
+    <Fact>
     Public Sub NeueCaliFormValidatesTheStudyWorkbookAndReturnsToItsOpener()
         Start.ValidationForm1Button.PerformClick()
         Dim v1 = My.MyProject.Forms.ValidationForm1

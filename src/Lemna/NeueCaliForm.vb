@@ -981,9 +981,9 @@ Public Class NeueCaliForm
         KpwTextBox.Text = TKDataGrid(1, 0).Value.ToString
 
 
-        ' TK rows are shifted up by one into FitDataGrid because row 0 is Kpw. TKDataGrid may have
-        ' at most 5 rows for the 4 fit rows.
-        For i As Integer = 1 To TKDataGrid.RowCount - 1
+        ' TK rows are shifted up by one into FitDataGrid because row 0 is Kpw. Only TK rows 1 to 4
+        ' have a fit row; the rows after them (kmet, k*, kdam) have none.
+        For i As Integer = 1 To FitDataGrid.RowCount
             FitDataGrid(1, i - 1).Value = TKDataGrid(1, i).Value
         Next
 
