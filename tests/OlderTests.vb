@@ -147,7 +147,7 @@ Public Class OlderTests
     End Sub
 
     <Fact>
-    Public Sub NeueCaliFormTakesTheStartValuesOfASubstanceFromTheDatabase()
+    Public Sub NeueCaliFormTakesStartValuesFromTheDatabaseAndTheKpwCalculator()
         Start.CalibrationForm1Button.PerformClick()
         Dim n = OpenTemplate(My.MyProject.Forms.CalibrationForm1.ExcelTemplateToolStripMenuItem)
         n.DataTabControl.SelectedIndex = 3
@@ -158,6 +158,14 @@ Public Class OlderTests
         ' Substance B: Kp:w 0.8, and P, Emax, EC50int, b as the starting values of the fit.
         Assert.Equal("0.8", n.KpwTextBox.Text)
         Assert.Equal({0.009, 0.95, 0.5, 1.2}, Enumerable.Range(0, 4).Select(Function(i) CDbl(n.FitDataGrid(1, i).Value)))
+
+        n.KpwButton.PerformClick()
+        Dim calculator = My.MyProject.Forms.KpwCalculator
+        calculator.LogKowTextBox.Text = "3"
+        Dim kpw = calculator.KpwTextBox.Text
+        calculator.InssertButton.PerformClick()
+        Assert.Equal(7.317, CDbl(kpw), 3)
+        Assert.Equal(kpw, n.KpwTextBox.Text)
     End Sub
 
     <Fact>

@@ -114,17 +114,22 @@ Public Class KpwCalculator
     End Sub
 
     Private Sub InssertButton_Click(sender As Object, e As EventArgs) Handles InssertButton.Click
-        ' Assumes FitDataGrid has at least two rows: row 0 takes Kp:w, row 1 takes P.
+        ' Assumes FitDataGrid has at least two rows: row 0 takes Kp:w, row 1 takes P. NeueCaliForm
+        ' opens this form as its owner and has no such rows; Test opens it without an owner.
         If kpwcal = True Then
             NeueCaliForm.KpwTextBox.Text = KpwTextBox.Text
-            Test.KpwTextBox.Text = KpwTextBox.Text
-            Test.FitDataGrid.Item(1, 0).Value = KpwTextBox.Text
-            Test.FitDataGrid.Item(1, 1).Value = PTextBox.Text
+            If Owner Is Nothing Then
+                Test.KpwTextBox.Text = KpwTextBox.Text
+                Test.FitDataGrid.Item(1, 0).Value = KpwTextBox.Text
+                Test.FitDataGrid.Item(1, 1).Value = PTextBox.Text
+            End If
         Else
             ' In swapped mode the Kp:w value lives in LogKowTextBox.
             NeueCaliForm.KpwTextBox.Text = LogKowTextBox.Text
-            Test.KpwTextBox.Text = LogKowTextBox.Text
-            Test.FitDataGrid.Item(1, 0).Value = LogKowTextBox.Text
+            If Owner Is Nothing Then
+                Test.KpwTextBox.Text = LogKowTextBox.Text
+                Test.FitDataGrid.Item(1, 0).Value = LogKowTextBox.Text
+            End If
         End If
         Me.Close()
     End Sub

@@ -1191,7 +1191,7 @@ Public Class NeueCaliForm
     End Sub
 
     Private Sub KpwButton_Click(sender As Object, e As EventArgs) Handles KpwButton.Click
-        KpwCalculator.Show()
+        KpwCalculator.Show(Me)
     End Sub
 
     Private Sub MassPerFrondTextBox_TextChanged(sender As Object, e As EventArgs) Handles MassPerFrondTextBox.TextChanged
