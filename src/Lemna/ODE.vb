@@ -792,6 +792,9 @@ Public Module ODE
 
         Dim i As Integer = 0
         Dim counter As Integer = 1
+        ' Every run, from any form, starts the bar anew with room for all of its steps.
+        My.Forms.PredForm.CalculationProgressBar.Value = 0
+        My.Forms.PredForm.CalculationProgressBar.Maximum = (AnzahlKonzentrationen + 1) * (AnzahlTage + 1)
         For k As Integer = 0 To AnzahlKonzentrationen
             HelpBmass = -1
             HelpPagg = -1

@@ -413,10 +413,9 @@ Partial Public Class Test
     Sub DatenAustausch()
         KpwTextBox.Text = TKDataGrid.Item(1, 0).Value.ToString()
 
-        For k = 1 To TKDataGrid.RowCount - 1
-            ' Row 0 of TKDataGrid feeds the Kpw box. Rows from 1 on are copied one row higher into
-            ' FitDataGrid, which needs at least RowCount - 1 rows.
-            FitDataGrid.Item(1, k - 1).Value = TKDataGrid.Item(1, k).Value
+        For k = 0 To TKDataGrid.RowCount - 1
+            ' FitDataGrid holds the TKDataGrid rows in the same order, K_w:p in row 0.
+            FitDataGrid.Item(1, k).Value = TKDataGrid.Item(1, k).Value
         Next k
 
     End Sub

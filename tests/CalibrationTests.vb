@@ -1,0 +1,199 @@
+Imports Lemna
+
+''' <summary>
+''' Calibration from the start (Infoscreen > Calibration > Test > Start Calibration >
+''' CalibrationResultForm) on the study workbooks in tests/Calibration. Their frond numbers are the
+''' program's own model (ODE.GrowthModel) for K_w:p 3.5, P 0.03, Emax 1, EC50int 25, b 2.5, a net
+''' control growth rate of 0.40/d (MaxPhotoRate 0.45, RespRate 0.05) and 12 fronds at the start,
+''' with 6 % log-normal noise, rounded: StudyA static exposure (0, 10, 30, 100, 300 µg/L; days 0,
+''' 3, 5, 7), StudyB exposure falling with a half-life of 2 d (0, 25, 75, 225 µg/L; days 0, 1, 2, 4,
+''' 7), StudyC 7 d exposure, then the fronds reset to 12 in clean medium (0, 30, 100 µg/L; days 0,
+''' 3, 7, 7, 10, 14). BadStudy is StudyA with a text in a frond number cell.
+''' </summary>
+Public Class CalibrationTests
+
+    Private Shared ReadOnly DataDir As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "..", "..", "..", "Calibration"))
+
+    Private Shared Function Study(name As String) As String
+        Return Path.Combine(DataDir, name)
+    End Function
+
+    ''' <summary>Closes what an earlier test left open and opens the calibration screen from Infoscreen.</summary>
+    Private Shared Function OpenCalibration() As Test
+        If My.MyProject.Forms.m_CalibrationResultForm IsNot Nothing Then My.MyProject.Forms.m_CalibrationResultForm.Close()
+        If My.MyProject.Forms.m_Test IsNot Nothing Then My.MyProject.Forms.m_Test.Close()
+        Dim start = My.MyProject.Forms.Infoscreen
+        start.Show()
+        start.CalibrationButton.PerformClick()
+        Return My.MyProject.Forms.Test
+    End Function
+
+    ''' <summary>Add Study once per workbook, each chosen in the file dialog.</summary>
+    Private Shared Sub AddStudies(t As Test, ParamArray names As String())
+        Using dialogs As New DialogAnswers(names.Select(AddressOf Study).ToArray())
+            For Each name In names
+                t.AddStudyButton.PerformClick()
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>Starts the calibration of StudyA and StudyB with the default fit (P, EC50int, b).</summary>
+    Private Shared Function Calibrate() As CalibrationResultForm
+        Dim t = OpenCalibration()
+        AddStudies(t, "StudyA.xlsx", "StudyB.xlsx")
+        t.StartButton.PerformClick()
+        Return My.MyProject.Forms.CalibrationResultForm
+    End Function
+
+    <Fact>
+    Public Sub AddStudyFillsTabsAndControlGrowthRatesPerResetSegment()
+        Dim t = OpenCalibration()
+        AddStudies(t, "StudyA.xlsx", "StudyC.xlsx")
+
+        Assert.Equal(2, Module1.NumberStudies)
+        Assert.Equal({"S-A", "S-C"}, t.StudyNameListView.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+        Assert.Equal("Recovery test, 14 d", t.StudyNameListView.Items(1).SubItems(1).Text)
+        ' Environment tab: StudyC's six time points, temperature in column 1.
+        Assert.Equal(6, t.EnvironmentDataGrid.RowCount)
+        Assert.Equal(14.0, CDbl(t.EnvironmentDataGrid.Item(0, 5).Value))
+        Assert.Equal(24.9, CDbl(t.EnvironmentDataGrid.Item(1, 4).Value))
+        ' Measured data tab: time, then Exp/FN/BM per treatment, then four summary rows.
+        Assert.Equal(10, t.ExpDataGrid.RowCount)
+        Assert.Equal(187.0, CDbl(t.ExpDataGrid.Item(2, 2).Value))
+        Assert.Equal(12.0, CDbl(t.ExpDataGrid.Item(2, 3).Value))
+        Assert.Equal("Growth rate", t.ExpDataGrid.Item(0, 8).Value)
+
+        ' One exponential fit before the reset at day 7 and one after it (true rate 0.40/d).
+        Dim m = Text.RegularExpressions.Regex.Match(t.InfoStudyTextBox.Text,
+            "^The control frond number is reset to 12 at time point 7 \(r =(\d\.\d{3})\)\.The fitted exponential control growth rate from 7 to 14 is (\d\.\d{3})\.$")
+        Assert.True(m.Success, t.InfoStudyTextBox.Text)
+        Assert.InRange(CDbl(m.Groups(1).Value), 0.37, 0.43)
+        Assert.InRange(CDbl(m.Groups(2).Value), 0.37, 0.43)
+        Assert.Equal(Math.Round(Module1.PartgrowthRateStudy(2, 1), 3), CDbl(m.Groups(1).Value))
+        Assert.Equal(Math.Round(Module1.PartgrowthRateStudy(2, 2), 3), CDbl(m.Groups(2).Value))
+        Assert.True(t.DiffGrowthratesCheckBox.Checked)
+
+        ' Back to StudyA: no reset, one fit over days 0 to 7.
+        t.StudyComboBox.SelectedIndex = 0
+        Assert.StartsWith("The fitted exponential control growth rate from 0 to 7 is 0.4", t.InfoStudyTextBox.Text)
+        Assert.False(t.DiffGrowthratesCheckBox.Visible)
+        t.Close()
+    End Sub
+
+    <Fact>
+    Public Sub StartCalibrationRecoversTheParametersAndShowsTheResultScreen()
+        Dim t = OpenCalibration()
+        AddStudies(t, "StudyA.xlsx", "StudyB.xlsx")
+        t.InitialsCheckBox.Checked = True
+        t.NumInitialsTextBox.Text = "2"
+        t.StartButton.PerformClick()
+
+        Assert.False(t.Visible)
+        Dim r = My.MyProject.Forms.CalibrationResultForm
+        Assert.True(r.Visible)
+        ' Fitted: P, EC50int and b (true 0.03, 25 and 2.5); K_w:p, Emax, kmet, k* stay as given.
+        Assert.Equal(3, Module1.NumParam)
+        Assert.Equal({3.5, 1.0, 0.0, 1.0}, {Module1.calisol(2), Module1.calisol(4), Module1.calisol(7), Module1.calisol(8)})
+        Assert.InRange(Module1.calisol(3), 0.027, 0.035)
+        Assert.InRange(Module1.calisol(5), 22.0, 28.0)
+        Assert.InRange(Module1.calisol(6), 1.8, 3.0)
+        ' The solution is the least-squares optimum: the objective there is the reported value and
+        ' lies below the one of the true parameters (the noise is fitted too).
+        Dim found = t.ZielfunktionswertAlle({3.5, Module1.calisol(3), 1, Module1.calisol(5), Module1.calisol(6), 0, 1, 0})
+        Assert.Equal(Module1.calisol(1), found, 6)
+        Assert.True(found < t.ZielfunktionswertAlle({3.5, 0.03, 1, 25, 2.5, 0, 1, 0}))
+        Assert.Equal(Module1.calisol(1).ToString, r.ObjFunVal.Text)
+        Assert.Equal(Module1.calisol(5), CDbl(r.TKDataGrid.Item(1, 3).Value))
+        Assert.Matches("The minimal objective function value is obtained with the initials of run [1-3]\.", t.ReportTextBox.Text)
+        ' The control rate (0.40/d net) plus RespRate is the maximum photosynthesis rate used.
+        Assert.InRange(CDbl(t.GrowthGrid.Item(1, 0).Value), 0.43, 0.47)
+        r.Close()
+        t.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DatabasePickersFillGrowthAndFitGrids()
+        Dim t = OpenCalibration()
+        ' Growth tab > Database: the second growth set ("Lemna gibba") > Insert.
+        t.DataTabControl.SelectedIndex = 2
+        t.AddButton.PerformClick()
+        Dim growth = My.MyProject.Forms.GrowthDataEinlesen
+        growth.GrowthDataBaseListBox.SelectedIndex = 1
+        growth.InsertButton.PerformClick()
+        Assert.Equal({0.52, 0.05, 8.0, 40.0}, Enumerable.Range(0, 4).Select(Function(i) CDbl(t.GrowthGrid.Item(1, i).Value)))
+        Assert.Equal(0.15, CDbl(t.GrowthGrid.Item(1, 15).Value))
+
+        ' TK-TD tab > Database: tick sample substance B > OK. FitDataGrid mirrors TKDataGrid row for
+        ' row (K_w:p, P, Emax, EC50int, b, kmet, k*, kdam), and the calibration reads it.
+        t.DataTabControl.SelectedIndex = 3
+        t.Button1.PerformClick()
+        Dim tktd = My.MyProject.Forms.TKTDDataEinlesenForm
+        tktd.ParametersListView.Items(1).Checked = True
+        tktd.OKButton.PerformClick()
+        Dim expected = {0.8, 0.009, 0.95, 0.5, 1.2, 0.0, 1.0, 0.3}
+        Assert.Equal(expected, Enumerable.Range(0, 8).Select(Function(i) CDbl(t.TKDataGrid.Item(1, i).Value)))
+        Assert.Equal(expected, Enumerable.Range(0, 8).Select(Function(i) CDbl(t.FitDataGrid.Item(1, i).Value)))
+        Assert.Equal("0.8", t.KpwTextBox.Text)
+        t.ParameterWerteEinlesen()
+        Assert.Equal({0.8, 0.009, 0.5, 1.2}, {Module1.Kpw, Module1.Permeability, Module1.EC50, Module1.HillCoefficient})
+        Assert.Equal(0.52, Module1.MaxPhotoRate)
+        t.Close()
+    End Sub
+
+End Class
+
+''' <summary>
+''' Answers the modal dialogs the program opens, as a user would: a file dialog gets the next of
+''' the given paths typed into its file name box and is confirmed; any other dialog (folder,
+''' print, colour, message box) is confirmed with OK (or Yes). Message box texts are kept.
+''' </summary>
+Friend NotInheritable Class DialogAnswers
+    Implements IDisposable
+
+    Private ReadOnly files As Queue(Of String)
+    Private ReadOnly answered As New HashSet(Of Form)
+    Private WithEvents Timer As New Timer With {.Interval = 100}
+    Public ReadOnly Messages As New List(Of String)
+    Public ReadOnly Dialogs As New List(Of String)
+
+    Public Sub New(ParamArray paths As String())
+        files = New Queue(Of String)(paths)
+        Timer.Start()
+    End Sub
+
+    Private Sub Answer(sender As Object, e As EventArgs) Handles Timer.Tick
+        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso Not answered.Contains(x)).ToList()
+            answered.Add(f)
+            Dialogs.Add(f.Text)
+            Dim controls = AllControls(f)
+            Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If message IsNot Nothing Then Messages.Add(CStr(message.GetValue(f)))
+            Dim nameBox = controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+            Dim button As Button
+            If nameBox IsNot Nothing AndAlso message Is Nothing AndAlso files.Count > 0 Then
+                nameBox.Text = files.Dequeue()
+                button = controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save")
+            Else
+                button = controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "OK" OrElse b.Text = "&Yes" OrElse b.Text = "Yes")
+                If button Is Nothing Then button = controls.OfType(Of Button)().First()
+            End If
+            ' Clicked from the message loop, so that dialogs this click opens are answered too.
+            f.BeginInvoke(New Action(AddressOf button.PerformClick))
+        Next
+    End Sub
+
+    Private Shared Function AllControls(parent As Control) As List(Of Control)
+        Dim list As New List(Of Control)
+        For Each c As Control In parent.Controls
+            list.Add(c)
+            list.AddRange(AllControls(c))
+        Next
+        Return list
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Timer.Stop()
+        Timer.Dispose()
+    End Sub
+
+End Class
