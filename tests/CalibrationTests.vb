@@ -140,6 +140,34 @@ Public Class CalibrationTests
         t.Close()
     End Sub
 
+    <Fact>
+    Public Sub KpwCalculatorInsertsKpwAndPIntoTheFitGrid()
+        Dim t = OpenCalibration()
+        t.DataTabControl.SelectedIndex = 3
+        ' log Kow 3: Kp:w = 10^(0.73*3 - 1.37) + 0.71 = 7.317, P = 0.0061*e^(0.7492*3) = 0.0577.
+        t.KpwButton.PerformClick()
+        Dim calc = My.MyProject.Forms.KpwCalculator
+        calc.LogKowTextBox.Text = "3"
+        Assert.Equal(7.317, CDbl(calc.KpwTextBox.Text), 3)
+        Assert.Equal(0.0577, CDbl(calc.PTextBox.Text), 4)
+        calc.InssertButton.PerformClick()
+        Assert.Equal(7.317, CDbl(t.FitDataGrid.Item(1, 0).Value), 3)
+        Assert.Equal(0.0577, CDbl(t.FitDataGrid.Item(1, 1).Value), 4)
+
+        ' Swapped: the first box takes Kp:w 3.5, the second shows its log Kow
+        ' (log10(3.5 - 0.71) + 1.37)/0.73 = 2.487, and P belongs to that log Kow: 0.0393.
+        t.KpwButton.PerformClick()
+        calc = My.MyProject.Forms.KpwCalculator
+        calc.SwapButton.PerformClick()
+        calc.LogKowTextBox.Text = "3.5"
+        Assert.Equal(2.487, CDbl(calc.KpwTextBox.Text), 3)
+        Assert.Equal(0.0393, CDbl(calc.PTextBox.Text), 4)
+        calc.InssertButton.PerformClick()
+        Assert.Equal(3.5, CDbl(t.FitDataGrid.Item(1, 0).Value))
+        Assert.Equal("3.5", t.KpwTextBox.Text)
+        t.Close()
+    End Sub
+
 End Class
 
 ''' <summary>

@@ -22,7 +22,7 @@ Public Class KpwCalculator
             PTextBox.Text = CalculateP(LogKowTextBox.Text).ToString
         Else
             KpwTextBox.Text = ReCalculateKPW(LogKowTextBox.Text).ToString
-            PTextBox.Text = CalculateP(LogKowTextBox.Text).ToString
+            PTextBox.Text = CalculateP(KpwTextBox.Text).ToString
         End If
         'calculate Kp:w
         'call module function
