@@ -168,6 +168,31 @@ Public Class CalibrationTests
         t.Close()
     End Sub
 
+    <Fact>
+    Public Sub ProposeFitsEC50AndSlopeToTheGrowthRateInhibition()
+        Dim t = OpenCalibration()
+        AddStudies(t, "StudyB.xlsx", "StudyA.xlsx")
+        ' The measured data tab shows StudyA (added last): its growth rate inhibition over 7 days
+        ' at the measured start concentrations.
+        t.DataTabControl.SelectedIndex = 1
+        Dim inhRow = 4 + 3
+        Dim conc = {5, 8, 11, 14}.Select(Function(c) CDbl(t.ExpDataGrid.Item(c - 1, 0).Value)).ToArray()
+        Dim inh = {5, 8, 11, 14}.Select(Function(c) CDbl(t.ExpDataGrid.Item(c, inhRow).Value) / 100).ToArray()
+        Assert.Equal({10.11, 30.63, 99.3, 297.39}, conc)
+
+        t.DataTabControl.SelectedIndex = 3
+        t.ProposeButton.PerformClick()
+        ' Emax is not fitted and stays 1; EC50 and b are the least-squares Hill curve through the
+        ' four inhibitions (EC50 39.0, b 3.6), the EC50 between the 30 and 100 µg/L treatments.
+        Assert.Equal(1.0, CDbl(t.FitDataGrid.Item(1, 2).Value))
+        Dim ec50 = CDbl(t.FitDataGrid.Item(1, 3).Value), b = CDbl(t.FitDataGrid.Item(1, 4).Value)
+        Assert.InRange(ec50, conc(1), conc(2))
+        Assert.InRange(b, 1.5, 4.0)
+        Dim ssq = Enumerable.Range(0, 4).Sum(Function(i) (inh(i) - conc(i) ^ b / (ec50 ^ b + conc(i) ^ b)) ^ 2)
+        Assert.True(ssq < 0.01, ssq.ToString)
+        t.Close()
+    End Sub
+
 End Class
 
 ''' <summary>

@@ -470,7 +470,7 @@ Partial Public Class Test
 
     Private Sub ProposeButton_Click(sender As System.Object, e As System.EventArgs) Handles ProposeButton.Click
 
-        Dim r As Integer = 1
+        Dim r As Integer = StudyComboBox2.SelectedIndex + 1
         If (NumberStudies = 0) Then
             MsgBox("Please add at least one study.", MsgBoxStyle.Question)
             Exit Sub
@@ -484,7 +484,7 @@ Partial Public Class Test
         Obj.n = 0
         ReDim Obj.conc(NumberTreatments(r) - 1)
         ReDim Obj.survival(NumberTreatments(r) - 1)
-        ' Only the first study (r = 1) is used. Treatment columns start at 4 in groups of three.
+        ' The study shown in ExpDataGrid (r) is used. Treatment columns start at 4 in groups of three.
         ' With SelectedIndex 0, the test picks columns 5, 8, 11 and so on, and reads each
         ' concentration from the column to its left.
         For i As Integer = 4 To 3 * NumberTreatments(r) - 1
