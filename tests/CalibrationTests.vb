@@ -193,6 +193,49 @@ Public Class CalibrationTests
         t.Close()
     End Sub
 
+    ''' <summary>The rows of the report's table of predicted frond numbers.</summary>
+    Private Shared Function FrondRows(report As String()) As List(Of String)
+        Return report.Skip(Array.IndexOf(report, "Predicted Number of Fronds") + 1).TakeWhile(Function(l) Not l.StartsWith("Predicted Biomass")).
+            Where(Function(l) l.Length > 0 AndAlso Char.IsDigit(l(0))).ToList()
+    End Function
+
+    <Fact>
+    Public Sub ReloadWritesTheReportWithTheChosenOptions()
+        Dim r = Calibrate()
+        r.CancelButton3.PerformClick()
+        Dim t = My.MyProject.Forms.Test
+        t.DataTabControl.SelectedIndex = 4
+        t.FormatComboBox.SelectedIndex = 0
+        t.EffectCheckBox.Checked = True
+        t.YieldCheckBox.Checked = True
+        t.AktualisierenButton.PerformClick()
+        ' Study 1 (StudyA) is loaded, with the model run at the calibrated parameters.
+        Dim report = t.ReportTextBox.Text.Replace(vbCr, "").Split(ChrW(10))
+        Assert.Contains("Study" & vbTab & "S-A" & vbTab & "Static test, 7 d", report)
+        Assert.Contains("P" & vbTab & "0.04" & vbTab & "0.0001" & vbTab & "10" & vbTab & "yes" & vbTab & Module1.calisol(3).ToString, report)
+        ' Hourly: 169 rows per table; the overview and the yield compare the measured fronds with
+        ' the model at the measured day (row 24 * day of ErgebnisMatrix).
+        Dim rows = FrondRows(report)
+        Assert.StartsWith("0.042" & vbTab, rows(1))
+        Assert.StartsWith("7.000" & vbTab & Module1.ErgebnisMatrix(168, 0).ToString("0.000") & vbTab, rows(168))
+        Dim day7 = report(Array.IndexOf(report, "Overview - Number of Fronds") + 6).Split(ChrW(9))
+        Assert.Equal({"7", "207", Module1.ErgebnisMatrix(168, 0).ToString("0.000"), "183", Module1.ErgebnisMatrix(168, 1).ToString("0.000")}, day7.Take(5))
+        Dim pred = report(Array.IndexOf(report, "Comparison of Experimental and Predicted Yield 0 - 7") + 3).Split(ChrW(9))
+        Assert.Equal({"Pred", (Module1.ErgebnisMatrix(168, 0) - 12).ToString("0.000")}, pred.Take(2))
+        Assert.Contains("Predicted Effect on Dry Biomass (%)", report)
+        Dim rules = New String("-"c, 92)
+        Assert.Equal(2, report.Count(Function(l) l = rules))
+
+        ' Daily, with separator lines: one row per day.
+        t.FormatComboBox.SelectedIndex = 1
+        t.SeperatorCheckBox.Checked = True
+        t.AktualisierenButton.PerformClick()
+        report = t.ReportTextBox.Text.Replace(vbCr, "").Split(ChrW(10))
+        Assert.StartsWith("1.000" & vbTab, FrondRows(report)(1))
+        Assert.True(report.Count(Function(l) l = rules) > 100)
+        t.Close()
+    End Sub
+
 End Class
 
 ''' <summary>

@@ -1652,15 +1652,14 @@ Module Module1
         Next j
         output.AppendLine()
         If Test.SeperatorCheckBox.Checked Then output.AppendLine("--------------------------------------------------------------------------------------------")
-        ' Here a measurement day maps to row Format * day, while the fit measures use 24 *
-        ' Feinheitsgrad * day. The Model column only shows the value at the measured day when both
-        ' give the same row.
+        ' The model has 24 rows per day, so a measurement day maps to row 24 * day whatever the
+        ' output format.
         output.Append(Messpunkte(0).ToString + vbTab)
         For j = 0 To AnzahlKonzentrationen - 1
             If AnzahlFrondsExp(0, j) > 0 Then
-                output.Append(AnzahlFrondsExp(0, j).ToString + vbTab + ErgebnisMatrix(Format * Messpunkte(0), j).ToString("0.000") + vbTab)
+                output.Append(AnzahlFrondsExp(0, j).ToString + vbTab + ErgebnisMatrix(24 * Messpunkte(0), j).ToString("0.000") + vbTab)
             Else
-                output.Append("-" + vbTab + ErgebnisMatrix(Format * Messpunkte(0), j).ToString("0.000") + vbTab)
+                output.Append("-" + vbTab + ErgebnisMatrix(24 * Messpunkte(0), j).ToString("0.000") + vbTab)
             End If
         Next j
         output.AppendLine()
@@ -1676,9 +1675,9 @@ Module Module1
             For j = 0 To AnzahlKonzentrationen - 1
                 If Messpunkte(i) - Messpunkte(i - 1) > 0 Then
                     If AnzahlFrondsExp(i, j) > 0 Then
-                        output.Append(AnzahlFrondsExp(i, j).ToString + vbTab + ErgebnisMatrix(Format * Messpunkte(i), j).ToString("0.000") + vbTab)
+                        output.Append(AnzahlFrondsExp(i, j).ToString + vbTab + ErgebnisMatrix(24 * Messpunkte(i), j).ToString("0.000") + vbTab)
                     Else
-                        output.Append("-" + vbTab + ErgebnisMatrix(Format * Messpunkte(i), j).ToString("0.000") + vbTab)
+                        output.Append("-" + vbTab + ErgebnisMatrix(24 * Messpunkte(i), j).ToString("0.000") + vbTab)
                     End If
                 End If
             Next j
@@ -1720,9 +1719,8 @@ Module Module1
             Dim YieldExp(0 To AnzahlKonzentrationen - 1) As Double
             Dim YieldPred(0 To AnzahlKonzentrationen - 1) As Double
             For j = 0 To AnzahlKonzentrationen - 1
-                ' Predicted yield is the frond difference between the two days, read at rows day *
-                ' Format.
-                YieldPred(j) = ErgebnisMatrix(bis_CbX * Format, j) - ErgebnisMatrix(von_CbX * Format, j)
+                ' Predicted yield is the frond difference between the two days, read at rows 24 * day.
+                YieldPred(j) = ErgebnisMatrix(24 * bis_CbX, j) - ErgebnisMatrix(24 * von_CbX, j)
                 YieldExp(j) = AnzahlFrondsExp(zähler1, j) - AnzahlFrondsExp(zähler2, j)
             Next j
             output.Append("Exp" + vbTab)
@@ -1752,7 +1750,7 @@ Module Module1
                 ' Average specific growth rate is ln(N_bis / N_von) / (bis - von). For example, 10
                 ' fronds on day 0 and 80 on day 7 give ln 8 / 7 ≈ 0.297 per day. Counts of 0 make
                 ' the log negative infinity.
-                Growthrate_ex(j) = (Math.Log(ErgebnisMatrix(bis_CbX * Format, j)) - Math.Log(ErgebnisMatrix(von_CbX * Format, j))) / (bis_CbX - von_CbX)
+                Growthrate_ex(j) = (Math.Log(ErgebnisMatrix(24 * bis_CbX, j)) - Math.Log(ErgebnisMatrix(24 * von_CbX, j))) / (bis_CbX - von_CbX)
                 Growthrate_obs(j) = (Math.Log(AnzahlFrondsExp(zähler1, j)) - Math.Log(AnzahlFrondsExp(zähler2, j))) / (bis_CbX - von_CbX)
             Next j
             output.Append("Exp" + vbTab)
