@@ -193,6 +193,52 @@ Public Class CalibrationTests
         t.Close()
     End Sub
 
+    <Fact>
+    Public Sub ScriptFileLoadsTheStudiesAndSettingsItWasWrittenWith()
+        Dim t = OpenCalibration()
+        AddStudies(t, "StudyA.xlsx", "StudyB.xlsx")
+        t.InterPolCextComboBox.SelectedIndex = 0
+        t.GrowthGrid.Item(1, 1).Value = 0.06
+        t.FitDataGrid.Item(1, 3).Value = "30"
+        t.FitDataGrid.Item(4, 4).Value = False
+        t.InitialsCheckBox.Checked = True
+        t.NumInitialsTextBox.Text = "5"
+        t.DeltaDeviationODETextBox.Text = "0.05"
+        t.ObjCheckedListBox.SetItemChecked(0, False)
+        t.ObjCheckedListBox.SetItemChecked(6, True)
+        t.LogCheckBox.Checked = True
+        ' The script workbook as Save All writes it.
+        Dim script = Path.Combine(NewFolder(), "ScriptFile.xlsx")
+        t.WriteScriptFile(script)
+        t.Close()
+
+        t = OpenCalibration()
+        Using dialogs As New DialogAnswers(script)
+            t.ScriptFileToolStripMenuItem.PerformClick()
+        End Using
+        Assert.Equal(2, Module1.NumberStudies)
+        Assert.Equal({"S-A", "S-B"}, t.StudyNameListView.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+        Assert.Equal(5, t.EnvironmentDataGrid.RowCount)
+        Assert.Equal(195.0, CDbl(t.ExpDataGrid.Item(2, 4).Value))
+        Assert.Equal(0, t.InterPolCextComboBox.SelectedIndex)
+        Assert.Equal(0.06, CDbl(t.GrowthGrid.Item(1, 1).Value))
+        Assert.Equal("30", t.FitDataGrid.Item(1, 3).Value)
+        Assert.Equal({True, False}, {CBool(t.FitDataGrid.Item(4, 3).Value), CBool(t.FitDataGrid.Item(4, 4).Value)})
+        Assert.True(t.InitialsCheckBox.Checked)
+        Assert.Equal("5", t.NumInitialsTextBox.Text)
+        Assert.Equal("0.05", t.DeltaDeviationODETextBox.Text)
+        Assert.Equal({6}, t.ObjCheckedListBox.CheckedIndices.Cast(Of Integer)())
+        Assert.True(t.LogCheckBox.Checked)
+        t.Close()
+    End Sub
+
+    ''' <summary>A new empty folder under the temporary folder.</summary>
+    Private Shared Function NewFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "CalibrationTests", Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
     ''' <summary>The rows of the report's table of predicted frond numbers.</summary>
     Private Shared Function FrondRows(report As String()) As List(Of String)
         Return report.Skip(Array.IndexOf(report, "Predicted Number of Fronds") + 1).TakeWhile(Function(l) Not l.StartsWith("Predicted Biomass")).

@@ -122,9 +122,8 @@ Partial Public Class Test
                 Else : NutrientFunctionComboBox.SelectedIndex = 1
                 End If
                 MassPerFrondTextBox.Text = xlApp.Range("B19").Value.ToString
-                ' This reads the same B17 cell as the nutrient choice, and only a lowercase "l"
-                ' selects index 0.
-                If xlApp.Cells(17, 2).Text.ToString().Substring(0, 1) = "l" Then
+                ' B20 holds the interpolation, and only a lowercase "l" (linear) selects index 0.
+                If xlApp.Cells(20, 2).Text.ToString().Substring(0, 1) = "l" Then
                     InterPolCextComboBox.SelectedIndex = 0
                 Else : InterPolCextComboBox.SelectedIndex = 1
                 End If
@@ -168,7 +167,7 @@ Partial Public Class Test
                 DamageCheckBox.CheckState = Checkstate2Integer(CStr(xlApp.Cells(55, 2).Text))
                 InitialsCheckBox.CheckState = Checkstate2Integer(CStr(xlApp.Cells(56, 2).Text))
                 If InitialsCheckBox.Checked = True Then
-                    NumInitialsTextBox.Text = Checkstate2Integer(CStr(xlApp.Cells(56, 4).Text))
+                    NumInitialsTextBox.Text = CStr(xlApp.Cells(56, 4).Text)
                 End If
                 DeltaDeviationODETextBox.Text = CStr(xlApp.Cells(57, 2).Text)
                 If CalibrationButtonClick = True Then
