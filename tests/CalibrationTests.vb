@@ -232,6 +232,63 @@ Public Class CalibrationTests
         t.Close()
     End Sub
 
+    <Fact>
+    Public Sub ResultScreenShowsCurvesStatisticsAndReportPerStudy()
+        Dim r = Calibrate()
+        ' Study 1 (StudyA): a model curve per treatment over 7 days, then the measured points.
+        Assert.Equal("Study 1", r.StudyComboBox.Text)
+        Assert.Equal(10, r.CaliChart.Series.Count)
+        Dim control = r.CaliChart.Series(0)
+        Assert.Equal(169, control.Points.Count)
+        Assert.Equal(7.0, control.Points(168).XValue, 9)
+        Assert.Equal(Module1.ErgebnisMatrix(168, 0), control.Points(168).YValues(0))
+        Assert.InRange(control.Points(168).YValues(0), 195, 215)
+        Assert.Equal({12.0, 39, 95, 207}, r.CaliChart.Series(5).Points.Select(Function(p) p.YValues(0)))
+        ' Predicted against measured: days 3, 5 and 7 of each treatment, and the identity line.
+        Assert.Equal(6, r.PredictedMeasuredChart.Series.Count)
+        Dim pm = r.PredictedMeasuredChart.Series(1).Points
+        Assert.Equal({Module1.ErgebnisMatrix(72, 1), 39}, {pm(0).XValue, pm(0).YValues(0)})
+        Assert.Equal({Module1.ErgebnisMatrix(168, 1), 183}, {pm(2).XValue, pm(2).YValues(0)})
+
+        ' Statistics of the 10 µg/L treatment of StudyA by hand, from the measured fronds of days
+        ' 3, 5, 7 and the model at those days.
+        Dim obs = {39.0, 91, 183}
+        Dim calc = {72, 120, 168}.Select(Function(row) Module1.ErgebnisMatrix(row, 1)).ToArray()
+        Dim res = Enumerable.Range(0, 3).Select(Function(i) obs(i) - calc(i)).ToArray()
+        Dim mean = obs.Average(), meanCalc = calc.Average()
+        Dim sse = res.Sum(Function(d) d * d)
+        Dim sxy = Enumerable.Range(0, 3).Sum(Function(i) (obs(i) - mean) * (calc(i) - meanCalc))
+        Dim expected = {
+            Enumerable.Range(0, 3).Sum(Function(i) res(i) ^ 2 / obs(i)),
+            Double.NaN,
+            sxy ^ 2 / (obs.Sum(Function(o) (o - mean) ^ 2) * calc.Sum(Function(c) (c - meanCalc) ^ 2)),
+            1 - sse / obs.Sum(Function(o) (o - mean) ^ 2),
+            res.Sum(Function(d) Math.Abs(d)),
+            sse,
+            Math.Sqrt(sse / 3) / mean,
+            res.Sum(Function(d) Math.Abs(d)) / obs.Sum()}
+        ' The model error needs 3 points - 3 fitted parameters > 0 degrees of freedom: NaN.
+        Assert.Equal(expected.Select(Function(v) v.ToString("0.000")), Enumerable.Range(0, 8).Select(Function(row) CStr(r.StatistikDataGrid.Item(1, row).Value)))
+        ' Per study and over all data (the controls left out): columns Study 1, Study 2, All Data.
+        Assert.Equal({"Study 1", "Study 2", "All Data"}, r.StatistikStudyDataGrid.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText))
+        Dim squared = Enumerable.Range(0, 3).Select(Function(c) CDbl(r.StatistikStudyDataGrid.Item(c, 5).Value)).ToArray()
+        Assert.Equal(squared(0) + squared(1), squared(2), 2)
+        Assert.Equal(Enumerable.Range(1, 4).Sum(Function(c) CDbl(r.StatistikDataGrid.Item(c, 5).Value)), squared(0), 2)
+        ' The report holds both studies.
+        Assert.Contains("Study" & vbTab & "S-A" & vbTab & "Static test, 7 d", r.ReportRTB.Text)
+        Assert.Contains("Study" & vbTab & "S-B" & vbTab & "Declining exposure, 7 d", r.ReportRTB.Text)
+
+        ' Study 2 redraws both charts and the statistics for StudyB (four treatments, 5 days).
+        r.StudyComboBox.SelectedIndex = 1
+        Assert.Equal("S-B" & vbTab & "Declining exposure, 7 d", r.StudyNameTextBox.Text)
+        Assert.Equal(8, r.CaliChart.Series.Count)
+        Assert.Equal({12.0, 18, 28, 63, 195}, r.CaliChart.Series(4).Points.Select(Function(p) p.YValues(0)))
+        Assert.Equal(Module1.ErgebnisMatrix(168, 0), r.CaliChart.Series(0).Points(168).YValues(0))
+        Assert.Equal(4, r.StatistikDataGrid.ColumnCount)
+        Assert.Equal(squared(1).ToString("0.000"), CStr(r.StatistikStudyDataGrid.Item(1, 5).Value))
+        r.Close()
+    End Sub
+
     ''' <summary>A new empty folder under the temporary folder.</summary>
     Private Shared Function NewFolder() As String
         Dim folder = Path.Combine(Path.GetTempPath(), "CalibrationTests", Guid.NewGuid().ToString("N"))
