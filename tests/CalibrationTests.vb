@@ -289,6 +289,93 @@ Public Class CalibrationTests
         r.Close()
     End Sub
 
+    ''' <summary>The objective with only list item <paramref name="item"/> checked.</summary>
+    Private Shared Function Objective(t As Test, item As Integer, x As Double()) As Double
+        For i = 0 To t.ObjCheckedListBox.Items.Count - 1
+            t.ObjCheckedListBox.SetItemChecked(i, i = item)
+        Next
+        Return t.ZielfunktionswertAlle(x)
+    End Function
+
+    <Fact>
+    Public Sub ObjectiveValuesMatchTheirDefinitions()
+        Dim t = OpenCalibration()
+        AddStudies(t, "StudyA.xlsx")
+        ' What Start Calibration does before the solver runs.
+        t.ParameterWerteEinlesen()
+        t.DatenBereinigen()
+        Dim x = {3.5, 0.03, 1, 25, 2.5, 0, 1, 0}
+        Dim leastSquares = Objective(t, 0, x)
+        ' StudyA: days 0, 3, 5, 7 and five treatments; the model at row 24 * day.
+        Dim days = {0, 3, 5, 7}
+        Dim obs = New Double()() {New Double() {12, 39, 95, 207}, New Double() {12, 39, 91, 183}, New Double() {12, 31, 52, 90}, New Double() {12, 15, 14, 13}, New Double() {12, 11, 9, 10}}
+        Dim d As New List(Of Double), w As New List(Of Double), o As New List(Of Double), pred As New List(Of Double)
+        For k = 0 To 4
+            For i = 0 To 3
+                pred.Add(Module1.ErgebnisMatrix(24 * days(i), k))
+                o.Add(obs(k)(i))
+                d.Add(pred.Last() - o.Last())
+                w.Add(If(i = 0, 1, 1 / days(i)))
+            Next
+        Next
+        Dim n = d.Count
+        Assert.Equal(d.Sum(Function(v) v * v), leastSquares, 9)
+        Assert.Equal(Enumerable.Range(0, n).Sum(Function(i) w(i) * d(i) ^ 2), Objective(t, 1, x), 9)
+        Assert.Equal(d.Sum(Function(v) v * v) / 4, Objective(t, 2, x), 9)
+        Assert.Equal(d.Sum(Function(v) Math.Abs(v)) / 2, Objective(t, 3, x), 9)
+        Assert.Equal(d.Sum(Function(v) Math.Abs(v)), Objective(t, 4, x), 9)
+        Assert.Equal(d.Sum(Function(v) Math.Abs(v)) / 4, Objective(t, 5, x), 9)
+        Assert.Equal(Enumerable.Range(0, n).Sum(Function(i) d(i) ^ 2 / o(i)), Objective(t, 6, x), 9)
+        Assert.Equal(n / 2 * Math.Log(leastSquares), Objective(t, 7, x), 9)
+        t.LogCheckBox.Checked = True
+        Assert.Equal(Enumerable.Range(0, n).Sum(Function(i) (Math.Log(pred(i)) - Math.Log(o(i))) ^ 2), Objective(t, 0, x), 9)
+        t.LogCheckBox.Checked = False
+
+        ' Two studies: the log likelihood takes the squares of both, n = 20 + 20.
+        AddStudies(t, "StudyB.xlsx")
+        t.ParameterWerteEinlesen()
+        t.DatenBereinigen()
+        leastSquares = Objective(t, 0, x)
+        Assert.Equal(40, Module1.AnzahlUsedExpData)
+        Assert.Equal(20 * Math.Log(leastSquares), Objective(t, 7, x), 9)
+        t.Close()
+    End Sub
+
+    <Fact>
+    Public Sub StatisticsOfObservedAgainstCalculated()
+        ' Observed 10, 20, 30 and calculated 12, 18, 33 (mean observed 20); a fourth pair beyond n
+        ' is left out, as in the pooled arrays of CalculatingStatistics.
+        Dim s As New Statisics({10.0, 20, 30, 999}, {12.0, 18, 33, 0}, 3)
+        Assert.Equal(4 / 10 + 4 / 20 + 9 / 30, s.ChiSquare, 12)
+        Assert.Equal(17.0, s.QuadraticDeviation(s.Observed, s.Calculated, s.Number), 12)
+        Assert.Equal(7.0, s.AbsoluteDeviation(s.Observed, s.Calculated, s.Number), 12)
+        ' r² = (sum of (o - 20)(c - 21))² / (200 * 234) = 210² / 46800.
+        Assert.Equal(210.0 ^ 2 / 46800, s.RSquare, 12)
+        Assert.Equal(1 - 17 / 200, s.ModelEfficiency, 12)
+        Assert.Equal(Math.Sqrt(17 / 3) / 20, s.ScaledRootMeanSquaredError, 12)
+        Assert.Equal(7 / 60, s.ScaledTotalError, 12)
+        ' FOCUS model error: 100 * sqrt(SSE / mean² / chi²(95 %, df)); chi²(95 %, 2) = 5.991, and
+        ' above 57 degrees of freedom the Wilson-Hilferty value, chi²(95 %, 60) = 79.08.
+        Assert.Equal(100 * Math.Sqrt(17 / 400 / 5.991465), s.ChiSquareModelError(2), 4)
+        Assert.Equal(100 * Math.Sqrt(17 / 400 / 79.0819), s.ChiSquareModelError(60), 3)
+        Assert.Equal(Math.Log(4) / 7, s.GrowthRate(0, 1, {0.0, 7}, {10.0, 40}), 12)
+    End Sub
+
+    <Fact>
+    Public Sub BadStudyFileIsReportedByTheLoader()
+        Dim t = OpenCalibration()
+        ' StudyA with "n.d." for the control fronds of day 5.
+        Using dialogs As New DialogAnswers(Study("BadStudy.xlsx"))
+            t.AddStudyButton.PerformClick()
+            Assert.Single(dialogs.Messages)
+            Assert.StartsWith("System.InvalidCastException", dialogs.Messages(0))
+            Assert.Contains("""n.d.""", dialogs.Messages(0))
+        End Using
+        Assert.Equal(1, Module1.NumberStudies)
+        Assert.Equal("S-A-bad", t.StudyNameListView.Items(0).Text)
+        t.Close()
+    End Sub
+
     ''' <summary>A new empty folder under the temporary folder.</summary>
     Private Shared Function NewFolder() As String
         Dim folder = Path.Combine(Path.GetTempPath(), "CalibrationTests", Guid.NewGuid().ToString("N"))

@@ -283,17 +283,18 @@ Partial Public Class Test
                     End If
                 Next
 
-                ' Negative totals are clamped to zero before the log, because Log of a negative
-                ' number is NaN.
-                If zf < 0 Then zf = 0
-                ' The total so far, including every checked measure and any earlier study, becomes
-                ' AnzahlUsedExpData / 2 * ln(zf). For example, 20 used points and zf = 100 give 10
-                ' * ln(100), about 46.05.
-                zf = AnzahlUsedExpData / 2 * (Log(zf))
-
             End If
 
         Next
+
+        If ObjCheckedListBox.GetItemChecked(7) = True Then
+            ' Negative totals are clamped to zero before the log, because Log of a negative
+            ' number is NaN.
+            If zf < 0 Then zf = 0
+            ' The total of all studies and checked measures becomes AnzahlUsedExpData / 2 *
+            ' ln(zf). For example, 20 used points and zf = 100 give 10 * ln(100), about 46.05.
+            zf = AnzahlUsedExpData / 2 * (Log(zf))
+        End If
 
         ' One tab-separated row per evaluation: counter, the 8 parameters, then the score.
         sbcalidetails.Append(zaehler.ToString & vbTab)
