@@ -342,6 +342,41 @@ Public Class CalibrationTests
     End Sub
 
     <Fact>
+    Public Sub ControlGrowthIsFittedExponentialOrLogistic()
+        Dim t = OpenCalibration()
+        AddStudies(t, "StudyA.xlsx")
+        Dim days = {3.0, 5, 7}, fronds = {39.0, 95, 207}
+        ' Exponential (default): 12 e^(r t) through the control fronds, plus RespRate 0.05.
+        t.ParameterWerteEinlesen()
+        t.DatenBereinigen()
+        t.PasseDatenAn(1)
+        Dim r = Module1.MaxPhotoRate - 0.05
+        Dim ssq = Function(model As Func(Of Double, Double)) Enumerable.Range(0, 3).Sum(Function(i) (fronds(i) - model(days(i))) ^ 2)
+        Dim exponential = Function(rate As Double) ssq(Function(d) 12 * Math.Exp(rate * d))
+        Assert.True(exponential(r) < exponential(r - 0.001) AndAlso exponential(r) < exponential(r + 0.001))
+        Assert.False(Module1.IncludeDensity)
+
+        ' Logistic: dB/dt = (kmax (1 - B/LD) - 0.05) B from 1.2 (12 fronds of 0.1), with crowding
+        ' in the model; back to exponential, without crowding.
+        t.GrowthRateCheckBox.Checked = False
+        t.LimitDensityCheckBox.Checked = True
+        t.ParameterWerteEinlesen()
+        t.DatenBereinigen()
+        t.PasseDatenAn(1)
+        Dim k = Module1.MaxPhotoRate, ld = Module1.LimitDensity
+        Dim logistic = Function(d As Double) 10 / (k / (ld * (k - 0.05)) + (1 / 1.2 - k / (ld * (k - 0.05))) * Math.Exp(-(k - 0.05) * d))
+        Assert.True(Module1.IncludeDensity)
+        ' The fit follows the control fronds within the 6 % noise (the exponential one: 12.8).
+        Assert.InRange(ssq(logistic), 0, 25)
+        Assert.InRange(k, 0.44, 0.52)
+        t.LimitDensityCheckBox.Checked = False
+        t.GrowthRateCheckBox.Checked = True
+        t.DatenBereinigen()
+        Assert.False(Module1.IncludeDensity)
+        t.Close()
+    End Sub
+
+    <Fact>
     Public Sub StatisticsOfObservedAgainstCalculated()
         ' Observed 10, 20, 30 and calculated 12, 18, 33 (mean observed 20); a fourth pair beyond n
         ' is left out, as in the pooled arrays of CalculatingStatistics.

@@ -404,6 +404,8 @@ Partial Public Class Test
                 GrowthGrid.Item(1, 1).Value = RespRate.ToString
             Next
         End If
+        ' Crowding enters the model only with the logistic control fit, also after an earlier run.
+        IncludeDensity = LimitDensityCheckBox.Checked
         If LimitDensityCheckBox.Checked = True Then
             'Exponential Model:  N(t) = N0*e^(my*t)
             'TK-TD Model: $\frac{\partial }{\partial t} N =N * (\mu *(c_0)/(c_0+K_om))-Respiration $
@@ -472,7 +474,6 @@ Partial Public Class Test
                 GrowthGrid.Item(1, 0).Value = KontrollMaxPhotoRate(StudyCounter).ToString("0.00")
                 GrowthGrid.Item(1, 1).Value = RespRate.ToString
                 GrowthGrid.Item(1, 12).Value = ControlLimitDensity(StudyCounter).ToString("0.00")
-                IncludeDensity = True
 
             Next
 
