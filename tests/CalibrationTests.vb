@@ -289,6 +289,54 @@ Public Class CalibrationTests
         r.Close()
     End Sub
 
+    <Fact>
+    Public Sub ChangedParametersAreEvaluatedAndCalibratedOnesSaved()
+        Dim database = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "Data", "Modeleingabedaten.sqlite")
+        Dim saved = File.ReadAllBytes(database)
+        Try
+            Dim r = Calibrate()
+            Dim calibrated30 = Module1.ErgebnisMatrix(168, 2)
+            ' EC50int 40 instead of the fitted 25.8: a worse objective, less effect at 30 µg/L.
+            r.TKDataGrid.Item(1, 3).Value = "40"
+            r.ChangeParameterButton.PerformClick()
+            Dim x = {3.5, Module1.calisol(3), 1, 40, Module1.calisol(6), 0, 1, 0}
+            Assert.Equal(CDbl(r.ObjFunVal.Text), My.MyProject.Forms.Test.ZielfunktionswertAlle(x), 6)
+            Assert.True(CDbl(r.ObjFunVal.Text) > Module1.calisol(1))
+            Assert.True(r.WorsePictureBox.Visible)
+            ' The chart still shows study 1 (five treatments), now with the changed EC50int.
+            Assert.Equal(10, r.CaliChart.Series.Count)
+            Assert.True(r.CaliChart.Series(2).Points(168).YValues(0) > calibrated30 + 20)
+
+            ' Save Calibrated Parameters: the calibrated values as a new row, saved to TKTDDatenbank.
+            r.InsertButton.PerformClick()
+            Dim form = My.MyProject.Forms.TKTDParameterDataForm
+            Dim grid = form.DataGridView1
+            Assert.Equal(Module1.calisol(5), CDbl(grid.Item(5, grid.RowCount - 2).Value), 9)
+            Using dialogs As New DialogAnswers()
+                form.SaveButton.PerformClick()
+                Assert.Equal({"All changes saved."}, dialogs.Messages)
+            End Using
+            form.Close()
+            Using connection As New System.Data.SQLite.SQLiteConnection("Data Source=" & database)
+                connection.Open()
+                Using command As New System.Data.SQLite.SQLiteCommand("SELECT k_pw, P, EC50int, b, Reference FROM TKTDDatenbank WHERE rowid = (SELECT MAX(rowid) FROM TKTDDatenbank)", connection)
+                    Using row = command.ExecuteReader()
+                        row.Read()
+                        Dim slots = {2, 3, 5, 6}
+                        For i = 0 To 3
+                            Assert.Equal(Module1.calisol(slots(i)), row.GetDouble(i), 12)
+                        Next
+                        Assert.StartsWith("calibrated ", row.GetString(4))
+                    End Using
+                End Using
+            End Using
+            r.Close()
+        Finally
+            System.Data.SQLite.SQLiteConnection.ClearAllPools()
+            File.WriteAllBytes(database, saved)
+        End Try
+    End Sub
+
     ''' <summary>The objective with only list item <paramref name="item"/> checked.</summary>
     Private Shared Function Objective(t As Test, item As Integer, x As Double()) As Double
         For i = 0 To t.ObjCheckedListBox.Items.Count - 1

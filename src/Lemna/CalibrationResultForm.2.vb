@@ -487,8 +487,9 @@ Partial Public Class CalibrationResultForm
             WorsePictureBox.Visible = True
         End If
 
-        ' Redraws the charts after the new objective value has been computed.
-        Diagrammzeichnen()
+        ' Redraws the charts after the new objective value has been computed. The objective ran
+        ' every study and left the last one loaded, so with several the chosen study is run again.
+        If NumberStudies > 1 Then StudyComboBox_SelectedIndexChanged(sender, e) Else Diagrammzeichnen()
     End Sub
 
     Private Sub InsertButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertButton.Click

@@ -275,7 +275,7 @@ Partial Class CalibrationResultForm
         Me.ChangeParameterButton.TabIndex = 8
         Me.ChangeParameterButton.Text = "Change Parameters"
         Me.ChangeParameterButton.UseVisualStyleBackColor = True
-        Me.ChangeParameterButton.Visible = False
+        Me.ChangeParameterButton.Visible = True
         '
         'CancelButton3
         '
