@@ -337,6 +337,56 @@ Public Class CalibrationTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SaveAndSaveAllWriteChartsTextsAndScript()
+        Dim r = Calibrate()
+        Dim folder = NewFolder()
+        ' Save: the chart of the open tab as JPEG, the statistics and the report as text.
+        Dim files = {"Calibration.jpeg", "Measured Predicted Data.jpeg", "Calibration_Statistics.txt", "Calibration_Report.txt"}.Select(Function(f) Path.Combine(folder, f)).ToArray()
+        For page = 0 To 3
+            r.TabControl1.SelectedIndex = page
+            Using dialogs As New DialogAnswers(files(page))
+                r.SpeichernToolStripButton.PerformClick()
+            End Using
+        Next
+        Assert.True(IsJpeg(files(0)) AndAlso IsJpeg(files(1)))
+        Dim statistics = File.ReadAllText(files(2))
+        Assert.Contains("Calibration: Statistics", statistics)
+        Assert.Contains(vbTab & "Study 1" & vbTab & "Study 2" & vbTab & "All Data", statistics)
+        Assert.Contains(CStr(r.StatistikStudyDataGrid.Item(2, 5).Value), statistics)
+        Assert.Equal(r.ReportRTB.Text.Replace(vbCr, ""), File.ReadAllText(files(3)).Replace(vbCr, ""))
+
+        ' Save All into a folder: per study both charts (also on a log scale) and the statistics,
+        ' then the statistics details, the report and the script workbook.
+        Dim all = NewFolder()
+        Module1.RememberMyLastPath = all
+        Using dialogs As New DialogAnswers()
+            r.SaveAllToolStripButton1.PerformClick()
+            Assert.Equal({"Browse For Folder"}, dialogs.Dialogs)
+        End Using
+        Dim written = Directory.GetFiles(all).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray()
+        Assert.Equal({"CalibrationChart_logscale_Study1.jpeg", "CalibrationChart_logscale_Study2.jpeg", "CalibrationChart_Study1.jpeg", "CalibrationChart_Study2.jpeg",
+                      "Predicted-MeasuredChart_Study1.jpeg", "Predicted-MeasuredChart_Study2.jpeg", "Report.txt", "ScriptFile.xlsx",
+                      "Statistics_Study1.txt", "Statistics_Study2.txt", "StatisticsDetails.txt"}, written)
+        Assert.True(Directory.GetFiles(all, "*.jpeg").All(AddressOf IsJpeg))
+        Dim details = File.ReadAllText(Path.Combine(all, "StatisticsDetails.txt")).Replace(vbCr, "")
+        Assert.Contains("Study 2 - Conc 3" & vbLf & "Time" & vbTab & "Observed" & vbTab & "Calculated" & vbLf & "1" & vbTab & "14" & vbTab, details)
+        ' Each study's statistics file holds that study's treatments.
+        Assert.DoesNotContain("Conc 4", File.ReadAllText(Path.Combine(all, "Statistics_Study2.txt")))
+        Assert.Contains(vbTab & "Conc 4 O" & vbTab & "Conc 4 C", File.ReadAllText(Path.Combine(all, "Statistics_Study1.txt")))
+        ' The screen is back on study 1 and its tab.
+        Assert.Equal(0, r.StudyComboBox.SelectedIndex)
+        Assert.Equal(10, r.CaliChart.Series.Count)
+        Assert.Equal(5, r.StatistikDataGrid.ColumnCount)
+        Assert.Equal(3, r.TabControl1.SelectedIndex)
+        r.Close()
+    End Sub
+
+    Private Shared Function IsJpeg(file As String) As Boolean
+        Dim bytes = IO.File.ReadAllBytes(file)
+        Return bytes.Length > 1000 AndAlso bytes(0) = &HFF AndAlso bytes(1) = &HD8
+    End Function
+
     ''' <summary>The objective with only list item <paramref name="item"/> checked.</summary>
     Private Shared Function Objective(t As Test, item As Integer, x As Double()) As Double
         For i = 0 To t.ObjCheckedListBox.Items.Count - 1

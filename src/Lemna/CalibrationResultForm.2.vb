@@ -603,8 +603,9 @@ Partial Public Class CalibrationResultForm
 
 
             If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                ' PlainText saving drops all font formatting.
-                ReportRTB.SaveFile(SaveFileDialog1.FileName, RichTextBoxStreamType.PlainText)
+                ' Plain text without font formatting, as RichTextBox.SaveFile writes it on Windows
+                ' (Mono's writes ASCII only and breaks the wrapped lines).
+                File.WriteAllText(SaveFileDialog1.FileName, ReportRTB.Text.Replace(vbLf, vbCrLf), Encoding.Default)
                 RememberMyLastPath = System.IO.Path.GetDirectoryName(SaveFileDialog1.FileName)
             End If
         End If

@@ -69,7 +69,6 @@ Partial Public Class CalibrationResultForm
         Dim FileName As String = ""
         browser.SelectedPath = RememberMyLastPath
         Dim SelectedTabIndex As Integer = TabControl1.SelectedIndex
-        Dim SelectedStudyComboBoxIndex As Integer = StudyComboBox.SelectedIndex
         ' These values are taken before the dialog opens. They are restored whether the user
         ' confirms or cancels.
         Dim LogScaleBefor As Boolean = LogScale
@@ -83,7 +82,7 @@ Partial Public Class CalibrationResultForm
                     ' This also raises SelectedIndexChanged, which shows or hides the axis menu
                     ' items for every tab in turn.
                     TabControl1.SelectedIndex = Tabindex
-                    FileName = browser.SelectedPath & "\" & ReplaceSpaces(TabControl1.TabPages(Tabindex).Text)
+                    FileName = browser.SelectedPath & "/" & ReplaceSpaces(TabControl1.TabPages(Tabindex).Text)
 
                     Select Case Tabindex
 
@@ -109,7 +108,7 @@ Partial Public Class CalibrationResultForm
 
                             Diagrammzeichnen()
 
-                            ' For example, study 2 gives "<folder>\<tab
+                            ' For example, study 2 gives "<folder>/<tab
                             ' text>_logscale_Study2.jpeg".
                             FileName = FileName & "_logscale_Study" & StudyIndex.ToString & ".jpeg"
                             ' The chart goes through a memory stream into a Bitmap. The nested
@@ -128,7 +127,7 @@ Partial Public Class CalibrationResultForm
 
                             ' The name is built again from the folder, because FileName already
                             ' ends in "_logscale_StudyN.jpeg" at this point.
-                            FileName = browser.SelectedPath & "\" & ReplaceSpaces(TabControl1.TabPages(Tabindex).Text) & "_Study" & StudyIndex.ToString & ".jpeg"
+                            FileName = browser.SelectedPath & "/" & ReplaceSpaces(TabControl1.TabPages(Tabindex).Text) & "_Study" & StudyIndex.ToString & ".jpeg"
                             Using ImageStream As New MemoryStream()
                                 CaliChart.SaveImage(ImageStream, System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg)
                                 Using pic As Bitmap = New Bitmap(ImageStream)
@@ -147,6 +146,8 @@ Partial Public Class CalibrationResultForm
 
                         Case 2
                             TxtStatisticDetails(browser.SelectedPath & "\" & "StatisticsDetails.txt")
+                            ' The statistics grids are filled for the study of this pass.
+                            DGVStatisticArray(StudyIndex)
 
                             FileName = FileName & "_Study" & StudyIndex.ToString & ".txt"
                             Dim SBMyText As New StringBuilder
@@ -217,7 +218,7 @@ Partial Public Class CalibrationResultForm
 
                         Case 3
                             FileName = FileName & ".txt"
-                            ReportRTB.SaveFile(FileName, RichTextBoxStreamType.PlainText)
+                            File.WriteAllText(FileName, ReportRTB.Text.Replace(vbLf, vbCrLf), Encoding.Default)
                     End Select
                 Next
             Next
@@ -228,12 +229,11 @@ Partial Public Class CalibrationResultForm
             RememberMyLastPath = browser.SelectedPath
         End If
 
-        ' LogScale is restored first. A changed combo box index raises SelectedIndexChanged, which
-        ' redraws, and that redraw must use the user's own scale setting.
+        ' LogScale is restored first, as the redraw must use the user's own scale setting. The
+        ' passes above left the last study loaded while the combo box index stayed unchanged, so
+        ' with several studies the chosen one is run and drawn again.
         LogScale = LogScaleBefor
-        ' The combo box index is 0-based and studies are 1-based, so this index n selects study n
-        ' + 1.
-        StudyComboBox.SelectedIndex = SelectedStudyComboBoxIndex
+        If NumberStudies > 1 Then StudyComboBox_SelectedIndexChanged(sender, e)
         TabControl1.SelectedIndex = SelectedTabIndex
 
     End Sub
