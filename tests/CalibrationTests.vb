@@ -382,6 +382,81 @@ Public Class CalibrationTests
         r.Close()
     End Sub
 
+    <Fact>
+    Public Sub CopyAndTheChartMenu()
+        Dim r = Calibrate()
+        ' Copy: the statistics grid and the report as text (the chart of tab 0 goes as a picture,
+        ' which Mono's clipboard does not give back to the same program).
+        r.TabControl1.SelectedIndex = 2
+        r.KopierenToolStripButton.PerformClick()
+        Assert.Contains("Chi-Quadrat" & vbTab & CStr(r.StatistikDataGrid.Item(0, 0).Value), Clipboard.GetText())
+        r.TabControl1.SelectedIndex = 3
+        r.KopierenToolStripButton.PerformClick()
+        Assert.Equal(r.ReportRTB.Text, Clipboard.GetText())
+        r.TabControl1.SelectedIndex = 0
+
+        ' The chart's menu, opened on the chart.
+        ChartMenu(r, r.HToolStripMenuItem)
+        Assert.True(r.CaliChart.Series.All(Function(s) Not s.IsVisibleInLegend))
+        Assert.Equal("Show Legend", r.HToolStripMenuItem.Text)
+        ChartMenu(r, r.AxisToolStripMenuItem)
+        ChartMenu(r, r.AxisYToolStripMenuItem)
+        Assert.False(r.CaliChart.ChartAreas(0).AxisX.MajorGrid.Enabled Or r.CaliChart.ChartAreas(0).AxisY.MajorGrid.Enabled)
+        ' Copy data: measured fronds, then the model per hour (StudyA: days 0 to 7).
+        ChartMenu(r, r.CopyDataIntoClipboarcToolStripMenuItem)
+        Dim lines = Clipboard.GetText().Replace(vbCr, "").Split(ChrW(10))
+        Assert.Equal("7" & vbTab & "207" & vbTab & "183" & vbTab & "90" & vbTab & "13" & vbTab & "10" & vbTab, lines(5))
+        Assert.Equal("Predicted Data (Frond Number)", lines(6))
+        Assert.StartsWith(Module1.t(168).ToString & vbTab & Module1.ErgebnisMatrix(168, 0).ToString & vbTab, lines(8 + 168))
+        ChartMenu(r, r.CopyDataIntoClipboarcToolStripMenuItem)
+        Assert.Equal(String.Join(vbLf, lines), Clipboard.GetText().Replace(vbCr, ""))
+        ' Log scale: the frond axis from 10 to 1000.
+        ChartMenu(r, r.LogScaleToolStripMenuItem)
+        Dim y = r.CaliChart.ChartAreas(0).AxisY
+        Assert.True(y.IsLogarithmic)
+        Assert.Equal({10.0, 1000}, {y.Minimum, y.Maximum})
+        ChartMenu(r, r.LogScaleToolStripMenuItem)
+        Assert.False(r.CaliChart.ChartAreas(0).AxisY.IsLogarithmic)
+
+        ' Format Axis shows the axes of the chart and sets new ones.
+        ChartMenu(r, r.FormatAxisToolStripMenuItem)
+        Dim format = My.MyProject.Forms.FormateAxisForm
+        Assert.Equal({0.0, 7, 1, 0, 210}, Enumerable.Range(0, 5).Select(Function(i) CDbl(format.FormatDataGridView.Item(1, i).Value)))
+        format.FormatDataGridView.Item(1, 1).Value = "5"
+        format.FormatDataGridView.Item(1, 4).Value = "100"
+        format.OKButton.PerformClick()
+        Assert.Equal({5.0, 100}, {r.CaliChart.ChartAreas(0).AxisX.Maximum, r.CaliChart.ChartAreas(0).AxisY.Maximum})
+        format.Close()
+
+        ' Change Color: the 10 µg/L treatment's colour is picked in the colour dialog.
+        ChartMenu(r, r.ChangeColorToolStripMenuItem)
+        Dim colours = My.MyProject.Forms.ChangeColorConcForm
+        colours.ColorDialog1.Color = Color.Orange
+        colours.ConcColorDataGridView.CurrentCell = colours.ConcColorDataGridView.Item(2, 1)
+        Using dialogs As New DialogAnswers()
+            GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(colours.ConcColorDataGridView, {New DataGridViewCellEventArgs(2, 1)})
+        End Using
+        colours.OKButton.PerformClick()
+        Assert.Equal(Color.Orange.ToArgb(), r.CaliChart.Series(1).Color.ToArgb())
+        Assert.Equal(Color.Orange.ToArgb(), r.CaliChart.Series(6).MarkerColor.ToArgb())
+        Assert.Equal(Color.Orange.ToArgb(), r.PredictedMeasuredChart.Series(1).Color.ToArgb())
+        r.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Opens the calibration chart's menu as a right click does (the window message for a context
+    ''' menu, so that the menu knows its source control) and clicks one of its items.
+    ''' </summary>
+    Private Shared Sub ChartMenu(r As CalibrationResultForm, item As ToolStripMenuItem)
+        Const WM_CONTEXTMENU = &H7B
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(r.CaliChart, {Message.Create(r.CaliChart.Handle, WM_CONTEXTMENU, r.CaliChart.Handle, New IntPtr(-1))})
+        Assert.Same(r.CaliChart, r.ContextMenuStrip1.SourceControl)
+        item.PerformClick()
+        r.ContextMenuStrip1.Close()
+    End Sub
+
     Private Shared Function IsJpeg(file As String) As Boolean
         Dim bytes = IO.File.ReadAllBytes(file)
         Return bytes.Length > 1000 AndAlso bytes(0) = &HFF AndAlso bytes(1) = &HD8

@@ -2,8 +2,8 @@ Namespace Lemna
 Partial Public Class CalibrationResultForm
     Inherits System.Windows.Forms.Form
 
-    Private Legende As Boolean
-    Dim Hilfslinien(1) As Boolean
+    Private Legende As Boolean = True
+    Dim Hilfslinien() As Boolean = {True, True}
     Dim Zwischenablage As New RichTextBox
     Private iPageNum, iOffset As Integer
 
@@ -209,6 +209,7 @@ Partial Public Class CalibrationResultForm
 
     Private Sub CopyDataIntoClipboarcToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CopyDataIntoClipboarcToolStripMenuItem.Click
         My.Computer.Clipboard.Clear()
+        Zwischenablage.Clear()
 
         ' In Abhängigkeit von der Aufrufenden Komponente wird ausgabe festgelegt
         If (ContextMenuStrip1.SourceControl Is CaliChart) Then
@@ -237,9 +238,10 @@ Partial Public Class CalibrationResultForm
             Next
             Zwischenablage.AppendText(vbNewLine)
 
-            ' This branch lists every computed step with its time t(j). The other branch samples
-            ' the prediction only at the measurement times.
-            For j As Integer = 0 To Schritte - 1
+            ' This branch lists every computed step with its time t(j), the rows the chart draws
+            ' (Schritte is not set by a calibration). The other branch samples the prediction only
+            ' at the measurement times.
+            For j As Integer = 0 To 24 * AnzahlTage
                 Zwischenablage.AppendText(t(j).ToString & vbTab)
                 For k As Integer = 0 To AnzahlKonzentrationen - 1
 
