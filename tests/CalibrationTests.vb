@@ -444,6 +444,46 @@ Public Class CalibrationTests
         r.Close()
     End Sub
 
+    <Fact>
+    Public Sub ConfidenceIntervalsFromTheLikelihoodProfile()
+        Dim t = OpenCalibration()
+        AddStudies(t, "StudyA.xlsx", "StudyB.xlsx")
+        ' b up to 10 (at 1000 the Hill term overflows to NaN).
+        t.FitDataGrid.Item(3, 4).Value = "10"
+        t.StartButton.PerformClick()
+        Dim r = My.MyProject.Forms.CalibrationResultForm
+        Dim file = Path.Combine(NewFolder(), "ConfidenceIntervals.txt")
+        Using dialogs As New DialogAnswers(file)
+            r.CIButton.PerformClick()
+            Assert.Equal({"Save As"}, dialogs.Dialogs)
+        End Using
+        Assert.Equal("Calculate Confidence Intervals", r.CIButton.Text)
+        Assert.Equal({0}, t.ObjCheckedListBox.CheckedIndices.Cast(Of Integer)())
+        Dim lines = IO.File.ReadAllLines(file)
+        ' Log likelihood n/2 ln(squares) at the optimum, n = 40 data of both studies.
+        Assert.Contains("Corresponding LogLikelihood - Value: " & vbTab & (20 * Math.Log(Module1.calisol(1))).ToString, lines)
+        Dim table = lines.SkipWhile(Function(l) l <> "Parameter" & vbTab & "Value" & vbTab & "Lower Bound" & vbTab & "Upper Bound").Skip(1).Take(3).
+            Select(Function(l) l.Split(ChrW(9))).ToArray()
+        Assert.Equal({"P", "EC50int", "b"}, table.Select(Function(c) c(0)))
+        ' By hand, EC50int with P and b at their optimum: 40 ln(squares(x) / squares) = 3.841 at
+        ' the bounds, found by bisection of the least squares.
+        Dim x = {3.5, Module1.calisol(3), 1, Module1.calisol(5), Module1.calisol(6), 0, 1, 0}
+        Dim target = Module1.calisol(1) * Math.Exp(3.841433 / 40)
+        For Each side In {1, 2}
+            Dim inside = Module1.calisol(5), outside = If(side = 1, 20.0, 32.0)
+            For i = 1 To 40
+                x(3) = (inside + outside) / 2
+                If Objective(t, 0, x) < target Then inside = x(3) Else outside = x(3)
+            Next
+            Assert.Equal(inside, CDbl(table(1)(1 + side)), 2)
+        Next
+        Assert.True(CDbl(table(0)(2)) < Module1.calisol(3) AndAlso Module1.calisol(3) < CDbl(table(0)(3)))
+        Assert.True(CDbl(table(2)(2)) < Module1.calisol(6) AndAlso Module1.calisol(6) < CDbl(table(2)(3)))
+        Assert.Contains("Joint Confidence Region", lines)
+        r.Close()
+        t.Close()
+    End Sub
+
     ''' <summary>
     ''' Opens the calibration chart's menu as a right click does (the window message for a context
     ''' menu, so that the menu knows its source control) and clicks one of its items.

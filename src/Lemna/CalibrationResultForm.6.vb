@@ -92,7 +92,11 @@ Partial Public Class CalibrationResultForm
         Dim solutionarray(10) As Double
 
         'Save Optimalvalue to array
-        Test.ObjCheckedListBox.SetItemChecked(7, True)
+        ' Only list item 7, the log likelihood, stays checked: the other objectives would be
+        ' added into it.
+        For index = 0 To Test.ObjCheckedListBox.Items.Count - 1
+            Test.ObjCheckedListBox.SetItemChecked(index, index = 7)
+        Next
         ' Objective at the calibrated optimum, taken from calisol slots 2-9; every profile
         ' statistic is measured against it. List item 7 is checked just before this and again
         ' before the profiling loop, so both use the same selection.

@@ -17,11 +17,13 @@ Partial Public Class CalibrationResultForm
     ''' <remarks></remarks>
     Dim MCResult(10000, 10) As Double
     ''' <summary>
-    ''' Rows with column 4 unchecked get equal lower and upper bounds from column 1, which pins that
-    ''' parameter to its value. Checked rows take their bounds from columns 2 and 3.
+    ''' Back to the best fit: the start values are the calibrated ones. Rows with column 4
+    ''' unchecked get equal lower and upper bounds from column 1, which pins that parameter to its
+    ''' value. Checked rows take their bounds from columns 2 and 3.
     ''' </summary>
     Public Sub Reload()
         For i = 0 To Test.FitDataGrid.RowCount - 1
+            Startwerte(i) = calisol(i + 2)
             If Test.FitDataGrid.Item(4, i).Value = False Then
                 ObereGrenzen(i) = Test.FitDataGrid.Item(1, i).Value
                 UntereGrenzen(i) = ObereGrenzen(i)
