@@ -81,6 +81,25 @@ Public Class CalibrationTests
     End Sub
 
     <Fact>
+    Public Sub CancelReturnsToCalibrationAndClosingItToTheStartForm()
+        Dim t = OpenCalibration()
+        AddStudies(t, "StudyA.xlsx")
+        t.StartButton.PerformClick()
+        Dim r = My.MyProject.Forms.CalibrationResultForm
+        Assert.True(r.Visible And Not t.Visible And Not My.MyProject.Forms.Infoscreen.Visible)
+        r.CancelButton3.PerformClick()
+        Assert.True(t.Visible)
+        Assert.True(r.IsDisposed)
+        ' The calibration screen keeps its study and result for another run.
+        Assert.Equal(1, t.StudyNameListView.Items.Count)
+        Assert.Contains("Calibration Results", t.ReportTextBox.Text)
+        t.CancelButton2.PerformClick()
+        Assert.True(t.IsDisposed)
+        Assert.True(My.MyProject.Forms.Infoscreen.Visible)
+        Assert.False(Module1.CalibrationButtonClick)
+    End Sub
+
+    <Fact>
     Public Sub StartCalibrationRecoversTheParametersAndShowsTheResultScreen()
         Dim t = OpenCalibration()
         AddStudies(t, "StudyA.xlsx", "StudyB.xlsx")
