@@ -209,6 +209,13 @@ Public Class CalibrationTests
         Assert.InRange(b, 1.5, 4.0)
         Dim ssq = Enumerable.Range(0, 4).Sum(Function(i) (inh(i) - conc(i) ^ b / (ec50 ^ b + conc(i) ^ b)) ^ 2)
         Assert.True(ssq < 0.01, ssq.ToString)
+        ' From the dry weights (DW in the button's menu), here a tenth of the fronds: the same.
+        t.FitDataGrid.Item(1, 3).Value = "40"
+        t.FitDataGrid.Item(1, 4).Value = "2"
+        t.CalhbComboBox.SelectedIndex = 1
+        t.ProposeButton.PerformClick()
+        Assert.Equal(ec50, CDbl(t.FitDataGrid.Item(1, 3).Value), 3)
+        Assert.Equal(b, CDbl(t.FitDataGrid.Item(1, 4).Value), 3)
         t.Close()
     End Sub
 

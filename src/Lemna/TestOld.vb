@@ -485,16 +485,16 @@ Partial Public Class Test
         ReDim Obj.conc(NumberTreatments(r) - 1)
         ReDim Obj.survival(NumberTreatments(r) - 1)
         ' The study shown in ExpDataGrid (r) is used. Treatment columns start at 4 in groups of three.
-        ' With SelectedIndex 0, the test picks columns 5, 8, 11 and so on, and reads each
-        ' concentration from the column to its left.
-        For i As Integer = 4 To 3 * NumberTreatments(r) - 1
-            If i Mod 3 = CalhbComboBox.SelectedIndex + 2 Then
+        ' SelectedIndex 0 (FN) picks columns 5, 8, 11 and so on, 1 (DW) columns 6, 9, 12, and
+        ' each concentration is read from the first column of the treatment.
+        For i As Integer = 4 To 3 * NumberTreatments(r)
+            If i Mod 3 = (CalhbComboBox.SelectedIndex + 2) Mod 3 Then
                 ' "-" marks a missing entry. A treatment is skipped when its first-row or
                 ' last-time-point cell holds one.
                 If Not ExpDataGrid.Item(i, 0).Value.ToString = "-" _
                     And Not ExpDataGrid.Item(i, NumberTimePoints(r) + 3).Value.ToString = "-" Then
                     Obj.n += 1
-                    Obj.conc(Obj.n - 1) = CDbl(ExpDataGrid.Item(i - 1, 0).Value)
+                    Obj.conc(Obj.n - 1) = CDbl(ExpDataGrid.Item(i - 1 - CalhbComboBox.SelectedIndex, 0).Value)
                     ' The row NumberTimePoints(r) + 3 holds the final value as a percentage,
                     ' stored here as a fraction. For example, 85 becomes 0.85.
                     Obj.survival(Obj.n - 1) = CDbl(ExpDataGrid.Item(i, NumberTimePoints(r) + 3).Value) / 100
