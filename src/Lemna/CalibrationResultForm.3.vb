@@ -14,18 +14,11 @@ Partial Public Class CalibrationResultForm
                 ' Every row and column of the table is separated by a tab, so the copied data
                 ' pastes into spreadsheet cells.
                 CaliChart.SaveImage(BildAsMemoryStream, System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg)
+                ' Drawn directly: through the clipboard (Mono's gives no picture back) it failed.
                 Using Bild As New Bitmap(BildAsMemoryStream)
-                    Clipboard.SetImage(Bild)
+                    e.Graphics.DrawImage(Bild, 0, 0)
                 End Using
             End Using
-            ' The image is read back from the clipboard because Bild is disposed when the Using
-            ' block ends. Printing this tab therefore overwrites whatever the user had on the
-            ' clipboard.
-            Dim GespeichertesBild As Bitmap = Windows.Forms.Clipboard.GetDataObject.GetData("Bitmap", True)
-
-            'Kopie des Bildes zeichnen
-            e.Graphics.DrawImage(GespeichertesBild, 0, 0)
-            GespeichertesBild.Dispose()
         End If
 
         If (TabControl1.SelectedIndex = 1) Then
@@ -33,15 +26,9 @@ Partial Public Class CalibrationResultForm
             Using BildAsMemoryStream As New System.IO.MemoryStream()
                 PredictedMeasuredChart.SaveImage(BildAsMemoryStream, System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg)
                 Using Bild As New Bitmap(BildAsMemoryStream)
-                    Clipboard.SetImage(Bild)
-
+                    e.Graphics.DrawImage(Bild, 0, 0)
                 End Using
             End Using
-            Dim GespeichertesBild As Bitmap = Windows.Forms.Clipboard.GetDataObject.GetData("Bitmap", True)
-
-            'Kopie des Bildes zeichnen
-            e.Graphics.DrawImage(GespeichertesBild, 0, 0)
-            GespeichertesBild.Dispose()
         End If
 
         If (TabControl1.SelectedIndex = 2) Then
@@ -52,7 +39,7 @@ Partial Public Class CalibrationResultForm
                 Dim Spalten As Integer = .Columns.Count
                 Dim Zeilen As Integer = .Rows.Count
                 Dim Breite As Integer = 0
-                Dim Laenge As Integer = 0
+                Dim Laenge As Integer = .ColumnHeadersHeight
 
                 'Berechnung der Grundfläche Gesamt
                 For C As Integer = 0 To Spalten - 1
@@ -60,8 +47,7 @@ Partial Public Class CalibrationResultForm
                     ' affects the bitmap size.
                     Breite = Breite + .Columns.Item(C).Width
                 Next
-                ' Laenge is only the sum of the row heights. With no rows it stays 0, and New
-                ' Bitmap with a height of 0 throws.
+                ' Laenge is the height of the header and the rows, which DrawToBitmap draws.
                 For Z As Integer = 0 To Zeilen - 1
                     Laenge = Laenge + .Rows.Item(Z).Height
                 Next
