@@ -650,9 +650,16 @@ Public Class CalibrationTests
         t.Close()
     End Sub
 
+    Private Shared ReadOnly OutputRoot As String = Path.Combine(Path.GetTempPath(), "CalibrationTests")
+
+    ''' <summary>Removes the folders of an earlier run.</summary>
+    Shared Sub New()
+        If Directory.Exists(OutputRoot) Then Directory.Delete(OutputRoot, True)
+    End Sub
+
     ''' <summary>A new empty folder under the temporary folder.</summary>
     Private Shared Function NewFolder() As String
-        Dim folder = Path.Combine(Path.GetTempPath(), "CalibrationTests", Guid.NewGuid().ToString("N"))
+        Dim folder = Path.Combine(OutputRoot, Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         Return folder
     End Function
