@@ -488,8 +488,9 @@ Partial Public Class CalibrationResultForm
             WorsePictureBox.Visible = True
         End If
 
-        ' Redraws the charts after the new objective value has been computed.
-        Diagrammzeichnen()
+        ' Redraws the charts after the new objective value has been computed. The objective ran
+        ' every study and left the last one loaded, so with several the chosen study is run again.
+        If NumberStudies > 1 Then StudyComboBox_SelectedIndexChanged(sender, e) Else Diagrammzeichnen()
     End Sub
 
     Private Sub InsertButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertButton.Click
@@ -603,8 +604,9 @@ Partial Public Class CalibrationResultForm
 
 
             If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                ' PlainText saving drops all font formatting.
-                ReportRTB.SaveFile(SaveFileDialog1.FileName, RichTextBoxStreamType.PlainText)
+                ' Plain text without font formatting, as RichTextBox.SaveFile writes it on Windows
+                ' (Mono's writes ASCII only and breaks the wrapped lines).
+                File.WriteAllText(SaveFileDialog1.FileName, ReportRTB.Text.Replace(vbLf, vbCrLf), Encoding.Default)
                 RememberMyLastPath = System.IO.Path.GetDirectoryName(SaveFileDialog1.FileName)
             End If
         End If

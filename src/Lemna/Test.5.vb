@@ -414,8 +414,7 @@ Partial Public Class Test
         KpwTextBox.Text = TKDataGrid.Item(1, 0).Value.ToString()
 
         For k = 0 To TKDataGrid.RowCount - 1
-            ' Row 0 of TKDataGrid also feeds the Kpw box. FitDataGrid holds the rows of TKDataGrid
-            ' in the same order (Test_Load).
+            ' FitDataGrid holds the TKDataGrid rows in the same order, K_w:p in row 0.
             FitDataGrid.Item(1, k).Value = TKDataGrid.Item(1, k).Value
         Next k
 
