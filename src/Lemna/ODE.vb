@@ -792,6 +792,10 @@ Public Module ODE
 
         Dim i As Integer = 0
         Dim counter As Integer = 1
+        ' Every run fills the bar from 0, also when the safety margin, a calibration or another
+        ' screen calls the model again after Start Application.
+        My.Forms.PredForm.CalculationProgressBar.Maximum = (AnzahlKonzentrationen + 1) * (AnzahlTage + 1)
+        My.Forms.PredForm.CalculationProgressBar.Value = 0
         For k As Integer = 0 To AnzahlKonzentrationen
             HelpBmass = -1
             HelpPagg = -1
@@ -821,8 +825,8 @@ Public Module ODE
 
                     If j Mod (1 * 24) = 0 Then
                         HelpPagg = HelpPagg + 1
-                        ' ProgressBar.Value may not exceed Maximum. The bar advances AnzahlTage+1
-                        ' times per concentration, so Maximum must cover that for every k.
+                        ' The bar advances AnzahlTage+1 times per concentration, which the
+                        ' Maximum set above covers.
                         My.Forms.PredForm.CalculationProgressBar.Value += 1
                     End If
                     If j = CInt(ResettingTimePoint(i, k)) * 24 + 1 Then
