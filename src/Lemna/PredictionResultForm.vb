@@ -579,7 +579,6 @@ Public Class PredictionResultForm
                 ' concentration is marked done and its bracket is kept.
                 If DiffUnten(i) * DiffOben(i) > 0 Then
                     Fertig(i) = 1
-                    i = i + 1
                 Else
                     Mittelwert(i) = (Untergrenze(i) + Obergrenze(i)) / 2
                     Multiplikationsfaktor(i) = Mittelwert(i)
