@@ -43,6 +43,10 @@ Partial Public Class PredForm
 
     End Sub
 
+    Private Sub NutrientFunctionComboBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles NutrientFunctionComboBox.SelectedIndexChanged
+        NutrientFunction = NutrientFunctionComboBox.SelectedIndex
+    End Sub
+
     Private Sub PhotoFactorCheckBox_CheckedChanged(sender As Object, e As EventArgs) Handles PhotoFactorCheckBox.CheckedChanged
 
         If PhotoFactorCheckBox.Checked = True Then
