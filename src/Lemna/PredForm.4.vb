@@ -537,10 +537,10 @@ Partial Public Class PredForm
         Next
         builder.AppendLine()
         For i As Double = 0 To Schritte / Format Step 1
-            ' Area multiplies the same frond count by AperBM.
-            builder.Append(t(Format * i).ToString("0.000") & vbTab + (ErgebnisMatrix(Format * i, 0) * AperBM).ToString("0.000") + vbTab)
+            ' Area is the biomass (fronds times MassperFrond) times AperBM, as in the chart.
+            builder.Append(t(Format * i).ToString("0.000") & vbTab + (ErgebnisMatrix(Format * i, 0) * MassperFrond * AperBM).ToString("0.000") + vbTab)
             For spalte As Integer = 1 To AnzahlKonzentrationen
-                builder.Append((ErgebnisMatrix(Format * i, spalte) * AperBM).ToString("0.000") + vbTab)
+                builder.Append((ErgebnisMatrix(Format * i, spalte) * MassperFrond * AperBM).ToString("0.000") + vbTab)
             Next
             builder.AppendLine()
         Next

@@ -176,7 +176,7 @@ Partial Public Class PredForm
                     End If
                     ' Column 0 of ErgebnisMatrix is the control and column 1 the exposed
                     ' population. Biomass is the frond count times MassperFrond.
-                    builder.Append((ErgebnisMatrix(Format * i, 1) * MassperFrond).ToString("0.000000000") + vbTab + ErgebnisMatrix(Format * i, 1).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 1) * AperBM).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 0) * MassperFrond).ToString("0.000000000") + vbTab + ErgebnisMatrix(Format * i, 0).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 0) * MassperFrond * AperBM).ToString("0.000000000") + vbTab + ResultEffectMatrix(Format * i, 1).ToString("0.000000000"))
+                    builder.Append((ErgebnisMatrix(Format * i, 1) * MassperFrond).ToString("0.000000000") + vbTab + ErgebnisMatrix(Format * i, 1).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 1) * MassperFrond * AperBM).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 0) * MassperFrond).ToString("0.000000000") + vbTab + ErgebnisMatrix(Format * i, 0).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 0) * MassperFrond * AperBM).ToString("0.000000000") + vbTab + ResultEffectMatrix(Format * i, 1).ToString("0.000000000"))
                     builder.AppendLine()
                 Next
             Else
@@ -193,7 +193,7 @@ Partial Public Class PredForm
                     If IncludeDamage = True Then
                         builder.Append(DamageMatrix(Format * i, 1).ToString + vbTab)
                     End If
-                    builder.Append((ErgebnisMatrix(Format * i, 1) * MassperFrond).ToString("0.000000000") + vbTab + ErgebnisMatrix(Format * i, 1).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 1) * AperBM).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 0) * MassperFrond).ToString("0.000000000") + vbTab + ErgebnisMatrix(Format * i, 0).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 0) * MassperFrond * AperBM).ToString("0.000000000") + vbTab + ResultEffectMatrix(Format * i, 1).ToString("0.000000000"))
+                    builder.Append((ErgebnisMatrix(Format * i, 1) * MassperFrond).ToString("0.000000000") + vbTab + ErgebnisMatrix(Format * i, 1).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 1) * MassperFrond * AperBM).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 0) * MassperFrond).ToString("0.000000000") + vbTab + ErgebnisMatrix(Format * i, 0).ToString("0.000000000") + vbTab + (ErgebnisMatrix(Format * i, 0) * MassperFrond * AperBM).ToString("0.000000000") + vbTab + ResultEffectMatrix(Format * i, 1).ToString("0.000000000"))
                     builder.AppendLine()
                 Next
 
