@@ -169,8 +169,9 @@ Public Class PredictionResultForm
                             PredictionChart.Series(j - 1).Points.AddXY(t(k), KonzentrationsMatrix(k, j))
                         Next
                     Else
+                        ' Beyond 485 days the results are daily while the exposure stays hourly.
                         For k = 0 To TempSchritte
-                            PredictionChart.Series(j - 1).Points.AddXY(t(k), KonzentrationsMatrix(k, j))
+                            PredictionChart.Series(j - 1).Points.AddXY(t(k), KonzentrationsMatrix(24 * k, j))
                         Next
                     End If
                     PredictionChart.Series(j - 1).Color = PredColorVector(j)
