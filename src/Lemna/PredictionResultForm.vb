@@ -441,11 +441,12 @@ Public Class PredictionResultForm
 
     Private Sub CopyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopyToolStripMenuItem.Click
         ' The Bitmap is used only inside both Using blocks, because a Bitmap built from a stream
-        ' needs that stream open for its whole lifetime.
+        ' needs that stream open for its whole lifetime. Mono's clipboard keeps the object it is
+        ' given, so it gets a copy that outlives them.
         Using Speicher As New IO.MemoryStream()
             PredictionChart.SaveImage(Speicher, ChartImageFormat.Jpeg)
             Using Bild As New Bitmap(Speicher)
-                Clipboard.SetImage(Bild)
+                Clipboard.SetImage(New Bitmap(Bild))
             End Using
         End Using
     End Sub
@@ -678,10 +679,11 @@ Public Class PredictionResultForm
     End Sub
 
     Private Sub KopierenToolStripButton_Click(sender As Object, e As EventArgs) Handles KopierenToolStripButton.Click
+        ' Mono's clipboard keeps the object it is given, so it gets a copy that outlives Bild.
         Using Speicher As New IO.MemoryStream()
             PredictionChart.SaveImage(Speicher, ChartImageFormat.Jpeg)
             Using Bild As New Bitmap(Speicher)
-                Clipboard.SetImage(Bild)
+                Clipboard.SetImage(New Bitmap(Bild))
             End Using
         End Using
     End Sub
@@ -787,9 +789,9 @@ Public Class PredictionResultForm
             For i = 0 To DiagrammOptionenComboBox.Items.Count - 1
                 DiagrammOptionenComboBox.SelectedIndex = i
                 If i = 2 And LogScale Then
-                    Dateiname = FolderBrowserDialog1.SelectedPath & "\" & DiagrammOptionenComboBox.SelectedItem.ToString() & "_logscale.jpeg"
+                    Dateiname = FolderBrowserDialog1.SelectedPath & "/" & DiagrammOptionenComboBox.SelectedItem.ToString() & "_logscale.jpeg"
                 Else
-                    Dateiname = FolderBrowserDialog1.SelectedPath & "\" & DiagrammOptionenComboBox.SelectedItem.ToString() & ".jpeg"
+                    Dateiname = FolderBrowserDialog1.SelectedPath & "/" & DiagrammOptionenComboBox.SelectedItem.ToString() & ".jpeg"
                 End If
                 Using Speicher As New IO.MemoryStream()
                     PredictionChart.SaveImage(Speicher, ChartImageFormat.Jpeg)
@@ -805,7 +807,7 @@ Public Class PredictionResultForm
                 ' Its event then redraws the growth chart with LogScale on before the image is
                 ' taken.
                 DiagrammOptionenComboBox.SelectedIndex = 2
-                Dateiname = FolderBrowserDialog1.SelectedPath & "\" & DiagrammOptionenComboBox.SelectedItem.ToString() & "_logscale.jpeg"
+                Dateiname = FolderBrowserDialog1.SelectedPath & "/" & DiagrammOptionenComboBox.SelectedItem.ToString() & "_logscale.jpeg"
                 Using Speicher As New IO.MemoryStream()
                     PredictionChart.SaveImage(Speicher, ChartImageFormat.Jpeg)
                     Using Bild As New Bitmap(Speicher)

@@ -112,6 +112,9 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Using bmp As Bitmap = RenderBitmap()
                 bmp.Save(imageStream, ToImageFormat(format))
             End Using
+            ' The program reads the picture back with New Bitmap(stream); Mono reads from the current
+            ' position, GDI+ on Windows from the start.
+            imageStream.Position = 0
         End Sub
 
         ''' <summary>Draws the chart at its current size into a bitmap and writes it to a file.</summary>
