@@ -486,7 +486,7 @@ Partial Class ValidationForm2
         Me.Button1.TabIndex = 108
         Me.Button1.Text = "Sensitivity Analysis"
         Me.Button1.UseVisualStyleBackColor = True
-        Me.Button1.Visible = False
+        Me.Button1.Visible = True
         '
         'ValidationForm2
         '
