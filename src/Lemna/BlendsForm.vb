@@ -595,7 +595,6 @@ Public Class BlendsForm
             End With
         End If
 
-        FontTest.Dispose()
 
     End Sub
 

@@ -870,15 +870,15 @@ Module Module1
         EigenschaftenChart = Ausgabe
     End Function
     ''' <summary>
-    ''' Rejection sampling. x is accepted with probability equal to the normal density at x. x comes
-    ''' straight from Rnd, so every result lies in [0, 1).
+    ''' Rejection sampling. x is drawn uniformly between lower and upper and accepted with
+    ''' probability equal to the normal density at x, so every result lies between the bounds.
     ''' </summary>
     Public Function Rnd_Gauss(ByVal Erwartungswert As Double, ByVal Varianz As Double, ByVal lower As Double, ByVal upper As Double) As Double
         Dim x As Double
         Dim Wahrscheinlichkeitsdichte As Double
         Dim Zufall As Double
         Do
-            x = Rnd()
+            x = lower + (upper - lower) * Rnd()
             Zufall = Rnd()
             Wahrscheinlichkeitsdichte = (Math.Sqrt(2 * Math.PI * Varianz)) ^ (-1) * Math.Exp(-((x - Erwartungswert) ^ 2) / (2 * Varianz))
         Loop While Not Zufall < Wahrscheinlichkeitsdichte
@@ -1017,11 +1017,11 @@ Module Module1
         Next i
     End Function
     ''' <summary>
-    ''' Starts from Daten(0) and scans indices 1 to AnzahlWerte, so both ends are included.
+    ''' Scans Daten(1 to AnzahlWerte). Element 0 is not used.
     ''' </summary>
     Public Function BerechneMinimum(ByVal Daten() As Double, ByVal AnzahlWerte As Integer) As Double
         Dim i As Integer
-        BerechneMinimum = Daten(0)
+        BerechneMinimum = Daten(1)
         For i = 1 To AnzahlWerte
             If BerechneMinimum > Daten(i) Then BerechneMinimum = Daten(i)
         Next i
@@ -1043,11 +1043,11 @@ Module Module1
         Next i
     End Function
     ''' <summary>
-    ''' Starts from Daten(0) and scans indices 1 to AnzahlWerte, so both ends are included.
+    ''' Scans Daten(1 to AnzahlWerte). Element 0 is not used.
     ''' </summary>
     Public Function BerechneMaximum(ByVal Daten() As Double, ByVal AnzahlWerte As Integer) As Double
         Dim i As Integer
-        BerechneMaximum = Daten(0)
+        BerechneMaximum = Daten(1)
         For i = 1 To AnzahlWerte
             If BerechneMaximum < Daten(i) Then BerechneMaximum = Daten(i)
         Next i
@@ -1120,7 +1120,8 @@ Module Module1
         BerechneEmpirischesQuantil = Quantil
     End Function
     ''' <summary>
-    ''' Interpolated quantile at position (n - 1) * p + 1.
+    ''' Interpolated quantile of Daten(1 to AnzahlWerte) at position (n - 1) * p + 1. Element 0 is
+    ''' not used.
     ''' </summary>
     Public Function BerechneInterpoliertesQuantil(ByVal Daten() As Double, ByVal AnzahlWerte As Integer, ByVal p As Double) As Double
         Dim DatenNeu() As Double
@@ -1128,10 +1129,10 @@ Module Module1
         Dim Position As Double
         Dim Quantil As Double
         ReDim DatenNeu(0 To AnzahlWerte)
-        For i = 0 To AnzahlWerte - 1
+        For i = 1 To AnzahlWerte
             DatenNeu(i) = Daten(i)
         Next i
-        Array.Sort(DatenNeu)
+        Array.Sort(DatenNeu, 1, AnzahlWerte)
         Position = (AnzahlWerte - 1) * p + 1
         ' Positions are rounded like CInt, which rounds halves to even. For example, n = 5 and p =
         ' 0.5 give position 3, base index 2 and fraction 1, so the result is DatenNeu(3).

@@ -33,11 +33,11 @@ Public Class SensitivityForm
         extConcTextBox.Multiline = False
         Dim j As Integer = 0
 
-        ' Points are read from index 1. Each segment between points i+1 and i+2 is linearly
+        ' Points are read from index 0. Each segment between points i+1 and i+2 is linearly
         ' interpolated onto the hourly array at index 24 · day. Example: (day 1, 10) and (day 3,
         ' 30) fill indices 24 to 72, with index 48 = 20. Segments whose time does not increase are
         ' skipped.
-        For i As Integer = 0 To Werte
+        For i As Integer = -1 To Werte
             j = 24 * time(i + 1)
 
             If j < 24 * time(i + 2) Then
@@ -59,7 +59,7 @@ Public Class SensitivityForm
         TemperatureTextBox.Multiline = False
 
         Dim j As Integer = 0
-        For i As Integer = 0 To Werte
+        For i As Integer = -1 To Werte
             j = 24 * time(i + 1)
 
             If j < 24 * time(i + 2) Then
@@ -81,7 +81,7 @@ Public Class SensitivityForm
         IrridationTextBox.Multiline = False
         Dim j As Integer = 0
 
-        For i As Integer = 0 To Werte
+        For i As Integer = -1 To Werte
             j = 24 * time(i + 1)
 
             If j < 24 * time(i + 2) Then
@@ -103,7 +103,7 @@ Public Class SensitivityForm
         PhosphateTextBox.Multiline = False
         Dim j As Integer = 0
 
-        For i As Integer = 0 To Werte
+        For i As Integer = -1 To Werte
             j = 24 * time(i + 1)
 
             If j < 24 * time(i + 2) Then
@@ -125,7 +125,7 @@ Public Class SensitivityForm
         NitrateTextBox.Multiline = False
         Dim j As Integer = 0
 
-        For i As Integer = 0 To Werte
+        For i As Integer = -1 To Werte
             j = 24 * time(i + 1)
 
             If j < 24 * time(i + 2) Then
@@ -304,7 +304,6 @@ Public Class SensitivityForm
                     .Font = LBFont
 
                 End With
-                LBFont.Dispose()
 
             Else
                 ANzahlBlendsTextBox.Visible = False
@@ -1390,10 +1389,11 @@ Public Class SensitivityForm
         ' distribution text that matches no branch returns 0.
         If DGV.Item(5, Zeile).Value = "normal" Then DGV1 = Rnd_Gauss(DGV(1, Zeile).Value, DGV(6, Zeile).Value, DGV.Item(8, Zeile).Value, DGV.Item(7, Zeile).Value)
         If DGV.Item(5, Zeile).Value = "uniform" Then DGV1 = Uniform(DGV(8, Zeile).Value, DGV(7, Zeile).Value)
-        ' Equidistant values step with the run number, as LB + (UB - LB) * run / (N - 1). Example:
-        ' LB 0, UB 10, N 11, run 5 gives 5. All equidistant rows move together because they share
-        ' LaufindexSimulation. The combo box offers at least 10 runs, so N - 1 is never 0.
-        If DGV.Item(5, Zeile).Value = "equidistant" Then DGV1 = CDbl(DGV.Item(7, Zeile).Value) + (((CDbl(DGV.Item(8, Zeile).Value) - CDbl(DGV.Item(7, Zeile).Value))) * LaufindexSimulation / (AnzahlSimulationen - 1))
+        ' Equidistant values step with the run number, as LB + (UB - LB) * (run - 1) / (N - 1), so
+        ' run 1 gives LB and run N gives UB. Example: LB 0, UB 10, N 11, run 6 gives 5. All
+        ' equidistant rows move together because they share LaufindexSimulation. The combo box
+        ' offers at least 10 runs, so N - 1 is never 0.
+        If DGV.Item(5, Zeile).Value = "equidistant" Then DGV1 = CDbl(DGV.Item(7, Zeile).Value) + (((CDbl(DGV.Item(8, Zeile).Value) - CDbl(DGV.Item(7, Zeile).Value))) * (LaufindexSimulation - 1) / (AnzahlSimulationen - 1))
         If DGV.Item(5, Zeile).Value = "triangular" Then DGV1 = Triangular2(DGV.Item(1, Zeile).Value, DGV.Item(8, Zeile).Value, DGV.Item(7, Zeile).Value)
         If DGV.Item(5, Zeile).Value = "Marsaglia" Then DGV1 = Marsaglia(DGV.Item(1, Zeile).Value, DGV.Item(6, Zeile).Value, 1)
         ' Only the first run adds names and counts. Later runs rely on drawing the same rows in
