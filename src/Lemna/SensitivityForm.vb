@@ -1002,7 +1002,8 @@ Public Class SensitivityForm
                     sb.AppendLine(Optimum(1).ToString("0.00000"))
                 Next
                 ReDim Werte(AnzahlSimulationen)
-                ' Index 0 carries the calibration objective next to the runs.
+                ' Index 0 carries the calibration objective next to the runs; BerechneMinimum reads
+                ' only runs 1 to N.
                 For i As Integer = 0 To AnzahlSimulationen
                     Werte(i) = Daten2(1, i)
                 Next
