@@ -460,6 +460,11 @@ Public Class BlendsForm
                 Loop
                 ' Werte is the number of lines read, not the last index.
                 Werte = index + 1
+                ' Times after the last point are zeroed, as PredForm's reader does, so the pairs
+                ' of an earlier, longer file are not filled in again.
+                For i = Werte To 100000
+                    time(i) = 0
+                Next
                 leser.Close()
 
                 MsgBox(dateiname & " eingelesen")
