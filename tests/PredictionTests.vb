@@ -89,6 +89,16 @@ Public Class PredictionTests
         p.ScaleComboBox.SelectedIndex = If(logScale, 1, 0)
     End Sub
 
+    ''' <summary>A constant exposure over 7 days with scenarios of linear steps from 1 up by (upper - lower) / steps.</summary>
+    Private Shared Function StartConstant(exposure As String, steps As Integer, upper As Double) As PredForm
+        Dim p = OpenPredForm()
+        p.extConcTextBox.Text = exposure
+        p.DaysComboBox.SelectedItem = 7
+        If steps > 0 Then Scenarios(p, steps, 0, upper, False)
+        p.StartButton.PerformClick()
+        Return p
+    End Function
+
     ''' <summary>Start Application again from the result form, as the OK button returns to PredForm.</summary>
     Private Shared Sub StartAgain(p As PredForm)
         My.MyProject.Forms.PredictionResultForm.OKButton.PerformClick()
@@ -103,7 +113,9 @@ Public Class PredictionTests
         Return 100 - 100 * rate(k) / rate(0)
     End Function
 
+    ''' <summary>Back from the result form (if shown), Reload on the report tab.</summary>
     Private Shared Function Report(p As PredForm, hourly As Boolean) As String
+        My.MyProject.Forms.PredictionResultForm.OKButton.PerformClick()
         p.DataTabControl.SelectedIndex = 3
         p.FormatComboBox.SelectedIndex = If(hourly, 0, 1)
         p.AktualisierenButton.PerformClick()
@@ -144,11 +156,7 @@ Public Class PredictionTests
 
     <Fact>
     Public Sub Job02_ScenariosScaleTheConstantExposureLinearlyOrByPowersOfTen()
-        Dim p = OpenPredForm()
-        p.extConcTextBox.Text = "10"
-        p.DaysComboBox.SelectedItem = 7
-        Scenarios(p, 2, 0, 2, False)
-        p.StartButton.PerformClick()
+        Dim p = StartConstant("10", 2, 2)
         Assert.Equal({1.0, 2, 3}, {Module1.FaktorVektor(1), Module1.FaktorVektor(2), Module1.FaktorVektor(3)})
         Assert.Equal({10.0, 20, 30}, {Module1.KonzentrationsMatrix(100, 1), Module1.KonzentrationsMatrix(100, 2), Module1.KonzentrationsMatrix(100, 3)})
         ' The environment comes from the boxes.
@@ -156,10 +164,8 @@ Public Class PredictionTests
         Dim linear = {1, 2, 3}.Select(Function(k) Module1.ResultEffectMatrix(168, k)).ToArray()
         Assert.True(0 < linear(0) AndAlso linear(0) < linear(1) AndAlso linear(1) < linear(2), String.Join(" ", linear))
 
-        My.MyProject.Forms.PredictionResultForm.OKButton.PerformClick()
         p.ScaleComboBox.SelectedIndex = 1
-        p.DataTabControl.SelectedIndex = 0
-        p.StartButton.PerformClick()
+        StartAgain(p)
         Assert.Equal({1.0, 10, 100}, {Module1.FaktorVektor(1), Module1.FaktorVektor(2), Module1.FaktorVektor(3)})
         Assert.Equal(1000, Module1.KonzentrationsMatrix(5, 3))
         Dim logScale = {1, 2, 3}.Select(Function(k) Module1.ResultEffectMatrix(168, k)).ToArray()
@@ -169,11 +175,7 @@ Public Class PredictionTests
 
     <Fact>
     Public Sub Job05_StartApplicationRunsTheModelTheEffectsAndTheProgressBar()
-        Dim p = OpenPredForm()
-        p.extConcTextBox.Text = "20"
-        p.DaysComboBox.SelectedItem = 7
-        Scenarios(p, 2, 0, 2, False)
-        p.StartButton.PerformClick()
+        Dim p = StartConstant("20", 2, 2)
         Dim result = My.MyProject.Forms.PredictionResultForm
         Assert.True(result.Visible)
         Assert.False(p.Visible)
@@ -201,6 +203,314 @@ Public Class PredictionTests
         p.DaysComboBox.SelectedItem = 3
         p.StartButton.PerformClick()
         Assert.Equal(16, p.CalculationProgressBar.Value)
+    End Sub
+
+    <Fact>
+    Public Sub Job03_ParametersComeFromTheGridsAndTheDatabasePickers()
+        Dim p = OpenPredForm()
+        p.DataTabControl.SelectedIndex = 1
+        p.GrowthDataButton.PerformClick()
+        Dim growthSets = My.MyProject.Forms.GrowthDataEinlesen
+        growthSets.GrowthDataBaseListBox.SelectedIndex = 1
+        growthSets.InsertButton.PerformClick()
+        p.DataTabControl.SelectedIndex = 2
+        p.TKDataButton.PerformClick()
+        Dim substances = My.MyProject.Forms.TKTDDataEinlesenForm
+        substances.ParametersListView.Items(1).Checked = True
+        substances.OKButton.PerformClick()
+        ' Edited by hand after the pick.
+        p.TKDataGrid.Item(1, 4).Value = 1.5
+        p.extConcTextBox.Text = "1"
+        p.DaysComboBox.SelectedItem = 7
+        p.DataTabControl.SelectedIndex = 0
+        p.StartButton.PerformClick()
+
+        ' Growth set 2 and sample substance B of the database.
+        Assert.Equal({0.52, 1.8, 0.15}, {Module1.MaxPhotoRate, Module1.InitialBiomass, Module1.MassperFrond})
+        Assert.Equal({0.8, 0.009, 0.95, 0.5, 1.5}, {Module1.Kpw, Module1.Permeability, Module1.MaxEffect, Module1.EC50, Module1.HillCoefficient})
+        Assert.Equal(12, Module1.ErgebnisMatrix(0, 0), 9)
+        Assert.True(Module1.ResultEffectMatrix(168, 1) > 0)
+    End Sub
+
+    <Fact>
+    Public Sub Job04_ModelOptionsReachTheModel()
+        ' Another screen may leave the other nutrient function behind; PredForm selects its own.
+        Module1.NutrientFunction = 1
+        Dim p = OpenPredForm()
+        Assert.Equal(0, Module1.NutrientFunction)
+
+        ' Both factors start fixed, which locks the environment inputs.
+        Assert.False(p.TemperatureTextBox.Enabled)
+        p.PhotoFactorCheckBox.Checked = False
+        p.RespFactorCheckBox.Checked = False
+        Assert.True(p.TemperatureTextBox.Enabled AndAlso p.IrridationTextBox.Enabled)
+        p.OptEnviroCheckBox.Checked = True
+        Assert.Equal({"25", "15000", "1", "5"}, {p.TemperatureTextBox.Text, p.IrridationTextBox.Text, p.PhosphateTextBox.Text, p.NitrateTextBox.Text})
+        p.DataTabControl.SelectedIndex = 2
+        p.TempPermCheckBox.Checked = True
+        Assert.True(p.MolweightTextBox.Visible)
+        p.MolweightTextBox.Text = "300"
+        p.extConcTextBox.Text = "20"
+        p.TemperatureTextBox.Text = "12"
+        p.InterPolCextComboBox.SelectedIndex = 0
+        p.DeltaDeviationODETextBox.Text = "0.001"
+        p.DaysComboBox.SelectedItem = 7
+        p.StartButton.PerformClick()
+        Dim cold = Module1.intConcMatrix(168, 1)
+        Assert.Equal({0.0, 300, 0.001}, {Module1.Interpolation, Module1.Molweight, Module1.DeltaDeviationODE})
+        Dim text = Report(p, False)
+        Assert.Contains("linear interpolated", text)
+        Assert.Contains("smaller than 0.001.", text)
+        Assert.Contains("Temperature dependend permeability", text)
+        ' At 12 °C the permeability falls below its value at 20 °C, so less is taken up.
+        p.TempPermCheckBox.Checked = False
+        StartAgain(p)
+        Assert.True(cold < Module1.intConcMatrix(168, 1), $"{cold} {Module1.intConcMatrix(168, 1)}")
+
+        ' Exponential growth leaves out the density limit while photosynthesis is fixed.
+        p.PhotoFactorCheckBox.Checked = True
+        StartAgain(p)
+        Dim logistic = Module1.ErgebnisMatrix(168, 0)
+        p.ExpoRadioButton.Checked = True
+        StartAgain(p)
+        Assert.True(Module1.ErgebnisMatrix(168, 0) > logistic)
+
+        ' Damage shows the kdam row and delays the effect.
+        Dim withoutDamage = Module1.ResultEffectMatrix(24, 1)
+        p.DataTabControl.SelectedIndex = 2
+        p.DamageCheckBox.Checked = True
+        Assert.True(p.TKDataGrid.Rows(7).Visible)
+        StartAgain(p)
+        Assert.True(Module1.DamageMatrix(168, 1) > 0)
+        Assert.True(Module1.ResultEffectMatrix(24, 1) < withoutDamage)
+        Assert.Contains("Damage (µg/L)", Report(p, False))
+    End Sub
+
+    <Fact>
+    Public Sub Job06_ReloadWritesTheRunIntoTheReportBox()
+        Dim p = StartConstant("20", 0, 0)
+        Dim rows = Function(text As String) text.Split({vbCrLf, vbLf}, StringSplitOptions.None).SkipWhile(Function(l) Not l.StartsWith("Time (d)")).Skip(1).TakeWhile(Function(l) l <> "").Select(Function(l) l.Split(ControlChars.Tab)).ToList()
+        Dim hourly = rows(Report(p, True))
+        Dim daily = rows(Report(p, False))
+        Assert.Equal(169, hourly.Count)
+        Assert.Equal(8, daily.Count)
+        ' Day 3: time, exposure, ..., biomass, fronds, area, control biomass, control fronds, control area, effect.
+        Dim day3 = daily(3)
+        Assert.Equal(hourly(72), day3)
+        Dim fronds = Module1.ErgebnisMatrix(72, 1)
+        Dim control = Module1.ErgebnisMatrix(72, 0)
+        Dim mass = Module1.MassperFrond
+        Dim area = Module1.AperBM
+        Assert.Equal({3, 20, fronds * mass, fronds, fronds * mass * area, control * mass, control, control * mass * area, Module1.ResultEffectMatrix(72, 1)}.Select(Function(v) v.ToString("0.000000000")).ToArray(),
+                     {0, 1, 7, 8, 9, 10, 11, 12, 13}.Select(Function(c) day3(c)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Job07_TwoSubstanceBlendRunsAndKappaOpensItsCalibration()
+        ' A single-substance file was read first; its later points must not reach the blend.
+        Dim p = OpenPredForm()
+        ChooseFile(p.ChooseInputFileButton, Data("pulse.txt"))
+        p.DaysComboBox.SelectedItem = 7
+        p.AdditionalBlendToolStripMenuItem.PerformClick()
+        Dim blend = My.MyProject.Forms.BlendsForm
+        Assert.True(blend.Visible)
+        blend.extConcTextBox1.Text = "20"
+        blend.AddValuesButton1.PerformClick()
+        My.MyProject.Forms.TKTDDataEinlesenForm.ParametersListView.Items(0).Checked = True
+        My.MyProject.Forms.TKTDDataEinlesenForm.OKButton.PerformClick()
+        blend.TabControl1.SelectedIndex = 1
+        ChooseFile(blend.ChooseInputFileButton2, Data("blend2.txt"))
+        blend.AddValuesButton2.PerformClick()
+        My.MyProject.Forms.TKTDDataEinlesenForm.ParametersListView.Items(1).Checked = True
+        My.MyProject.Forms.TKTDDataEinlesenForm.OKButton.PerformClick()
+        blend.InsertButton.PerformClick()
+
+        Assert.True(Module1.ExistBlend)
+        Assert.Equal(2, p.TKBlendsListBox.Items.Count)
+        Assert.StartsWith("2 Sample substance B", p.TKBlendsListBox.Items(1).ToString())
+        Assert.Equal({40, 0.5}, {Module1.EC50Blends(1), Module1.EC50Blends(2)})
+        ' Substance 2 stays at 5 until day 3 and falls to 0 at day 3.5.
+        Assert.Equal({20, 5, 5, 2.5, 0}, {Module1.externeKonzentrationBlends(0, 1), Module1.externeKonzentrationBlends(60, 2), Module1.externeKonzentrationBlends(72, 2), Module1.externeKonzentrationBlends(78, 2), Module1.externeKonzentrationBlends(90, 2)})
+        p.KappaTextBox.Text = "0"
+        p.StartButton.PerformClick()
+        Dim additive = Module1.ResultEffectMatrix(168, 1)
+        Assert.True(additive > 0)
+        Assert.True(Module1.intConcBlends(72, 2) > 0)
+
+        ' A positive kappa adds an interaction term: more effect.
+        My.MyProject.Forms.PredictionResultForm.OKButton.PerformClick()
+        p.DataTabControl.SelectedIndex = 0
+        p.KappaTextBox.Text = "5"
+        p.StartButton.PerformClick()
+        Assert.True(Module1.ResultEffectMatrix(168, 1) > additive)
+        Dim text = Report(p, False)
+        Assert.Contains("Synergistic Effect", text)
+        Assert.Contains("external Concentration 1" & vbTab & "constant" & vbTab & "20", text)
+
+        p.DataTabControl.SelectedIndex = 2
+        p.CalculateKappaButton.PerformClick()
+        Dim kappa = My.MyProject.Forms.Test
+        Assert.Equal("Calibration of Kappa", kappa.Text)
+        Assert.Equal({"Kappa", "5"}, {CStr(kappa.FitDataGrid.Item(0, 0).Value), CStr(kappa.FitDataGrid.Item(1, 0).Value)})
+        Assert.Equal(2, kappa.TKBlendsListBox.Items.Count)
+        kappa.CancelButton2.PerformClick()
+        Assert.True(p.Visible)
+        Assert.False(Module1.CalculateKappaButtonClick)
+    End Sub
+
+    <Fact>
+    Public Sub Job08_ChartViewsShowTheComputedSeries()
+        StartConstant("20", 1, 1)
+        Dim r = My.MyProject.Forms.PredictionResultForm
+        Dim chart = r.PredictionChart
+        Dim y = Function(series As Integer, point As Integer) chart.Series(series).Points(point).YValues(0)
+        r.DiagrammOptionenComboBox.SelectedIndex = 0
+        Assert.Equal(2, chart.Series.Count)
+        Assert.Equal(169, chart.Series(1).Points.Count)
+        Assert.Equal(40, y(1, 100))
+        r.DiagrammOptionenComboBox.SelectedIndex = 1
+        Assert.Equal(Module1.intConcMatrix(100, 2), y(1, 100))
+        r.DiagrammOptionenComboBox.SelectedIndex = 2
+        Assert.True(r.GrowthGroupBox.Visible)
+        Assert.Equal(3, chart.Series.Count)
+        Dim fronds = Module1.ErgebnisMatrix(168, 0)
+        Assert.Equal(fronds, y(0, 168))
+        r.RadioButton2.Checked = True
+        Assert.Equal(fronds * Module1.MassperFrond, y(0, 168))
+        r.RadioButton3.Checked = True
+        Assert.Equal(fronds * Module1.MassperFrond * Module1.AperBM, y(0, 168))
+        r.KontrollCheckBox.Checked = False
+        Assert.False(chart.Series(0).Enabled)
+        r.DiagrammOptionenComboBox.SelectedIndex = 3
+        Assert.False(r.GrowthGroupBox.Visible)
+        Assert.Equal(Module1.ResultEffectMatrix(168, 2), y(1, 168))
+    End Sub
+
+    <Fact>
+    Public Sub Job09_OutputFileHoldsTheNumbersOfTheRun()
+        Dim p = StartConstant("20", 0, 0)
+        Dim file = Path.Combine(OutDir, "OutputTxtFile_Prediction.txt")
+        AnswerDialogs(file)
+        My.MyProject.Forms.PredictionResultForm.CreateExcelFileButton.PerformClick()
+        Dim written = IO.File.ReadAllText(file)
+        ' Daily, as PredForm's time format says; only the time of day may differ from a new report.
+        Dim results = Function(text As String) text.Substring(text.IndexOf("Results"))
+        Assert.Equal(results(p.OutputTxtFile(24).ToString()), results(written))
+        Dim row7 = written.Split({vbCrLf, vbLf}, StringSplitOptions.None).First(Function(l) l.StartsWith("7.000000000")).Split(ControlChars.Tab)
+        Assert.Equal(Module1.ErgebnisMatrix(168, 1).ToString("0.000000000"), row7(8))
+        Assert.Equal(Module1.ErgebnisMatrix(168, 0).ToString("0.000000000"), row7(11))
+    End Sub
+
+    <Fact>
+    Public Sub Job10_SafetyMarginFactorGivesTheTypedEffectWhenPutBack()
+        Dim p = OpenPredForm()
+        ChooseFile(p.ChooseInputFileButton, Data("pulse.txt"))
+        p.DaysComboBox.SelectedItem = 7
+        p.StartButton.PerformClick()
+        Dim r = My.MyProject.Forms.PredictionResultForm
+        r.EffTextbox.Text = "50"
+        r.SafetyMarginButton.PerformClick()
+        Dim factor = Module1.Multiplikationsfaktor(1)
+        Assert.Equal(" A factor of " & factor.ToString("0.000"), r.FactorLabel.Text)
+        ' The exposures themselves are put back after the search.
+        Assert.Equal(60, Module1.KonzentrationsMatrix(36, 1))
+
+        ' The pulse times the factor, read as a new exposure file.
+        Dim scaled = Path.Combine(OutDir, "scaled.txt")
+        IO.File.WriteAllLines(scaled, IO.File.ReadAllLines(Data("pulse.txt")).Select(Function(l) l.Split(ControlChars.Tab)).Select(Function(c) c(0) & vbTab & (CDbl(c(1)) * factor).ToString("R", Globalization.CultureInfo.InvariantCulture)))
+        r.OKButton.PerformClick()
+        ChooseFile(p.ChooseInputFileButton, scaled)
+        p.StartButton.PerformClick()
+        Assert.Equal(60 * factor, Module1.KonzentrationsMatrix(36, 1), 9)
+        Assert.InRange(RateEffect(1), 49.9, 50.1)
+    End Sub
+
+    <Fact>
+    Public Sub Job11_ChartToolsSaveCopyPrintAndReturn()
+        Dim p = StartConstant("20", 1, 1)
+        Dim r = My.MyProject.Forms.PredictionResultForm
+        Dim picture = Path.Combine(OutDir, "Exposure.jpeg")
+        AnswerDialogs(picture)
+        r.SpeichernToolStripButton.PerformClick()
+        Assert.Equal({&HFF, &HD8}, IO.File.ReadAllBytes(picture).Take(2).Select(Function(b) CInt(b)).ToArray())
+        Assert.Equal(OutDir, Module1.RememberMyLastPath)
+        r.KopierenToolStripButton.PerformClick()
+        Assert.True(Clipboard.ContainsImage())
+        ' No printer here: the print dialog is cancelled.
+        r.DruckenToolStripButton.PerformClick()
+
+        ' Save All starts in the folder of the last picture.
+        r.DiagrammOptionenComboBox.SelectedIndex = 1
+        r.SaveAllToolStripButton1.PerformClick()
+        Assert.Equal({"Effect.jpeg", "Exposure.jpeg", "Growth.jpeg", "Growth_logscale.jpeg", "Internal Concentration.jpeg", "TxtOutputFile_Prediction_daily.txt", "TxtOutputFile_Prediction_hourly.txt"},
+                     Directory.GetFiles(OutDir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray())
+        Assert.Contains("Conc 2", IO.File.ReadAllText(Path.Combine(OutDir, "TxtOutputFile_Prediction_hourly.txt")))
+        Assert.Equal(1, r.DiagrammOptionenComboBox.SelectedIndex)
+
+        r.LegendToolStripMenuItem.PerformClick()
+        Assert.Equal("Show Legend", r.LegendToolStripMenuItem.Text)
+        Assert.False(r.PredictionChart.Series.Cast(Of DataVisualization.Charting.Series)().Any(Function(s) s.IsVisibleInLegend))
+        r.DiagrammOptionenComboBox.SelectedIndex = 2
+        r.LogScaleToolStripMenuItem.PerformClick()
+        Assert.True(r.PredictionChart.ChartAreas(0).AxisY.IsLogarithmic)
+
+        r.FormatAxisToolStripMenuItem.PerformClick()
+        Dim axes = My.MyProject.Forms.FormateAxisForm
+        Assert.Equal(7.0, axes.FormatDataGridView.Item(1, 1).Value)
+        axes.FormatDataGridView.Item(1, 1).Value = "5"
+        axes.OKButton.PerformClick()
+        Assert.Equal(5, r.PredictionChart.ChartAreas(0).AxisX.Maximum)
+        axes.Close()
+
+        r.ChangeColorsToolStripMenuItem.PerformClick()
+        Dim colours = My.MyProject.Forms.ChangeColorConcForm
+        Assert.Equal(3, colours.ConcColorDataGridView.RowCount)
+        colours.ConcColorDataGridView.Item(2, 1).Style.BackColor = Color.Red
+        colours.OKButton.PerformClick()
+        Assert.Equal(Color.Red, r.PredictionChart.Series(1).Color)
+
+        r.Close()
+        Assert.True(p.Visible)
+        p.Close()
+        Assert.True(My.MyProject.Forms.Infoscreen.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub SafetyMarginBisectsEveryConcentration()
+        ' With EC50int 0.004 the upper end of the search for concentration 1 (EC50 x 100 = 0.4)
+        ' lies below its own exposure, so its bracket holds no 50 %; concentration 2 must still
+        ' be searched.
+        Dim p = OpenPredForm()
+        p.TKDataGrid.Item(1, 3).Value = 0.004
+        p.extConcTextBox.Text = "0.004"
+        p.DaysComboBox.SelectedItem = 7
+        Scenarios(p, 1, 0, 1, False)
+        p.StartButton.PerformClick()
+        Assert.True(RateEffect(1) < 50 AndAlso RateEffect(2) > 50)
+        Dim r = My.MyProject.Forms.PredictionResultForm
+        r.EffTextbox.Text = "50"
+        r.SafetyMarginButton.PerformClick()
+        ' The model results are those of the last factors tried.
+        Assert.Equal(50, RateEffect(2), 0)
+        Assert.True(Module1.Multiplikationsfaktor(2) < 1)
+    End Sub
+
+    <Fact>
+    Public Sub RunsBeyond485DaysChartDailyResultsAgainstTheHourlyExposure()
+        Dim p = OpenPredForm()
+        p.TimeCombo.SelectedIndex = 1
+        Assert.Equal(30, p.DaysComboBox.Items.Count)
+        p.DaysComboBox.SelectedItem = 2
+        ChooseFile(p.ChooseInputFileButton, Data("years.txt"))
+        p.StartButton.PerformClick()
+        Assert.Equal(730, Module1.AnzahlTage)
+        Dim r = My.MyProject.Forms.PredictionResultForm
+        Dim exposure = r.PredictionChart.Series(0)
+        Assert.Equal(731, exposure.Points.Count)
+        ' The pulse lasts from day 100.5 to 110.
+        Assert.Equal({0, 30, 30, 0}, {100, 101, 110, 111}.Select(Function(k) exposure.Points(k).YValues(0)).ToArray())
+        Assert.Equal(0, Module1.ResultEffectMatrix(100, 1), 6)
+        Assert.True(Module1.ResultEffectMatrix(111, 1) > 1, Module1.ResultEffectMatrix(111, 1).ToString())
     End Sub
 
     <Fact>
