@@ -519,9 +519,9 @@ Public Class PredictionResultForm
 
         ' Snapshot of the exposure profiles, so every trial factor scales the original values
         ' rather than the previous trial. KonzentrationsMatrix stays overwritten until the restore
-        ' at the end of this method.
-        KonzentrationenAlt = New Double(TempSchritte, AnzahlKonzentrationen) {}
-        For k = 0 To TempSchritte
+        ' at the end of this method. The exposure is hourly also where the results are daily.
+        KonzentrationenAlt = New Double(24 * AnzahlTage, AnzahlKonzentrationen) {}
+        For k = 0 To 24 * AnzahlTage
             For i = 1 To AnzahlKonzentrationen
                 KonzentrationenAlt(k, i) = KonzentrationsMatrix(k, i)
             Next
@@ -546,7 +546,7 @@ Public Class PredictionResultForm
             'Untere Grenze
             For i = 1 To AnzahlKonzentrationen
                 Multiplikationsfaktor(i) = Untergrenze(i)
-                For k = 0 To TempSchritte
+                For k = 0 To 24 * AnzahlTage
                     KonzentrationsMatrix(k, i) = Multiplikationsfaktor(i) * KonzentrationenAlt(k, i)
                 Next
             Next
@@ -562,7 +562,7 @@ Public Class PredictionResultForm
             'Obere Grenze
             For i = 1 To AnzahlKonzentrationen
                 Multiplikationsfaktor(i) = Obergrenze(i)
-                For k = 0 To TempSchritte
+                For k = 0 To 24 * AnzahlTage
                     KonzentrationsMatrix(k, i) = Multiplikationsfaktor(i) * KonzentrationenAlt(k, i)
                 Next
             Next
@@ -584,7 +584,7 @@ Public Class PredictionResultForm
                 Else
                     Mittelwert(i) = (Untergrenze(i) + Obergrenze(i)) / 2
                     Multiplikationsfaktor(i) = Mittelwert(i)
-                    For k = 0 To TempSchritte
+                    For k = 0 To 24 * AnzahlTage
                         KonzentrationsMatrix(k, i) = Multiplikationsfaktor(i) * KonzentrationenAlt(k, i)
                     Next
                 End If
@@ -634,7 +634,7 @@ Public Class PredictionResultForm
         ' put back only after it.
         DiagrammzeichnenNeu()
 
-        For k = 0 To TempSchritte
+        For k = 0 To 24 * AnzahlTage
             For i = 1 To AnzahlKonzentrationen
                 KonzentrationsMatrix(k, i) = KonzentrationenAlt(k, i)
             Next
