@@ -174,38 +174,6 @@ Public Class PredictionTests
     End Sub
 
     <Fact>
-    Public Sub Job05_StartApplicationRunsTheModelTheEffectsAndTheProgressBar()
-        Dim p = StartConstant("20", 2, 2)
-        Dim result = My.MyProject.Forms.PredictionResultForm
-        Assert.True(result.Visible)
-        Assert.False(p.Visible)
-        ' One step per day and concentration, control included: 4 x 8.
-        Assert.Equal(32, p.CalculationProgressBar.Maximum)
-        Assert.Equal(32, p.CalculationProgressBar.Value)
-
-        ' The effect is the shortfall of each column against the control (column 0), in percent.
-        Dim n = Function(i As Integer, k As Integer) Module1.ErgebnisMatrix(i, k)
-        For Each k In {1, 2, 3}
-            For Each i In {24, 100, 168}
-                Assert.Equal((n(i, 0) - n(i, k)) / n(i, 0) * 100, Module1.ResultEffectMatrix(i, k), 9)
-            Next
-            Dim hoursBelow = Enumerable.Range(0, 169).Count(Function(i) n(i, 0) - n(i, k) > 0.01 * n(i, 0))
-            Assert.Equal(hoursBelow / 24, Module1.TimeToRecovery(k), 9)
-            Assert.Equal(Enumerable.Range(0, 169).Max(Function(i) n(i, k)), Module1.MaximaleBiomasse(k))
-        Next
-        Dim largest = Enumerable.Range(0, 169).Max(Function(i) Module1.ResultEffectMatrix(i, 3))
-        Assert.Equal(largest, Module1.MaximumEffect)
-
-        result.OKButton.PerformClick()
-        Assert.True(p.Visible)
-        Assert.False(p.CalculationProgressBar.Visible)
-        p.DataTabControl.SelectedIndex = 0
-        p.DaysComboBox.SelectedItem = 3
-        p.StartButton.PerformClick()
-        Assert.Equal(16, p.CalculationProgressBar.Value)
-    End Sub
-
-    <Fact>
     Public Sub Job03_ParametersComeFromTheGridsAndTheDatabasePickers()
         Dim p = OpenPredForm()
         p.DataTabControl.SelectedIndex = 1
@@ -287,6 +255,38 @@ Public Class PredictionTests
     End Sub
 
     <Fact>
+    Public Sub Job05_StartApplicationRunsTheModelTheEffectsAndTheProgressBar()
+        Dim p = StartConstant("20", 2, 2)
+        Dim result = My.MyProject.Forms.PredictionResultForm
+        Assert.True(result.Visible)
+        Assert.False(p.Visible)
+        ' One step per day and concentration, control included: 4 x 8.
+        Assert.Equal(32, p.CalculationProgressBar.Maximum)
+        Assert.Equal(32, p.CalculationProgressBar.Value)
+
+        ' The effect is the shortfall of each column against the control (column 0), in percent.
+        Dim n = Function(i As Integer, k As Integer) Module1.ErgebnisMatrix(i, k)
+        For Each k In {1, 2, 3}
+            For Each i In {24, 100, 168}
+                Assert.Equal((n(i, 0) - n(i, k)) / n(i, 0) * 100, Module1.ResultEffectMatrix(i, k), 9)
+            Next
+            Dim hoursBelow = Enumerable.Range(0, 169).Count(Function(i) n(i, 0) - n(i, k) > 0.01 * n(i, 0))
+            Assert.Equal(hoursBelow / 24, Module1.TimeToRecovery(k), 9)
+            Assert.Equal(Enumerable.Range(0, 169).Max(Function(i) n(i, k)), Module1.MaximaleBiomasse(k))
+        Next
+        Dim largest = Enumerable.Range(0, 169).Max(Function(i) Module1.ResultEffectMatrix(i, 3))
+        Assert.Equal(largest, Module1.MaximumEffect)
+
+        result.OKButton.PerformClick()
+        Assert.True(p.Visible)
+        Assert.False(p.CalculationProgressBar.Visible)
+        p.DataTabControl.SelectedIndex = 0
+        p.DaysComboBox.SelectedItem = 3
+        p.StartButton.PerformClick()
+        Assert.Equal(16, p.CalculationProgressBar.Value)
+    End Sub
+
+    <Fact>
     Public Sub Job06_ReloadWritesTheRunIntoTheReportBox()
         Dim p = StartConstant("20", 0, 0)
         Dim rows = Function(text As String) text.Split({vbCrLf, vbLf}, StringSplitOptions.None).SkipWhile(Function(l) Not l.StartsWith("Time (d)")).Skip(1).TakeWhile(Function(l) l <> "").Select(Function(l) l.Split(ControlChars.Tab)).ToList()
@@ -307,7 +307,11 @@ Public Class PredictionTests
 
     <Fact>
     Public Sub Job07_TwoSubstanceBlendRunsAndKappaOpensItsCalibration()
-        ' A single-substance file was read first; its later points must not reach the blend.
+        ' Verification was visited first and closed by its close box. A single-substance file was
+        ' read first; its later points must not reach the blend.
+        My.MyProject.Forms.Infoscreen.Show()
+        My.MyProject.Forms.Infoscreen.VerificationButton.PerformClick()
+        My.MyProject.Forms.Test.Close()
         Dim p = OpenPredForm()
         ChooseFile(p.ChooseInputFileButton, Data("pulse.txt"))
         p.DaysComboBox.SelectedItem = 7

@@ -27,6 +27,9 @@ Public Class Infoscreen
     End Sub
 
     Private Sub ApplicationButton_Click(sender As Object, e As EventArgs) Handles ApplicationButton.Click
+        ' Test closed by its window's close box keeps its mode; Calculate Kappa needs neither.
+        CalibrationButtonClick = False
+        ValidationButtonClick = False
         My.Forms.PredForm.Show()
         Me.Hide()
     End Sub
