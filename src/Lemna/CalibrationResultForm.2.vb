@@ -271,7 +271,8 @@ Partial Public Class CalibrationResultForm
     End Sub
 
     Private Sub CalibrationResultForm_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Test.Show()
+        ' Test opens this form without an owner; CalibrationForm2 and NeueCaliForm own it.
+        If Owner Is Nothing Then Test.Show() Else Owner.Show()
     End Sub
 
     ''' <summary>
@@ -387,7 +388,7 @@ Partial Public Class CalibrationResultForm
             If CalculateKappaButtonClick = True Then
                 ODE.GrowthModelMix()
             End If
-        Else
+        ElseIf NumberStudies = 1 Then
             Schrittweite = 24 / 576
             StudyComboBox.Visible = False
             CalculatingStatistics()
@@ -439,7 +440,7 @@ Partial Public Class CalibrationResultForm
     End Sub
 
     Private Sub CancelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton3.Click
-        Test.Show()
+        If Owner Is Nothing Then Test.Show() Else Owner.Show()
         Me.Close()
     End Sub
 
@@ -487,8 +488,9 @@ Partial Public Class CalibrationResultForm
             WorsePictureBox.Visible = True
         End If
 
-        ' Redraws the charts after the new objective value has been computed.
-        Diagrammzeichnen()
+        ' Redraws the charts after the new objective value has been computed. The objective ran
+        ' every study and left the last one loaded, so with several the chosen study is run again.
+        If NumberStudies > 1 Then StudyComboBox_SelectedIndexChanged(sender, e) Else Diagrammzeichnen()
     End Sub
 
     Private Sub InsertButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertButton.Click
@@ -602,8 +604,9 @@ Partial Public Class CalibrationResultForm
 
 
             If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                ' PlainText saving drops all font formatting.
-                ReportRTB.SaveFile(SaveFileDialog1.FileName, RichTextBoxStreamType.PlainText)
+                ' Plain text without font formatting, as RichTextBox.SaveFile writes it on Windows
+                ' (Mono's writes ASCII only and breaks the wrapped lines).
+                File.WriteAllText(SaveFileDialog1.FileName, ReportRTB.Text.Replace(vbLf, vbCrLf), Encoding.Default)
                 RememberMyLastPath = System.IO.Path.GetDirectoryName(SaveFileDialog1.FileName)
             End If
         End If

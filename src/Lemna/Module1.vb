@@ -1268,7 +1268,7 @@ Module Module1
 
             output.AppendLine()
             output.Append("The external concentration data is ")
-            output.Append(Test.InterPolCextComboBox.SelectedItem.ToString)
+            output.Append(Test.InterPolCextComboBox.Text)
             output.Append(" interpolated.")
             output.AppendLine()
             output.Append(" The differential equations are solved approximately with Euler method and the absolute relative deviation is smaller than ")
@@ -1473,7 +1473,7 @@ Module Module1
             output.AppendLine()
         End If
         If Not CalculateKappaButtonClick Then
-            output.Append(Test.InterPolCextComboBox.SelectedItem.ToString)
+            output.Append(Test.InterPolCextComboBox.Text)
             output.Append(" Extrapolated External Concentration")
             output.AppendLine()
             output.AppendLine()
@@ -1652,15 +1652,14 @@ Module Module1
         Next j
         output.AppendLine()
         If Test.SeperatorCheckBox.Checked Then output.AppendLine("--------------------------------------------------------------------------------------------")
-        ' Here a measurement day maps to row Format * day, while the fit measures use 24 *
-        ' Feinheitsgrad * day. The Model column only shows the value at the measured day when both
-        ' give the same row.
+        ' The model has 24 rows per day, so a measurement day maps to row 24 * day whatever the
+        ' output format.
         output.Append(Messpunkte(0).ToString + vbTab)
         For j = 0 To AnzahlKonzentrationen - 1
             If AnzahlFrondsExp(0, j) > 0 Then
-                output.Append(AnzahlFrondsExp(0, j).ToString + vbTab + ErgebnisMatrix(Format * Messpunkte(0), j).ToString("0.000") + vbTab)
+                output.Append(AnzahlFrondsExp(0, j).ToString + vbTab + ErgebnisMatrix(24 * Messpunkte(0), j).ToString("0.000") + vbTab)
             Else
-                output.Append("-" + vbTab + ErgebnisMatrix(Format * Messpunkte(0), j).ToString("0.000") + vbTab)
+                output.Append("-" + vbTab + ErgebnisMatrix(24 * Messpunkte(0), j).ToString("0.000") + vbTab)
             End If
         Next j
         output.AppendLine()
@@ -1668,22 +1667,19 @@ Module Module1
         ' they are in the fit measures.
         For i = 1 To AnzahlMesspunkte - 1
             If Messpunkte(i) - Messpunkte(i - 1) > 0 Then
-                ' The time label and the line break depend only on the control column (j = 0).
-                ' When the control count at a time is not positive, that row's cells are written
-                ' without its own time label or line end.
-                If AnzahlFrondsExp(i, 0) > 0 Then output.Append(Messpunkte(i).ToString + vbTab)
+                output.Append(Messpunkte(i).ToString + vbTab)
             End If
             For j = 0 To AnzahlKonzentrationen - 1
                 If Messpunkte(i) - Messpunkte(i - 1) > 0 Then
                     If AnzahlFrondsExp(i, j) > 0 Then
-                        output.Append(AnzahlFrondsExp(i, j).ToString + vbTab + ErgebnisMatrix(Format * Messpunkte(i), j).ToString("0.000") + vbTab)
+                        output.Append(AnzahlFrondsExp(i, j).ToString + vbTab + ErgebnisMatrix(24 * Messpunkte(i), j).ToString("0.000") + vbTab)
                     Else
-                        output.Append("-" + vbTab + ErgebnisMatrix(Format * Messpunkte(i), j).ToString("0.000") + vbTab)
+                        output.Append("-" + vbTab + ErgebnisMatrix(24 * Messpunkte(i), j).ToString("0.000") + vbTab)
                     End If
                 End If
             Next j
             If Messpunkte(i) - Messpunkte(i - 1) > 0 Then
-                If AnzahlFrondsExp(i, 0) > 0 Then output.AppendLine()
+                output.AppendLine()
             End If
             If Test.SeperatorCheckBox.Checked Then output.AppendLine("--------------------------------------------------------------------------------------------")
         Next i
@@ -1701,10 +1697,10 @@ Module Module1
             If Test.SeperatorCheckBox.Checked Then output.AppendLine("--------------------------------------------------------------------------------------------")
             Dim bis_CbX, von_CbX, zähler1, zähler2 As Integer
 
-            ' CInt throws on combo text that is not a number. The two texts are used as days and
-            ' as row factors.
-            bis_CbX = CInt(Test.BisComboBox.Text)
-            von_CbX = CInt(Test.VonComboBox.Text)
+            ' Val gives 0 for an empty combo (Test not loaded, as when NeueCaliForm asks for the
+            ' report). The two texts are used as days and as row factors.
+            bis_CbX = Val(Test.BisComboBox.Text)
+            von_CbX = Val(Test.VonComboBox.Text)
             zähler1 = 0
             zähler2 = 0
             ' zähler1 and zähler2 stay 0 when the chosen day is not found with a positive control
@@ -1720,9 +1716,8 @@ Module Module1
             Dim YieldExp(0 To AnzahlKonzentrationen - 1) As Double
             Dim YieldPred(0 To AnzahlKonzentrationen - 1) As Double
             For j = 0 To AnzahlKonzentrationen - 1
-                ' Predicted yield is the frond difference between the two days, read at rows day *
-                ' Format.
-                YieldPred(j) = ErgebnisMatrix(bis_CbX * Format, j) - ErgebnisMatrix(von_CbX * Format, j)
+                ' Predicted yield is the frond difference between the two days, read at rows 24 * day.
+                YieldPred(j) = ErgebnisMatrix(24 * bis_CbX, j) - ErgebnisMatrix(24 * von_CbX, j)
                 YieldExp(j) = AnzahlFrondsExp(zähler1, j) - AnzahlFrondsExp(zähler2, j)
             Next j
             output.Append("Exp" + vbTab)
@@ -1752,7 +1747,7 @@ Module Module1
                 ' Average specific growth rate is ln(N_bis / N_von) / (bis - von). For example, 10
                 ' fronds on day 0 and 80 on day 7 give ln 8 / 7 ≈ 0.297 per day. Counts of 0 make
                 ' the log negative infinity.
-                Growthrate_ex(j) = (Math.Log(ErgebnisMatrix(bis_CbX * Format, j)) - Math.Log(ErgebnisMatrix(von_CbX * Format, j))) / (bis_CbX - von_CbX)
+                Growthrate_ex(j) = (Math.Log(ErgebnisMatrix(24 * bis_CbX, j)) - Math.Log(ErgebnisMatrix(24 * von_CbX, j))) / (bis_CbX - von_CbX)
                 Growthrate_obs(j) = (Math.Log(AnzahlFrondsExp(zähler1, j)) - Math.Log(AnzahlFrondsExp(zähler2, j))) / (bis_CbX - von_CbX)
             Next j
             output.Append("Exp" + vbTab)

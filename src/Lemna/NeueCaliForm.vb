@@ -372,14 +372,12 @@ Public Class NeueCaliForm
 
                         StartButton.Text = "Start Calibration"
                         CaliProgressBar.Visible = False
-                        CalibrationResultForm.Show()
+                        CalibrationResultForm.Show(Me)
                     Else
                         Exit Sub
                     End If
 
                 Case Owner Is My.Forms.m_ValidationForm1
-
-                    Dim temp As CheckedListBox = ValidationForm1.StatisticsCheckedListBox
 
 
                     'Switches if fixed photofactor or resparation is checked
@@ -397,19 +395,6 @@ Public Class NeueCaliForm
                     'Takes the variables from Growth and TKTD Datagrid which have influence to the simulation
                     ParameterEinlesen()
 
-
-                    'Füllt die Statistikliste
-                    With temp
-                        .Items.Add("Chi-Square Test")
-                        .Items.Add("Model Error")
-                        .Items.Add("Coefficient of Determination r²")
-                        .Items.Add("Model Efficiency")
-                        .Items.Add("Absolute Residuals")
-                        .Items.Add("Squared Residuals")
-                        .Items.Add("Scaled Root Mean Squared Error")
-                        .Items.Add("Scaled Total Error")
-                        .AutoSize = True
-                    End With
 
                     For i As Integer = 0 To StatisticsCheckedListBox.Items.Count - 1
                         ' Check states are copied by index, so both lists must hold the same items
@@ -996,9 +981,9 @@ Public Class NeueCaliForm
         KpwTextBox.Text = TKDataGrid(1, 0).Value.ToString
 
 
-        ' TK rows are shifted up by one into FitDataGrid because row 0 is Kpw. TKDataGrid may have
-        ' at most 5 rows for the 4 fit rows.
-        For i As Integer = 1 To TKDataGrid.RowCount - 1
+        ' TK rows are shifted up by one into FitDataGrid because row 0 is Kpw. Only TK rows 1 to 4
+        ' have a fit row; the rows after them (kmet, k*, kdam) have none.
+        For i As Integer = 1 To FitDataGrid.RowCount
             FitDataGrid(1, i - 1).Value = TKDataGrid(1, i).Value
         Next
 
@@ -1206,7 +1191,7 @@ Public Class NeueCaliForm
     End Sub
 
     Private Sub KpwButton_Click(sender As Object, e As EventArgs) Handles KpwButton.Click
-        KpwCalculator.Show()
+        KpwCalculator.Show(Me)
     End Sub
 
     Private Sub MassPerFrondTextBox_TextChanged(sender As Object, e As EventArgs) Handles MassPerFrondTextBox.TextChanged

@@ -792,10 +792,9 @@ Public Module ODE
 
         Dim i As Integer = 0
         Dim counter As Integer = 1
-        ' Every run fills the bar from 0, also when the safety margin, a calibration or another
-        ' screen calls the model again after Start Application.
-        My.Forms.PredForm.CalculationProgressBar.Maximum = (AnzahlKonzentrationen + 1) * (AnzahlTage + 1)
+        ' Every run, from any form, starts the bar anew with room for all of its steps.
         My.Forms.PredForm.CalculationProgressBar.Value = 0
+        My.Forms.PredForm.CalculationProgressBar.Maximum = (AnzahlKonzentrationen + 1) * (AnzahlTage + 1)
         For k As Integer = 0 To AnzahlKonzentrationen
             HelpBmass = -1
             HelpPagg = -1
@@ -825,8 +824,8 @@ Public Module ODE
 
                     If j Mod (1 * 24) = 0 Then
                         HelpPagg = HelpPagg + 1
-                        ' The bar advances AnzahlTage+1 times per concentration, which the
-                        ' Maximum set above covers.
+                        ' ProgressBar.Value may not exceed Maximum. The bar advances AnzahlTage+1
+                        ' times per concentration, so Maximum must cover that for every k.
                         My.Forms.PredForm.CalculationProgressBar.Value += 1
                     End If
                     If j = CInt(ResettingTimePoint(i, k)) * 24 + 1 Then
