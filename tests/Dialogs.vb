@@ -2,8 +2,9 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Answers the modal dialogs a job shows while a test runs it, as a user would: a message box is
-''' read and closed, a file dialog gets the next file name typed in and Open/Save pressed. A timer
-''' ticks inside the dialog's own message loop; the dialogs are Mono's own forms.
+''' read and closed, a file dialog gets the next file name typed in and Open/Save pressed, a folder
+''' browser OK; any other dialog (print) is closed. A timer ticks inside the dialog's own message
+''' loop; the dialogs are Mono's own forms.
 ''' </summary>
 Public Class Dialogs
     Implements IDisposable
@@ -32,7 +33,10 @@ Public Class Dialogs
                     If ok Is Nothing Then f.Close() Else ok.PerformClick()
                 Case "DialogForm"
                     Dim dialog = Field(f, "owner")
-                    If TypeOf dialog IsNot FileDialog OrElse _files.Count = 0 Then
+                    If TypeOf dialog Is FolderBrowserDialog Then
+                        ' OK takes the folder the program chose beforehand (SelectedPath).
+                        f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                    ElseIf TypeOf dialog IsNot FileDialog OrElse _files.Count = 0 Then
                         f.Close()
                     Else
                         CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = _files.Dequeue()

@@ -8,8 +8,6 @@ Imports Lemna
 Public Class PredictionTests
     Implements IDisposable
 
-    Private ReadOnly Dialogs As New Queue(Of String)
-    Private DialogTimer As Timer
     Private ReadOnly OutDir As String = Path.Combine(Path.GetTempPath(), "PredictionTests-" & Guid.NewGuid().ToString("N"))
 
     Public Sub New()
@@ -17,40 +15,10 @@ Public Class PredictionTests
     End Sub
 
     ''' <summary>
-    ''' Queues the files for the next file dialogs and from now on answers the modal dialogs the
-    ''' program opens, as a user would: a file dialog gets the next queued path and Open/Save, the
-    ''' folder browser and message boxes OK, the print dialog (and a file dialog with no file left)
-    ''' Cancel. The timer ticks in the modal loop of the thread that runs the test.
-    ''' </summary>
-    Private Sub AnswerDialogs(ParamArray files As String())
-        For Each file In files
-            Dialogs.Enqueue(file)
-        Next
-        If DialogTimer IsNot Nothing Then Return
-        DialogTimer = New Timer With {.Interval = 50}
-        AddHandler DialogTimer.Tick,
-            Sub()
-                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
-                    Dim buttons = f.Controls.OfType(Of Button)()
-                    If f.Text = "Print" OrElse (Dialogs.Count = 0 AndAlso f.Controls.OfType(Of ComboBox)().Any(Function(c) c.GetType().Name = "DirComboBox")) Then
-                        buttons.First(Function(b) b.Text = "Cancel").PerformClick()
-                    ElseIf f.Controls.OfType(Of ComboBox)().Any(Function(c) c.GetType().Name = "DirComboBox") Then
-                        f.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = Dialogs.Dequeue()
-                        buttons.First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
-                    Else
-                        buttons.First(Function(b) b.Text = "OK").PerformClick()
-                    End If
-                Next
-            End Sub
-        DialogTimer.Start()
-    End Sub
-
-    ''' <summary>
     ''' Closes every screen but Infoscreen. PredForm keeps the variable-input flags and TempPerm in
     ''' Module1 across visits, so they are cleared for the next test.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        DialogTimer?.Stop()
         For pass = 1 To 3
             For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) Not TypeOf x Is Infoscreen).ToList()
                 f.Close()
@@ -75,11 +43,13 @@ Public Class PredictionTests
         Return My.MyProject.Forms.PredForm
     End Function
 
-    ''' <summary>Clicks a button that opens a file dialog, which is answered with the file.</summary>
-    Private Sub ChooseFile(button As Button, file As String)
-        AnswerDialogs(file)
-        button.PerformClick()
-    End Sub
+    ''' <summary>Clicks a button whose dialogs are answered with the files; gives the messages shown.</summary>
+    Private Shared Function Click(button As Object, ParamArray files As String()) As List(Of String)
+        Using answers As New Dialogs(files)
+            button.PerformClick()
+            Return answers.Messages
+        End Using
+    End Function
 
     Private Shared Sub Scenarios(p As PredForm, steps As Integer, lower As Double, upper As Double, logScale As Boolean)
         p.MultiplicationFactorCheckBox.Checked = True
@@ -127,11 +97,11 @@ Public Class PredictionTests
         Dim p = OpenPredForm()
         p.PhotoFactorCheckBox.Checked = False
         p.RespFactorCheckBox.Checked = False
-        ChooseFile(p.TmpVarButton, Data("temperature.txt"))
-        ChooseFile(p.LightVarButton, Data("light.txt"))
-        ChooseFile(p.PVarButton, Data("phosphate.txt"))
-        ChooseFile(p.NvarButton, Data("nitrate.txt"))
-        ChooseFile(p.ChooseInputFileButton, Data("pulse.txt"))
+        Click(p.TmpVarButton, Data("temperature.txt"))
+        Click(p.LightVarButton, Data("light.txt"))
+        Click(p.PVarButton, Data("phosphate.txt"))
+        Click(p.NvarButton, Data("nitrate.txt"))
+        Click(p.ChooseInputFileButton, Data("pulse.txt"))
         p.DaysComboBox.SelectedItem = 7
         Scenarios(p, 2, 0, 2, False)
         p.StartButton.PerformClick()
@@ -313,7 +283,7 @@ Public Class PredictionTests
         My.MyProject.Forms.Infoscreen.VerificationButton.PerformClick()
         My.MyProject.Forms.Test.Close()
         Dim p = OpenPredForm()
-        ChooseFile(p.ChooseInputFileButton, Data("pulse.txt"))
+        Click(p.ChooseInputFileButton, Data("pulse.txt"))
         p.DaysComboBox.SelectedItem = 7
         p.AdditionalBlendToolStripMenuItem.PerformClick()
         Dim blend = My.MyProject.Forms.BlendsForm
@@ -323,7 +293,7 @@ Public Class PredictionTests
         My.MyProject.Forms.TKTDDataEinlesenForm.ParametersListView.Items(0).Checked = True
         My.MyProject.Forms.TKTDDataEinlesenForm.OKButton.PerformClick()
         blend.TabControl1.SelectedIndex = 1
-        ChooseFile(blend.ChooseInputFileButton2, Data("blend2.txt"))
+        Click(blend.ChooseInputFileButton2, Data("blend2.txt"))
         blend.AddValuesButton2.PerformClick()
         My.MyProject.Forms.TKTDDataEinlesenForm.ParametersListView.Items(1).Checked = True
         My.MyProject.Forms.TKTDDataEinlesenForm.OKButton.PerformClick()
@@ -394,8 +364,7 @@ Public Class PredictionTests
     Public Sub Job09_OutputFileHoldsTheNumbersOfTheRun()
         Dim p = StartConstant("20", 0, 0)
         Dim file = Path.Combine(OutDir, "OutputTxtFile_Prediction.txt")
-        AnswerDialogs(file)
-        My.MyProject.Forms.PredictionResultForm.CreateExcelFileButton.PerformClick()
+        Click(My.MyProject.Forms.PredictionResultForm.CreateExcelFileButton, file)
         Dim written = IO.File.ReadAllText(file)
         ' Daily, as PredForm's time format says; only the time of day may differ from a new report.
         Dim results = Function(text As String) text.Substring(text.IndexOf("Results"))
@@ -408,7 +377,7 @@ Public Class PredictionTests
     <Fact>
     Public Sub Job10_SafetyMarginFactorGivesTheTypedEffectWhenPutBack()
         Dim p = OpenPredForm()
-        ChooseFile(p.ChooseInputFileButton, Data("pulse.txt"))
+        Click(p.ChooseInputFileButton, Data("pulse.txt"))
         p.DaysComboBox.SelectedItem = 7
         p.StartButton.PerformClick()
         Dim r = My.MyProject.Forms.PredictionResultForm
@@ -423,7 +392,7 @@ Public Class PredictionTests
         Dim scaled = Path.Combine(OutDir, "scaled.txt")
         IO.File.WriteAllLines(scaled, IO.File.ReadAllLines(Data("pulse.txt")).Select(Function(l) l.Split(ControlChars.Tab)).Select(Function(c) c(0) & vbTab & (CDbl(c(1)) * factor).ToString("R", Globalization.CultureInfo.InvariantCulture)))
         r.OKButton.PerformClick()
-        ChooseFile(p.ChooseInputFileButton, scaled)
+        Click(p.ChooseInputFileButton, scaled)
         p.StartButton.PerformClick()
         Assert.Equal(60 * factor, Module1.KonzentrationsMatrix(36, 1), 9)
         Assert.InRange(RateEffect(1), 49.9, 50.1)
@@ -434,18 +403,17 @@ Public Class PredictionTests
         Dim p = StartConstant("20", 1, 1)
         Dim r = My.MyProject.Forms.PredictionResultForm
         Dim picture = Path.Combine(OutDir, "Exposure.jpeg")
-        AnswerDialogs(picture)
-        r.SpeichernToolStripButton.PerformClick()
+        Click(r.SpeichernToolStripButton, picture)
         Assert.Equal({&HFF, &HD8}, IO.File.ReadAllBytes(picture).Take(2).Select(Function(b) CInt(b)).ToArray())
         Assert.Equal(OutDir, Module1.RememberMyLastPath)
         r.KopierenToolStripButton.PerformClick()
         Assert.True(Clipboard.ContainsImage())
         ' No printer here: the print dialog is cancelled.
-        r.DruckenToolStripButton.PerformClick()
+        Click(r.DruckenToolStripButton)
 
         ' Save All starts in the folder of the last picture.
         r.DiagrammOptionenComboBox.SelectedIndex = 1
-        r.SaveAllToolStripButton1.PerformClick()
+        Click(r.SaveAllToolStripButton1)
         Assert.Equal({"Effect.jpeg", "Exposure.jpeg", "Growth.jpeg", "Growth_logscale.jpeg", "Internal Concentration.jpeg", "TxtOutputFile_Prediction_daily.txt", "TxtOutputFile_Prediction_hourly.txt"},
                      Directory.GetFiles(OutDir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray())
         Assert.Contains("Conc 2", IO.File.ReadAllText(Path.Combine(OutDir, "TxtOutputFile_Prediction_hourly.txt")))
@@ -505,7 +473,7 @@ Public Class PredictionTests
         p.TimeCombo.SelectedIndex = 1
         Assert.Equal(30, p.DaysComboBox.Items.Count)
         p.DaysComboBox.SelectedItem = 2
-        ChooseFile(p.ChooseInputFileButton, Data("years.txt"))
+        Click(p.ChooseInputFileButton, Data("years.txt"))
         p.StartButton.PerformClick()
         Assert.Equal(730, Module1.AnzahlTage)
         Dim r = My.MyProject.Forms.PredictionResultForm
@@ -520,7 +488,7 @@ Public Class PredictionTests
     <Fact>
     Public Sub ExposureFileReaderSkipsAHeaderLineAndReadsCommaDecimals()
         Dim p = OpenPredForm()
-        ChooseFile(p.ChooseInputFileButton, Data("badline.txt"))
+        Assert.Equal({Data("badline.txt") & " was read."}, Click(p.ChooseInputFileButton, Data("badline.txt")))
         ' The header reads as time 0 and value 0; the pair it forms with the first point does not
         ' advance in time and fills nothing.
         Assert.Equal(5, Module1.Werte)
