@@ -276,7 +276,7 @@ Public Class PredictionTests
     End Sub
 
     <Fact>
-    Public Sub Job07_TwoSubstanceBlendRunsAndKappaOpensItsCalibration()
+    Public Sub Job07_TwoSubstanceBlendRunsAndKappaIsFittedToAStudy()
         ' Verification was visited first and closed by its close box. A single-substance file was
         ' read first; its later points must not reach the blend.
         My.MyProject.Forms.Infoscreen.Show()
@@ -294,14 +294,15 @@ Public Class PredictionTests
         My.MyProject.Forms.TKTDDataEinlesenForm.OKButton.PerformClick()
         blend.TabControl1.SelectedIndex = 1
         Click(blend.ChooseInputFileButton2, Data("blend2.txt"))
-        blend.AddValuesButton2.PerformClick()
-        My.MyProject.Forms.TKTDDataEinlesenForm.ParametersListView.Items(1).Checked = True
-        My.MyProject.Forms.TKTDDataEinlesenForm.OKButton.PerformClick()
+        ' Substance 2 is typed in, with no name from the database.
+        For row = 0 To 4
+            blend.TKDataGrid2.Item(1, row).Value = {"0.8", "0.009", "0.95", "0.5", "1.2"}(row)
+        Next
         blend.InsertButton.PerformClick()
 
         Assert.True(Module1.ExistBlend)
         Assert.Equal(2, p.TKBlendsListBox.Items.Count)
-        Assert.StartsWith("2 Sample substance B", p.TKBlendsListBox.Items(1).ToString())
+        Assert.StartsWith("1 Sample substance A", p.TKBlendsListBox.Items(0).ToString())
         Assert.Equal({40, 0.5}, {Module1.EC50Blends(1), Module1.EC50Blends(2)})
         ' Substance 2 stays at 5 until day 3 and falls to 0 at day 3.5.
         Assert.Equal({20, 5, 5, 2.5, 0}, {Module1.externeKonzentrationBlends(0, 1), Module1.externeKonzentrationBlends(60, 2), Module1.externeKonzentrationBlends(72, 2), Module1.externeKonzentrationBlends(78, 2), Module1.externeKonzentrationBlends(90, 2)})
@@ -327,6 +328,14 @@ Public Class PredictionTests
         Assert.Equal("Calibration of Kappa", kappa.Text)
         Assert.Equal({"Kappa", "5"}, {CStr(kappa.FitDataGrid.Item(0, 0).Value), CStr(kappa.FitDataGrid.Item(1, 0).Value)})
         Assert.Equal(2, kappa.TKBlendsListBox.Items.Count)
+        ' Start Calibration fits kappa to a study of the blend and shows it on the result screen.
+        Click(kappa.AddStudyButton, Data("kappastudy.csv"))
+        kappa.StartButton.PerformClick()
+        Dim fitted = My.MyProject.Forms.CalibrationResultForm
+        Assert.Equal(Module1.calisol(2), fitted.TKDataGrid.Item(1, 0).Value)
+        Assert.True(Module1.calisol(1) <= kappa.ZielfunktionswertMix({5.0}))
+        fitted.CancelButton3.PerformClick()
+        Assert.True(kappa.Visible)
         kappa.CancelButton2.PerformClick()
         Assert.True(p.Visible)
         Assert.False(Module1.CalculateKappaButtonClick)

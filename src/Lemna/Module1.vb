@@ -1299,14 +1299,14 @@ Module Module1
 
             For x = 1 To AnzahlBlends
 
-                output.AppendLine(x.ToString + " " + SubstanceName(x).ToString + " " + ExposureFileName(x).ToString)
+                output.AppendLine(x.ToString + " " + SubstanceName(x) + " " + ExposureFileName(x).ToString)
 
             Next x
             output.AppendLine("TK-TD-Parameters")
             output.AppendLine()
             output.Append("Parameter" + Microsoft.VisualBasic.ControlChars.Tab)
             For i = 1 To AnzahlBlends
-                output.Append(SubstanceName(i).ToString + Microsoft.VisualBasic.ControlChars.Tab)
+                output.Append(SubstanceName(i) + Microsoft.VisualBasic.ControlChars.Tab)
             Next i
             output.AppendLine()
             output.Append("KPW" + Microsoft.VisualBasic.ControlChars.Tab)
