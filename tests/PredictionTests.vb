@@ -16,7 +16,8 @@ Public Class PredictionTests
 
     ''' <summary>
     ''' Closes every screen but Infoscreen. PredForm keeps the variable-input flags and TempPerm in
-    ''' Module1 across visits, so they are cleared for the next test.
+    ''' Module1 across visits, and a database pick the substance names of a blend, so they are
+    ''' cleared for the next test.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         For pass = 1 To 3
@@ -29,6 +30,7 @@ Public Class PredictionTests
         Module1.PhosphateVariable = False
         Module1.NitrateVariable = False
         Module1.TempPerm = False
+        Array.Clear(Module1.SubstanceName, 0, Module1.SubstanceName.Length)
         Directory.Delete(OutDir, True)
     End Sub
 
