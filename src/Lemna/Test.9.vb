@@ -264,15 +264,16 @@ Partial Public Class Test
                     End If
 
                 Next
-                ' This replaces the whole running total, including terms from the other checked
-                ' items and earlier studies, with n/2 * ln(total), where n counts every term used
-                ' so far in this call. For example, 10 terms and a total of e^2 give 10. A total
-                ' of 0 gives negative infinity. Because this sits inside the study loop, the next
-                ' study adds its terms onto the transformed value.
-                zielfunktionswert = AnzahlUsedExpData / 2 * Math.Log(zielfunktionswert)
             End If
 
         Next
+
+        If ObjCheckedListBox.GetItemChecked(7) = True Then
+            ' This replaces the whole running total of all studies, including terms from the other
+            ' checked items, with n/2 * ln(total), where n counts every term used in this call.
+            ' For example, 10 terms and a total of e^2 give 10. A total of 0 gives negative infinity.
+            zielfunktionswert = AnzahlUsedExpData / 2 * Math.Log(zielfunktionswert)
+        End If
 
 
         ' The bar wraps to 0 after 10000 calls. Its Maximum must be at least 10000, or setting
