@@ -729,7 +729,7 @@ Friend NotInheritable Class DialogAnswers
     End Sub
 
     Private Sub Answer(sender As Object, e As EventArgs) Handles Timer.Tick
-        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso Not answered.Contains(x)).ToList()
+        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible AndAlso Not answered.Contains(x)).ToList()
             answered.Add(f)
             Dialogs.Add(f.Text)
             Dim controls = AllControls(f)

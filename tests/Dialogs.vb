@@ -24,7 +24,8 @@ Public Class Dialogs
     End Sub
 
     Private Sub Answer(sender As Object, e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+        ' A dialog is answered once it is shown: before that its buttons take no click.
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
             Select Case f.GetType().Name
                 Case "MessageBoxForm"
                     ' The default button answers (OK, or Yes where it asks).
