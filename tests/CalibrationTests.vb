@@ -316,6 +316,21 @@ Public Class CalibrationTests
     End Sub
 
     <Fact>
+    Public Sub ResultScreenTakesStudiesOfAnyShape()
+        ' Five treatments on days 0, 3, 5, 7, then three on days 0, 3, 7, 7, 10, 14.
+        Dim t = OpenCalibration()
+        AddStudies(t, "StudyA.xlsx", "StudyC.xlsx")
+        t.StartButton.PerformClick()
+        Dim r = My.MyProject.Forms.CalibrationResultForm
+        Assert.Equal("Statistics", r.TabControl1.TabPages(2).Text)
+        Assert.Equal(5, r.StatistikDataGrid.ColumnCount)
+        r.StudyComboBox.SelectedIndex = 1
+        Assert.Equal(3, r.StatistikDataGrid.ColumnCount)
+        Assert.Equal({"Study 1", "Study 2", "All Data"}, r.StatistikStudyDataGrid.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText))
+        r.Close()
+    End Sub
+
+    <Fact>
     Public Sub ChangedParametersAreEvaluatedAndCalibratedOnesSaved()
         Dim database = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "Data", "Modeleingabedaten.sqlite")
         Dim saved = File.ReadAllBytes(database)
@@ -454,19 +469,20 @@ Public Class CalibrationTests
         Assert.Equal({5.0, 100}, {r.CaliChart.ChartAreas(0).AxisX.Maximum, r.CaliChart.ChartAreas(0).AxisY.Maximum})
         format.Close()
 
-        ' Change Color: the 10 µg/L treatment's colour is picked in the colour dialog.
+        ' Change Color lists all five treatments; the last (300 µg/L) is picked in the colour dialog.
         ChartMenu(r, r.ChangeColorToolStripMenuItem)
         Dim colours = My.MyProject.Forms.ChangeColorConcForm
+        Assert.Equal({"Conc 0", "Conc 1", "Conc 2", "Conc 3", "Conc 4"}, colours.ConcColorDataGridView.Rows.Cast(Of DataGridViewRow)().Select(Function(row) row.Cells(0).Value))
         colours.ColorDialog1.Color = Color.Orange
-        colours.ConcColorDataGridView.CurrentCell = colours.ConcColorDataGridView.Item(2, 1)
+        colours.ConcColorDataGridView.CurrentCell = colours.ConcColorDataGridView.Item(2, 4)
         Using dialogs As New DialogAnswers()
             GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                Invoke(colours.ConcColorDataGridView, {New DataGridViewCellEventArgs(2, 1)})
+                Invoke(colours.ConcColorDataGridView, {New DataGridViewCellEventArgs(2, 4)})
         End Using
         colours.OKButton.PerformClick()
-        Assert.Equal(Color.Orange.ToArgb(), r.CaliChart.Series(1).Color.ToArgb())
-        Assert.Equal(Color.Orange.ToArgb(), r.CaliChart.Series(6).MarkerColor.ToArgb())
-        Assert.Equal(Color.Orange.ToArgb(), r.PredictedMeasuredChart.Series(1).Color.ToArgb())
+        Assert.Equal(Color.Orange.ToArgb(), r.CaliChart.Series(4).Color.ToArgb())
+        Assert.Equal(Color.Orange.ToArgb(), r.CaliChart.Series(9).MarkerColor.ToArgb())
+        Assert.Equal(Color.Orange.ToArgb(), r.PredictedMeasuredChart.Series(4).Color.ToArgb())
         r.Close()
     End Sub
 

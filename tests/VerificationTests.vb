@@ -194,6 +194,22 @@ Public Class VerificationTests
     End Sub
 
     <Fact>
+    Public Sub StatisticsFilesHoldEachStudyOfItsOwnShape()
+        ' The calibration tests' studies: three treatments on days 0, 3, 7, 7, 10, 14, then five on days 0, 3, 5, 7.
+        Dim v = StartVerification(Path.Combine("..", "Calibration", "StudyC.xlsx"), Path.Combine("..", "Calibration", "StudyA.xlsx"))
+        AnswerNextDialog(Path.Combine(OutDir, "TxtOutputFile_Verification.txt"))
+        v.ReportButton.PerformClick()
+        Dim stats1 = File.ReadAllText(Path.Combine(OutDir, "Statistics_Study1.txt"))
+        Assert.Contains("Comment" & vbTab & "Seven days exposure", stats1)
+        Assert.Contains(vbLf & vbTab & "Conc 0" & vbTab & "Conc 1" & vbTab & "Conc 2" & vbCrLf, stats1)
+        Assert.Contains(vbLf & "10 - 14" & vbTab, stats1)
+        Dim stats2 = File.ReadAllText(Path.Combine(OutDir, "Statistics_Study2.txt"))
+        Assert.Contains("Comment" & vbTab & "Static exposure, five treatments", stats2)
+        Assert.Contains(vbTab & "Conc 3" & vbTab & "Conc 4" & vbCrLf, stats2)
+        Assert.Contains(vbLf & "3 - 5" & vbTab, stats2)
+    End Sub
+
+    <Fact>
     Public Sub ChartToolsChangeTheChart()
         Dim v = StartVerification("Study1.xlsx")
         Dim area = Function() v.CaliChart.ChartAreas(0)
@@ -225,6 +241,7 @@ Public Class VerificationTests
         v.ChangeColorToolStripMenuItem.PerformClick()
         Dim colors = My.MyProject.Forms.ChangeColorConcForm
         Assert.Equal(4, colors.ConcColorDataGridView.RowCount)
+        Assert.Equal("Conc 3", colors.ConcColorDataGridView.Item(0, 3).Value)
         colors.ConcColorDataGridView.Item(2, 3).Style.BackColor = Color.Magenta
         colors.OKButton.PerformClick()
         Assert.Equal(Color.Magenta, v.CaliChart.Series(3).Color)

@@ -78,6 +78,8 @@ Partial Public Class CalibrationResultForm
         StudyCount = 0
         Count2 = 0
         StatisticData = New StringBuilder()
+        ' Sized here for the studies now loaded: a study holds up to 30 treatments, as Test reads them.
+        ReDim StatisticResultArray(StatistischeMittel, 30, NumberStudies), StatisticStudyResultArray(StatistischeMittel, NumberStudies), NumObs(NumberStudies), GrowthRatesArrayObs(120, 30, NumberStudies), GrowthRatesArrayPred(120, 30, NumberStudies)
 
         For id = 1 To NumberStudies
             ' The step is set before every data load and model run, so each study runs with 24/576

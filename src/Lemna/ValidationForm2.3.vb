@@ -169,8 +169,8 @@ Partial Public Class ValidationForm2
                 Test.PasseDatenAn(BackUpStudy)
                 GrowthModel()
                 CalculatingStatistics()
-                ' CalculatingStatistics has just loaded the last study, while the grid and the
-                ' file are filled for BackUpStudy.
+                ' CalculatingStatistics has just loaded the last study; the grids load BackUpStudy
+                ' again.
                 DGVStatisticArray(BackUpStudy)
                 DGVStatisticStudyArray()
                 ' Statistics files go into the folder of the chosen report file.
@@ -361,8 +361,7 @@ Partial Public Class ValidationForm2
                 Test.PasseDatenAn(i)
                 GrowthModel()
                 CalculatingStatistics()
-                ' CalculatingStatistics leaves the last study loaded, but the grid filling is
-                ' still told which study i it is for.
+                ' CalculatingStatistics leaves the last study loaded; the grids load study i again.
                 DGVStatisticArray(i)
                 DGVStatisticStudyArray()
                 PrintStatistics(i, saveFileDialog1.SelectedPath & "\Statistics_Study" & i.ToString & ".txt")
@@ -415,8 +414,7 @@ Partial Public Class ValidationForm2
     ''' <summary>
     ''' The layout is statistic index 0 to 7, then concentration, then study from 1. The statistic
     ''' order is ChiSquare, ChiSquare with model error, RSquare, model efficiency, absolute
-    ''' deviation, quadratic deviation, scaled RMSE and scaled total error. These arrays must be
-    ''' allocated before CalculatingStatistics runs.
+    ''' deviation, quadratic deviation, scaled RMSE and scaled total error.
     ''' </summary>
     Dim StatisticResultArray(StatistischeMittel, AnzahlKonzentrationen, NumberStudies) As Double
     Dim StatisticStudyResultArray(StatistischeMittel, NumberStudies) As Double
@@ -467,6 +465,8 @@ Partial Public Class ValidationForm2
         n = 0
         m = 0
         StatisticData = New StringBuilder
+        ' Sized here for the studies now loaded: a study holds up to 30 treatments, as Test reads them.
+        ReDim StatisticResultArray(StatistischeMittel, 30, NumberStudies), StatisticStudyResultArray(StatistischeMittel, NumberStudies), NumObs(NumberStudies), GrowthRatesArrayObs(120, 30, NumberStudies), GrowthRatesArrayPred(120, 30, NumberStudies)
         'Calculate Statistic for every single growth curve
         For k = 1 To NumberStudies Step 1
             Schrittweite = 24 / 576 '=0.0417

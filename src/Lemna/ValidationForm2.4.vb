@@ -8,11 +8,12 @@ Partial Public Class ValidationForm2
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Fills the per-concentration statistics grid and the growth-rate grid for one study.
-    ''' StudyIndex is the third index of both result arrays, and the caller passes the combo box
-    ''' index plus one.
+    ''' Fills the per-concentration statistics grid and the growth-rate grid for one study, which
+    ''' it loads first. StudyIndex is the third index of both result arrays, and the caller passes
+    ''' the combo box index plus one.
     ''' </summary>
     Sub DGVStatisticArray(ByVal StudyIndex As Integer)
+        Test.PasseDatenAn(StudyIndex)
         With StatistikDataGrid
             .Rows.Clear()
             .Columns.Clear()
