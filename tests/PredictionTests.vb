@@ -448,6 +448,7 @@ Public Class PredictionTests
         r.ChangeColorsToolStripMenuItem.PerformClick()
         Dim colours = My.MyProject.Forms.ChangeColorConcForm
         Assert.Equal(3, colours.ConcColorDataGridView.RowCount)
+        Assert.Equal("Conc 2", colours.ConcColorDataGridView.Item(0, 2).Value)
         colours.ConcColorDataGridView.Item(2, 1).Style.BackColor = Color.Red
         colours.OKButton.PerformClick()
         Assert.Equal(Color.Red, r.PredictionChart.Series(1).Color)

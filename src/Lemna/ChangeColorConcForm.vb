@@ -20,7 +20,8 @@ Public Class ChangeColorConcForm
         Else
             NumofSeries = AnzahlKonzentrationen
         End If
-        ' The rows must exist before the cells below are filled.
+        ' The rows must exist before the cells below are filled; with no new-entry row each is a series.
+        ConcColorDataGridView.AllowUserToAddRows = False
         ConcColorDataGridView.RowCount = NumofSeries
         For j = 0 To NumofSeries - 1
             ConcColorDataGridView.Item(0, j).Value = "Conc " & j.ToString
