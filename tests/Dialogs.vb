@@ -3,8 +3,8 @@ Imports System.Reflection
 ''' <summary>
 ''' Answers the modal dialogs a job shows while a test runs it, as a user would: a message box is
 ''' read and closed, a file dialog gets the next file name typed in and Open/Save pressed, a folder
-''' browser OK; any other dialog (print) is closed. A timer ticks inside the dialog's own message
-''' loop; the dialogs are Mono's own forms.
+''' browser OK, a print dialog OK when Print is set; any other dialog is closed. A timer ticks
+''' inside the dialog's own message loop; the dialogs are Mono's own forms.
 ''' </summary>
 Public Class Dialogs
     Implements IDisposable
@@ -13,6 +13,8 @@ Public Class Dialogs
     Private ReadOnly _files As New Queue(Of String)
     ''' <summary>The texts of the message boxes shown, in order.</summary>
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>Whether a print dialog is answered with OK (print) rather than closed.</summary>
+    Public Print As Boolean
 
     ''' <summary>Starts answering; each file dialog takes the next of these names.</summary>
     Public Sub New(ParamArray files As String())
@@ -34,8 +36,8 @@ Public Class Dialogs
                     If ok Is Nothing Then f.Close() Else ok.PerformClick()
                 Case "DialogForm"
                     Dim dialog = Field(f, "owner")
-                    If TypeOf dialog Is FolderBrowserDialog Then
-                        ' OK takes the folder the program chose beforehand (SelectedPath).
+                    If TypeOf dialog Is FolderBrowserDialog OrElse Print AndAlso TypeOf dialog Is PrintDialog Then
+                        ' OK takes the folder the program chose beforehand (SelectedPath), or prints.
                         f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
                     ElseIf TypeOf dialog IsNot FileDialog OrElse _files.Count = 0 Then
                         f.Close()
@@ -55,6 +57,26 @@ Public Class Dialogs
             t = t.BaseType
         Loop Until t Is Nothing
         Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Clicks a Print button, answers its dialog with OK and returns the text of the PDF that CUPS's
+    ''' PDF printer writes, once whole, into the folder PDF in the user's home (of /etc/passwd).
+    ''' </summary>
+    Public Shared Function Printed(button As ToolStripButton) As String
+        Dim home = File.ReadAllLines("/etc/passwd").Select(Function(l) l.Split(":"c)).First(Function(u) u(0) = Environment.UserName)(5)
+        Dim folder = Directory.CreateDirectory(Path.Combine(home, "PDF")).FullName
+        Dim before = Directory.GetFiles(folder)
+        Using answers As New Dialogs() With {.Print = True}
+            button.PerformClick()
+        End Using
+        ' The printer works after Print returns.
+        For i = 1 To 600
+            Threading.Thread.Sleep(100)
+            Dim pdf = Directory.GetFiles(folder).Except(before).FirstOrDefault()
+            If pdf IsNot Nothing AndAlso File.ReadAllText(pdf).TrimEnd().EndsWith("%%EOF") Then Return File.ReadAllText(pdf)
+        Next
+        Return ""
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -264,6 +264,12 @@ Public Class VerificationTests
     End Sub
 
     <Fact>
+    Public Sub PrintPrintsTheChart()
+        Dim v = StartVerification("Study1.xlsx")
+        Assert.Contains("/Subtype/Image", Dialogs.Printed(v.DruckenToolStripButton))
+    End Sub
+
+    <Fact>
     Public Sub CancelReturnsToTest()
         Dim v = StartVerification("Study1.xlsx")
         v.CancelButton3.PerformClick()

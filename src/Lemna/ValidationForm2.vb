@@ -84,21 +84,18 @@ Partial Public Class ValidationForm2
 
     Private Sub PrintDocument1_PrintPage(sender As Object, e As PrintPageEventArgs) Handles PrintDocument1.PrintPage
         ' The chart is rendered as a JPEG and drawn at the page origin at its own pixel size.
+        Dim bm As Bitmap
         Using ms As New IO.MemoryStream()
             'save chart into memory stream
             CaliChart.SaveImage(ms, System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg)
             'create from memorystream
             Using resultat As New Bitmap(ms)
-                'copy image into clipboard
-                Clipboard.SetImage(resultat)
+                'copy image, which outlives resultat (Mono's clipboard gives no picture back)
+                bm = New Bitmap(resultat)
             End Using
         End Using
-        'retrieve image from clipboard and convert it back to a bitmap
-        Dim bm As Bitmap = CType(Clipboard.GetDataObject().GetData("Bitmap", True), Bitmap)
         'draw the image into graphics to print it out
         e.Graphics.DrawImage(bm, 0, 0)
-        ' The bitmap read back from the clipboard is drawn and then disposed here. Printing
-        ' therefore replaces whatever the user had on the clipboard with the chart image.
         bm.Dispose()
     End Sub
 
