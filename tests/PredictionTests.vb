@@ -459,6 +459,12 @@ Public Class PredictionTests
     End Sub
 
     <Fact>
+    Public Sub PrintPrintsTheChart()
+        StartConstant("20", 0, 0)
+        Assert.Contains("/Subtype/Image", Dialogs.Printed(My.MyProject.Forms.PredictionResultForm.DruckenToolStripButton))
+    End Sub
+
+    <Fact>
     Public Sub SafetyMarginBisectsEveryConcentration()
         ' With EC50int 0.004 the upper end of the search for concentration 1 (EC50 x 100 = 0.4)
         ' lies below its own exposure, so its bracket holds no 50 %; concentration 2 must still

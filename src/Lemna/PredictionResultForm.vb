@@ -701,12 +701,11 @@ Public Class PredictionResultForm
         Using Speicher As New IO.MemoryStream()
             PredictionChart.SaveImage(Speicher, ChartImageFormat.Jpeg)
             Using Bild As New Bitmap(Speicher)
-                Clipboard.SetImage(Bild)
+                Druckbild = New Bitmap(Bild)
             End Using
         End Using
-        ' The chart reaches the printer through the clipboard, so printing replaces whatever the
-        ' user had copied. It is drawn at the page origin without scaling.
-        Druckbild = CType(Clipboard.GetDataObject().GetData("Bitmap", True), Bitmap)
+        ' A copy that outlives Bild (Mono's clipboard gives no picture back). It is drawn at the
+        ' page origin without scaling.
         e.Graphics.DrawImage(Druckbild, 0, 0)
         Druckbild.Dispose()
     End Sub
