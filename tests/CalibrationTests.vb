@@ -471,6 +471,17 @@ Public Class CalibrationTests
     End Sub
 
     <Fact>
+    Public Sub PrintPrintsTheChartAndTheReportEachTime()
+        Dim r = Calibrate()
+        Assert.Contains("/Subtype/Image", Dialogs.Printed(r.DruckenToolStripButton))
+        r.TabControl1.SelectedIndex = 3
+        For i = 1 To 2
+            Assert.Contains("/Font", Dialogs.Printed(r.DruckenToolStripButton))
+        Next
+        r.Close()
+    End Sub
+
+    <Fact>
     Public Sub ConfidenceIntervalsFromTheLikelihoodProfile()
         Dim t = OpenCalibration()
         AddStudies(t, "StudyA.xlsx", "StudyB.xlsx")

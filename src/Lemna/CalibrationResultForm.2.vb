@@ -628,8 +628,9 @@ Partial Public Class CalibrationResultForm
     Private Sub PrintDocument1_BeginPrint(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
 
         ' sData must already have at least as many slots as ReportRTB has lines. iArraySize ends
-        ' equal to the number of lines copied.
+        ' equal to the number of lines copied; printing starts again at the first line.
         iArraySize = 0
+        iOffset = 0
         For Each sLine As String In ReportRTB.Lines
             sData(iArraySize) = sLine
             iArraySize += 1
