@@ -110,6 +110,7 @@ Public Class OlderTests
         Assert.True(calisol(1) < atStart, calisol(1) & " < " & atStart)
         Assert.InRange(calisol(3), 0.0001, 1)
         Assert.Equal(calisol(1).ToString, res.ObjFunVal.Text)
+        AssertFittedParameters(c2.FitDataGrid)
 
         res.CancelButton3.PerformClick()
         Assert.True(c2.Visible)
@@ -139,6 +140,7 @@ Public Class OlderTests
         Dim res = My.MyProject.Forms.CalibrationResultForm
         Assert.True(res.Visible)
         Assert.Equal(2, res.CaliChart.Series.Count \ 2)
+        AssertFittedParameters(n.FitDataGrid)
 
         res.Close()
         Assert.True(n.Visible)
@@ -293,6 +295,13 @@ Public Class OlderTests
         Assert.True(p.TKDataGrid.Visible)
         p.ExitButton.PerformClick()
         Assert.True(Start.Visible)
+    End Sub
+
+    ''' <summary>The result grid names the opener's FitDataGrid rows and shows their fit, calisol(2) to calisol(5).</summary>
+    Private Shared Sub AssertFittedParameters(fit As DataGridView)
+        Dim grid = My.MyProject.Forms.CalibrationResultForm.TKDataGrid
+        Assert.Equal(Enumerable.Range(0, 4).Select(Function(i) fit(0, i).Value & " " & calisol(i + 2)),
+                     Enumerable.Range(0, grid.RowCount).Select(Function(i) grid(0, i).Value & " " & grid(1, i).Value))
     End Sub
 
 End Class

@@ -339,7 +339,13 @@ Partial Public Class CalibrationResultForm
         TKDataGrid.Visible = True
 
 
-        If CalibrationButtonClick = True Then
+        If Owner IsNot Nothing Then
+            ' CalibrationForm2 and NeueCaliForm leave the fit of their FitDataGrid rows in calisol(2) to calisol(5).
+            Dim fit As DataGridView = If(TypeOf Owner Is NeueCaliForm, CType(Owner, NeueCaliForm).FitDataGrid, CType(Owner, CalibrationForm2).FitDataGrid)
+            For i = 0 To fit.RowCount - 1
+                TKDataGrid.Rows.Add(fit.Item(0, i).Value, calisol(i + 2))
+            Next
+        ElseIf CalibrationButtonClick = True Then
             For i = 0 To Test.FitDataGrid.RowCount - 1
                 TKDataGrid.Rows.Add()
                 TKDataGrid.Item(0, i).Value = Test.FitDataGrid.Item(0, i).Value
