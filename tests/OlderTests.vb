@@ -297,6 +297,23 @@ Public Class OlderTests
         Assert.True(Start.Visible)
     End Sub
 
+    <Fact>
+    Public Sub PredictionFormRunsFewerStepsThanItsFixedFactors()
+        Start.PredictionFormButton.PerformClick()
+        Dim p = My.MyProject.Forms.PredictionForm
+        p.extConcTextBox.Text = "20"
+        p.DaysComboBox.SelectedItem = 7
+        p.MultiplicationFactorCheckBox.Checked = True
+        p.MultiplicationFactorTextBox.Text = "3"
+        p.StartButton.PerformClick()
+
+        ' Four levels with the first fixed factors 1, 1.78, 3.16 and 5.62; the effect rises with them.
+        Assert.Equal(4, AnzahlKonzentrationen)
+        Assert.Equal({20, 35.6, 63.2, 112.4}, {1, 2, 3, 4}.Select(Function(k) Math.Round(KonzentrationsMatrix(100, k), 9)))
+        Assert.True(ResultEffectMatrix(168, 1) < ResultEffectMatrix(168, 4))
+        Assert.True(My.MyProject.Forms.PredictionResultForm.Visible)
+    End Sub
+
     ''' <summary>The result grid names the opener's FitDataGrid rows and shows their fit, calisol(2) to calisol(5).</summary>
     Private Shared Sub AssertFittedParameters(fit As DataGridView)
         Dim grid = My.MyProject.Forms.CalibrationResultForm.TKDataGrid

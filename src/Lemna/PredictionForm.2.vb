@@ -103,7 +103,8 @@ Partial Public Class PredictionForm
             ' Columns 1 to Schritt + 1 hold the scaled series.
             AnzahlKonzentrationen = Schritt + 1
 
-            ReDim FaktorVektor(AnzahlKonzentrationen)
+            ' At least up to index 9, which the fixed factors below fill.
+            ReDim FaktorVektor(Math.Max(AnzahlKonzentrationen, 9))
             FaktorVektor(1) = 1
             If ScaleComboBox.SelectedIndex = 1 Then
                 For i = 2 To AnzahlKonzentrationen
