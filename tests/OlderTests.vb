@@ -298,7 +298,7 @@ Public Class OlderTests
     End Sub
 
     <Fact>
-    Public Sub PredictionFormRunsFewerStepsThanItsFixedFactors()
+    Public Sub PredictionFormRunsFewStepsAndItsResultReturnsToIt()
         Start.PredictionFormButton.PerformClick()
         Dim p = My.MyProject.Forms.PredictionForm
         p.extConcTextBox.Text = "20"
@@ -311,7 +311,16 @@ Public Class OlderTests
         Assert.Equal(4, AnzahlKonzentrationen)
         Assert.Equal({20, 35.6, 63.2, 112.4}, {1, 2, 3, 4}.Select(Function(k) Math.Round(KonzentrationsMatrix(100, k), 9)))
         Assert.True(ResultEffectMatrix(168, 1) < ResultEffectMatrix(168, 4))
-        Assert.True(My.MyProject.Forms.PredictionResultForm.Visible)
+
+        ' OK and the close box return to this screen, with its inputs, not to Application.
+        Dim r = My.MyProject.Forms.PredictionResultForm
+        r.OKButton.PerformClick()
+        Assert.True(p.Visible)
+        p.StartButton.PerformClick()
+        r.Close()
+        Assert.True(p.Visible)
+        Assert.Equal("3", p.MultiplicationFactorTextBox.Text)
+        Assert.True(My.MyProject.Forms.m_PredForm Is Nothing OrElse Not My.MyProject.Forms.m_PredForm.Visible)
     End Sub
 
     ''' <summary>The result grid names the opener's FitDataGrid rows and shows their fit, calisol(2) to calisol(5).</summary>

@@ -293,7 +293,7 @@ Partial Public Class PredForm
             GrowthModel()
         End If
         EffektBerechnen()
-        PredictionResultForm.Show()
+        PredictionResultForm.Show(Me)
         PredictionResultForm.DiagrammzeichnenNeu()
         ' Hiding keeps the entered values and does not raise FormClosing, so Infoscreen is not
         ' shown here.

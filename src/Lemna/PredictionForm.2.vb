@@ -401,7 +401,7 @@ Partial Public Class PredictionForm
         End If
         EffektBerechnen()
 
-        PredictionResultForm.Show()
+        PredictionResultForm.Show(Me)
         PredictionResultForm.DiagrammzeichnenNeu()
         ' The form is hidden, not closed, so its inputs are still there for the next run.
         Me.Hide()

@@ -14,14 +14,15 @@ Public Class PredictionResultForm
     Private Sub OK_Click(sender As Object, e As EventArgs) Handles OKButton.Click
         Me.Hide()
         My.Forms.PredForm.CalculationProgressBar.Visible = False
-        My.Forms.PredForm.Show()
+        Owner.Show()
     End Sub
 
     ''' <summary>
-    ''' Closing also brings the prediction form back.
+    ''' Closing also brings back the prediction form that opened it (PredForm or PredictionForm);
+    ''' closed along with that form, it has no owner left to show.
     ''' </summary>
     Private Sub PredictionResultForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        My.Forms.PredForm.Show()
+        If Owner IsNot Nothing Then Owner.Show()
     End Sub
 
     Private Sub Form2_Load(sender As Object, e As EventArgs) Handles Me.Load
