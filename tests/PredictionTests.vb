@@ -507,4 +507,25 @@ Public Class PredictionTests
         Assert.Equal({0, 5.25, 10.5, 10.5, 5.25, 0}, {0, 6, 12, 30, 51, 54}.Select(Function(h) Math.Round(Module1.externeKonzentration(h), 9)).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub CancelledFileDialogsLeaveTheLoadedFilesInForce()
+        Dim p = OpenPredForm()
+        p.PhotoFactorCheckBox.Checked = False
+        p.RespFactorCheckBox.Checked = False
+        Dim buttons = {p.ChooseInputFileButton, p.TmpVarButton, p.LightVarButton, p.PVarButton, p.NvarButton}
+        Dim files = {"pulse.txt", "temperature.txt", "light.txt", "phosphate.txt", "nitrate.txt"}
+        For i = 0 To 4
+            Click(buttons(i), Data(files(i)))
+        Next
+        ' Each dialog opened again and cancelled.
+        For Each b In buttons
+            Assert.Empty(Click(b))
+        Next
+        p.DaysComboBox.SelectedItem = 7
+        p.StartButton.PerformClick()
+
+        Assert.EndsWith("pulse.txt", p.extConcTextBox.Text)
+        Assert.Equal({60, 22, 13500, 0.45, 4.5}, {Module1.KonzentrationsMatrix(36, 1), Module1.Temperature(84), Module1.Irradation(84), Module1.PhosphateConc(84), Module1.NitrateConc(84)}.Select(Function(v) Math.Round(v, 9)))
+    End Sub
+
 End Class

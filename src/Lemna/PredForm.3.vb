@@ -279,7 +279,9 @@ Partial Public Class PredForm
 
         ' txtDateiInput fills time(), EingeleseneDaten() and Werte. Everything below depends on
         ' those arrays.
-        extCvariable(0) = txtDateiInput()
+        ' A cancelled dialog leaves the earlier choice in force, here and for the drivers below.
+        If txtDateiInput() = False Then Exit Sub
+        extCvariable(0) = True
 
         'Eingelesene Daten werden in Konzentrationsmatrix weitergegeben. Daten werden stückweise Konstant modelliert
         If extCvariable(0) = True Then
@@ -326,7 +328,8 @@ Partial Public Class PredForm
     'Verlangt Dateieingabe als Temperatur.txt . Nach Eingabe soll Datei eingelesen und stückweise konstant modelliert werden.
     Private Sub TmpVarButton_Click(sender As System.Object, e As System.EventArgs) Handles TmpVarButton.Click
 
-        TemperatureVariable = txtDateiInput()
+        If txtDateiInput() = False Then Exit Sub
+        TemperatureVariable = True
 
         'Eingelesene Daten werden in Konzentrationsmatrix weitergegeben. Daten werden stückweise Konstant modelliert
         If TemperatureVariable = True Then
@@ -362,7 +365,8 @@ Partial Public Class PredForm
     'Verlangt Dateieingabe als Licht.txt . Nach Eingabe soll Datei eingelesen und stückweise konstant modelliert werden.
     Private Sub LightVarButton_Click(sender As System.Object, e As System.EventArgs) Handles LightVarButton.Click
 
-        IrradiationVariable = txtDateiInput()
+        If txtDateiInput() = False Then Exit Sub
+        IrradiationVariable = True
 
         'Eingelesene Daten werden in Konzentrationsmatrix weitergegeben. Daten werden stückweise Konstant modelliert
         If IrradiationVariable = True Then
@@ -396,7 +400,8 @@ Partial Public Class PredForm
 
     Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles PVarButton.Click
 
-        PhosphateVariable = txtDateiInput()
+        If txtDateiInput() = False Then Exit Sub
+        PhosphateVariable = True
 
         'Eingelesene Daten werden in Konzentrationsmatrix weitergegeben. Daten werden stückweise Konstant modelliert
         If PhosphateVariable = True Then
@@ -429,7 +434,8 @@ Partial Public Class PredForm
 
     Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles NvarButton.Click
 
-        NitrateVariable = txtDateiInput()
+        If txtDateiInput() = False Then Exit Sub
+        NitrateVariable = True
 
         'Eingelesene Daten werden in Konzentrationsmatrix weitergegeben. Daten werden stückweise Konstant modelliert
         If NitrateVariable = True Then
