@@ -108,7 +108,6 @@ Public Class SensitivityTests
         Assert.True(s.PhotoFactorCheckBox.Checked)
 
         ' EC50int from 40 (the prediction's value) to 400 in 10 runs; the exposure as predicted.
-        s.extConcTextBox.Text = "20"
         s.TKDataGrid(7, 3).Value = 40
         s.TKDataGrid(4, 3).Value = False
         s.SimulationComboBox.SelectedIndex = 0
@@ -284,6 +283,22 @@ Public Class SensitivityTests
             Assert.Equal(stat.Item2, Row(lines, stat.Item1)(3), 5)
         Next
         Assert.InRange(Row(lines, "Minimum")(2), drawn(3).Min() - 0.00001, drawn(3).Min() + 0.00001)
+    End Sub
+
+    <Fact>
+    Public Sub UncertaintyOfAPredictionTakesItsConstantExposure()
+        Predict().Button1.PerformClick()
+        Dim s = My.MyProject.Forms.SensitivityForm
+        s.StandardButton.PerformClick()
+        s.SimulationComboBox.SelectedIndex = 0
+        Dim lines = Simulate(s, "Summary.txt")
+
+        Assert.Contains("external Concentration " & vbTab & "constant" & vbTab & "20" & vbTab & "µg/L", lines)
+        Dim control = Runs(lines, "Control")
+        Dim treated = Runs(lines, "Conc 1")
+        For k = 0 To 9
+            Assert.True(treated(k)(8) < control(k)(8))
+        Next
     End Sub
 
 End Class

@@ -459,6 +459,7 @@ Public Class SensitivityForm
             IrridationTextBox.Text = PredForm.IrridationTextBox.Text          'Bestrahlungsstärke
             NitrateTextBox.Text = PredForm.NitrateTextBox.Text
             PhosphateTextBox.Text = PredForm.PhosphateTextBox.Text
+            extConcTextBox.Text = PredForm.extConcTextBox.Text
 
         End If
 
