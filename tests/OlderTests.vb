@@ -110,6 +110,7 @@ Public Class OlderTests
         Assert.True(calisol(1) < atStart, calisol(1) & " < " & atStart)
         Assert.InRange(calisol(3), 0.0001, 1)
         Assert.Equal(calisol(1).ToString, res.ObjFunVal.Text)
+        AssertFittedParameters(c2.FitDataGrid)
 
         res.CancelButton3.PerformClick()
         Assert.True(c2.Visible)
@@ -139,6 +140,7 @@ Public Class OlderTests
         Dim res = My.MyProject.Forms.CalibrationResultForm
         Assert.True(res.Visible)
         Assert.Equal(2, res.CaliChart.Series.Count \ 2)
+        AssertFittedParameters(n.FitDataGrid)
 
         res.Close()
         Assert.True(n.Visible)
@@ -293,6 +295,39 @@ Public Class OlderTests
         Assert.True(p.TKDataGrid.Visible)
         p.ExitButton.PerformClick()
         Assert.True(Start.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub PredictionFormRunsFewStepsAndItsResultReturnsToIt()
+        Start.PredictionFormButton.PerformClick()
+        Dim p = My.MyProject.Forms.PredictionForm
+        p.extConcTextBox.Text = "20"
+        p.DaysComboBox.SelectedItem = 7
+        p.MultiplicationFactorCheckBox.Checked = True
+        p.MultiplicationFactorTextBox.Text = "3"
+        p.StartButton.PerformClick()
+
+        ' Four levels with the first fixed factors 1, 1.78, 3.16 and 5.62; the effect rises with them.
+        Assert.Equal(4, AnzahlKonzentrationen)
+        Assert.Equal({20, 35.6, 63.2, 112.4}, {1, 2, 3, 4}.Select(Function(k) Math.Round(KonzentrationsMatrix(100, k), 9)))
+        Assert.True(ResultEffectMatrix(168, 1) < ResultEffectMatrix(168, 4))
+
+        ' OK and the close box return to this screen, with its inputs, not to Application.
+        Dim r = My.MyProject.Forms.PredictionResultForm
+        r.OKButton.PerformClick()
+        Assert.True(p.Visible)
+        p.StartButton.PerformClick()
+        r.Close()
+        Assert.True(p.Visible)
+        Assert.Equal("3", p.MultiplicationFactorTextBox.Text)
+        Assert.True(My.MyProject.Forms.m_PredForm Is Nothing OrElse Not My.MyProject.Forms.m_PredForm.Visible)
+    End Sub
+
+    ''' <summary>The result grid names the opener's FitDataGrid rows and shows their fit, calisol(2) to calisol(5).</summary>
+    Private Shared Sub AssertFittedParameters(fit As DataGridView)
+        Dim grid = My.MyProject.Forms.CalibrationResultForm.TKDataGrid
+        Assert.Equal(Enumerable.Range(0, 4).Select(Function(i) fit(0, i).Value & " " & calisol(i + 2)),
+                     Enumerable.Range(0, grid.RowCount).Select(Function(i) grid(0, i).Value & " " & grid(1, i).Value))
     End Sub
 
 End Class

@@ -103,7 +103,8 @@ Partial Public Class PredictionForm
             ' Columns 1 to Schritt + 1 hold the scaled series.
             AnzahlKonzentrationen = Schritt + 1
 
-            ReDim FaktorVektor(AnzahlKonzentrationen)
+            ' At least up to index 9, which the fixed factors below fill.
+            ReDim FaktorVektor(Math.Max(AnzahlKonzentrationen, 9))
             FaktorVektor(1) = 1
             If ScaleComboBox.SelectedIndex = 1 Then
                 For i = 2 To AnzahlKonzentrationen
@@ -400,7 +401,7 @@ Partial Public Class PredictionForm
         End If
         EffektBerechnen()
 
-        PredictionResultForm.Show()
+        PredictionResultForm.Show(Me)
         PredictionResultForm.DiagrammzeichnenNeu()
         ' The form is hidden, not closed, so its inputs are still there for the next run.
         Me.Hide()
