@@ -149,6 +149,25 @@ Public Class OlderTests
     End Sub
 
     <Fact>
+    Public Sub NeueCaliFormCalibratesAfterACalibrationOfOtherStudies()
+        ' A calibration with a study of 5 treatments, left with Cancel, then the older screen.
+        Start.CalibrationButton.PerformClick()
+        Using New Dialogs(Path.Combine(Path.GetDirectoryName(Study), "../Calibration/StudyA.xlsx"))
+            My.MyProject.Forms.Test.AddStudyButton.PerformClick()
+        End Using
+        Assert.Equal(1, NumberStudies)
+        My.MyProject.Forms.Test.CancelButton2.PerformClick()
+        Start.CalibrationForm1Button.PerformClick()
+        Dim n = OpenTemplate(My.MyProject.Forms.CalibrationForm1.ExcelTemplateToolStripMenuItem)
+        n.StartButton.PerformClick()
+
+        Dim res = My.MyProject.Forms.CalibrationResultForm
+        Assert.True(res.Visible)
+        Assert.Equal(2, res.CaliChart.Series.Count \ 2)
+        AssertFittedParameters(n.FitDataGrid)
+    End Sub
+
+    <Fact>
     Public Sub NeueCaliFormTakesStartValuesFromTheDatabaseAndTheKpwCalculator()
         Start.CalibrationForm1Button.PerformClick()
         Dim n = OpenTemplate(My.MyProject.Forms.CalibrationForm1.ExcelTemplateToolStripMenuItem)
@@ -239,6 +258,13 @@ Public Class OlderTests
             Assert.Equal({"Please enter experimental data."}, d.Messages)
         End Using
         Assert.True(v1.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub ValidationForm1ClosedByItsCloseBoxShowsTheStartForm()
+        Start.ValidationForm1Button.PerformClick()
+        My.MyProject.Forms.ValidationForm1.Close()
+        Assert.True(Start.Visible)
     End Sub
 
     <Fact>

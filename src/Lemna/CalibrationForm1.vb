@@ -16,6 +16,11 @@ Public Class CalibrationForm1
         Infoscreen.Show()
     End Sub
 
+    ''' <summary>Infoscreen reappears whenever this form closes, also through the window's close box.</summary>
+    Private Sub CalibrationForm1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        Infoscreen.Show()
+    End Sub
+
     Private Sub Label1_Click(sender As Object, e As EventArgs) Handles ExpDataLabel.Click
 
     End Sub

@@ -35,11 +35,19 @@ Public Class Infoscreen
     End Sub
 
     Private Sub CalibrationForm1Button_Click(sender As Object, e As EventArgs) Handles CalibrationForm1Button.Click
+        ' The older screens use none of Test's studies, nor its modes (left set by its close box).
+        NumberStudies = 0
+        CalibrationButtonClick = False
+        ValidationButtonClick = False
         My.Forms.CalibrationForm1.Show()
         Me.Hide()
     End Sub
 
     Private Sub ValidationForm1Button_Click(sender As Object, e As EventArgs) Handles ValidationForm1Button.Click
+        ' As for Calibration (old).
+        NumberStudies = 0
+        CalibrationButtonClick = False
+        ValidationButtonClick = False
         My.Forms.ValidationForm1.Show()
         Me.Hide()
     End Sub

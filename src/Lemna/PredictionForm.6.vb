@@ -406,5 +406,10 @@ Partial Public Class PredictionForm
             Infoscreen.Show()
         End If
     End Sub
+
+    ''' <summary>Infoscreen reappears whenever this form closes, also through the window's close box.</summary>
+    Private Sub PredictionForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        Infoscreen.Show()
+    End Sub
 End Class
 End Namespace

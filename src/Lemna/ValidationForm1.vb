@@ -175,6 +175,11 @@ Public Class ValidationForm1
         Infoscreen.Show()
     End Sub
 
+    ''' <summary>Infoscreen reappears whenever this form closes, also through the window's close box.</summary>
+    Private Sub ValidationForm1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        Infoscreen.Show()
+    End Sub
+
     Private Sub ValidationButton_Click(sender As Object, e As EventArgs) Handles ValidationButton.Click
         If (OptEnviroCheckBox.Checked) Then
             ' Row 4 holds OptTemp and row 7 RadiationIntensity, as in Einlesen. This overwrites
