@@ -61,14 +61,18 @@ Public Class CalibrationForm1
             ' handlers use the same query, so all of them must change together.
             cmd = New SQLiteCommand("SELECT rowid, TestItem, TestSpecies, Endpoint, NumberTimes, NumberConc, Reference FROM Calibration_properties", conn)
             da.SelectCommand = cmd
-            ' On error only a message is shown, and the form goes on with whatever the table
-            ' holds.
+            ' On error only a message is shown, and the rest of the grid setup is
+            ' skipped.
             da.Fill(myData2)
             ExperimentalDataGrid.DataSource = myData2
             cmd.Dispose()
             conn.Close()
         Catch ex As Exception
             MsgBox(ex.ToString) ' catch problems here
+            Return
+        Finally
+            cmd.Dispose()
+            conn.Close()
         End Try
 
         'make sure there is an experimental data set to choose from
@@ -160,9 +164,9 @@ Public Class CalibrationForm1
         Dim solver As New CompactQuasiNewtonSolver()
         Dim row As Integer
         Dim firstVariable, secondVariable As Integer
+        solver.AddRow(Nothing, row)
         solver.AddVariable(Nothing, firstVariable)
         solver.AddVariable(Nothing, secondVariable)
-        solver.AddRow(Nothing, row)
         ' True makes the goal a minimization.
         solver.AddGoal(row, 0, True)
         solver.FunctionEvaluator = AddressOf Me.OriginalRosenbrockFunction
@@ -679,6 +683,11 @@ Public Class CalibrationForm1
                                     ' assigned and the trailing gaps stay "-".
                                     For i2 = m + 1 To AnzahlMesspunkte - 1
                                         If NeueCaliForm.ExpDataGrid.Item(j, i2).Value = "-" Then
+                                        ElseIf m = 0 Then
+                                            ' A blank first row takes the first measured value below it.
+                                            NeueCaliForm.ExpDataGrid.Item(j, 0).Value = NeueCaliForm.ExpDataGrid.Item(j, i2).Value
+                                            i2 = AnzahlMesspunkte - 1
+                                            m = -1
                                         Else
                                             ' Each gap is bridged from the row just above it (m -
                                             ' 1) to the next row below that holds a value (i2).
