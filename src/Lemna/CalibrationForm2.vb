@@ -104,7 +104,7 @@ Public Class CalibrationForm2
             da21.SelectCommand = dacmd
             da21.Fill(myData3)
             ExperimentelleDataGrid.DataSource = myData3
-            dbCmd.Dispose()
+            dacmd.Dispose()
             dbConn.Close()
         End If
         Dim rowNumber As Integer = 1
@@ -702,7 +702,7 @@ Public Class CalibrationForm2
 
             If einschub >= timedays Then
                 u += 1
-                timedays = Messpunkte(u)
+                timedays = Messpunkte(u + 1)
             End If
 
             For i = 0 To AnzahlKonzentrationen - 1
@@ -797,19 +797,17 @@ Public Class CalibrationForm2
                 End If
 
 
+                ' Irradiation links einlesen
+                PhotoFactor(i, 1) = (Intercept * Irradation(i) + Slope)
                 If PhotoFactor(i, 1) > 1 Then
                     PhotoFactor(i, 1) = 1
-                Else
-                    ' Irradiation links einlesen
-                    PhotoFactor(i, 1) = (Intercept * Irradation(i) + Slope)
-
                 End If
                 ' Nitrate
                 PhotoFactor(i, 2) = (((NitrateConc(i) ^ a_N) / ((NitrateConc(i) ^ a_N) + (Nitrogen ^ a_N))) * KiN / (KiN + NitrateConc(i)))
                 ' Phosphate
                 PhotoFactor(i, 3) = (((PhosphateConc(i) ^ a_p) / ((PhosphateConc(i) ^ a_p) + (Phosphorus ^ a_p))) * KiP / (KiP + PhosphateConc(i)))
                 ' Biomass
-                If Density <= LimitDensity Then
+                If Biomass(i) <= LimitDensity Then
                     ' Limits growth linearly. The factor is 1 at zero biomass and 0 when the
                     ' biomass equals LimitDensity.
                     PhotoFactor(i, 4) = (LimitDensity - Biomass(i)) / LimitDensity
@@ -1076,6 +1074,7 @@ Public Class CalibrationForm2
                             Zeilenstrings(j) = strings(j - clickedColumn)
                         End If
                     Next
+                    myData3.Rows.Add(Zeilenstrings)
                 End If
 
 
@@ -1086,6 +1085,8 @@ Public Class CalibrationForm2
             ' Display error message
             MessageBox.Show("The data you pasted is in the wrong format for the cell")
 
+        Finally
+            Me.ExperimentelleDataGrid.AllowUserToAddRows = True
         End Try
 
     End Sub
