@@ -99,7 +99,7 @@ Partial Public Class CalibrationResultForm
 
             ReDim DatanthPredStudyArray(NumberStudies)
             ReDim DatanthMessStudyArray(NumberStudies)
-            ReDim TimeArray(NumberStudies)
+            ReDim TimeStudyArray(NumberStudies)
             StudyCount = 0
 
             For ic1 = 0 To AnzahlKonzentrationen - 1
@@ -327,7 +327,7 @@ Partial Public Class CalibrationResultForm
             End If
         Next i
 
-        ReportRTB.Text = String.Format(Test.ReportTextBox.Text)
+        ReportRTB.Text = Test.ReportTextBox.Text
         ReportRTB.SelectAll()
         ReportRTB.SelectionFont = New Font("Courier New", 10, FontStyle.Regular)
 
@@ -436,7 +436,7 @@ Partial Public Class CalibrationResultForm
         End If
 
         ObjFunVal.Text = calisol(1).ToString
-        StudyNameTextBox.Text = StudyName(StudyComboBox.SelectedIndex + 1)
+        StudyNameTextBox.Text = StudyName(If(NumberStudies = 1, 1, StudyComboBox.SelectedIndex + 1))
     End Sub
 
     Private Sub CalibrationLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalibrationLabel.Click
