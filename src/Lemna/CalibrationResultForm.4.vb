@@ -18,6 +18,7 @@ Partial Public Class CalibrationResultForm
         Dim EndZeitpunkt As Integer
         Dim VorZeitpunkt As Integer
         Dim KurzEndZeitpunkt As Integer
+        Dim KurzVorZeitpunkt As Integer
 
         Dim Save_Result_File As New SaveFileDialog
 
@@ -348,7 +349,7 @@ Partial Public Class CalibrationResultForm
             PredYield(j) = ErgebnisMatrix(EndZeitpunkt * 1 / Schrittweite, j) - ErgebnisMatrix(VorZeitpunkt * 1 / Schrittweite, j)
             ' The experimental yield is read from the measured frond table, while the predicted
             ' yield above comes from the simulated rows.
-            ExpYield(j) = AnzahlFrondsExp(KurzEndZeitpunkt, j) - AnzahlFrondsExp(VorZeitpunkt, j)
+            ExpYield(j) = AnzahlFrondsExp(KurzEndZeitpunkt, j) - AnzahlFrondsExp(0, j)
         Next
 
 
@@ -379,7 +380,7 @@ Partial Public Class CalibrationResultForm
             ' makes Math.Log return negative infinity, and equal start and end times divide by
             ' zero, so the cell shows infinity or NaN instead of raising an error.
             PredAveGrowth(j) = (Math.Log(ErgebnisMatrix(EndZeitpunkt * 1 / Schrittweite, j)) - Math.Log(ErgebnisMatrix(VorZeitpunkt * 1 / Schrittweite, j))) / (EndZeitpunkt - VorZeitpunkt)
-            ExpAveGrowth(j) = (Math.Log(AnzahlFrondsExp(KurzEndZeitpunkt, j)) - Math.Log(AnzahlFrondsExp(VorZeitpunkt, j))) / (EndZeitpunkt - VorZeitpunkt)
+            ExpAveGrowth(j) = (Math.Log(AnzahlFrondsExp(KurzEndZeitpunkt, j)) - Math.Log(AnzahlFrondsExp(0, j))) / (EndZeitpunkt - VorZeitpunkt)
         Next
 
         stb.Append("Exp" & vbTab)
@@ -403,8 +404,8 @@ Partial Public Class CalibrationResultForm
         ' above.
         For i = 0 To AnzahlMesspunkte - 2
             If Messpunkte(i) = Messpunkte(i + 1) Then
-                EndZeitpunkt = i
-                KurzEndZeitpunkt = i - 1
+                EndZeitpunkt = Messpunkte(i)
+                KurzEndZeitpunkt = i
             End If
         Next
         stb.AppendLine("Comparison of Experimental and Predicted Yield " & VorZeitpunkt.ToString & " - " & EndZeitpunkt.ToString)
@@ -460,6 +461,7 @@ Partial Public Class CalibrationResultForm
         ' so the two sections cover adjacent intervals.
         VorZeitpunkt = EndZeitpunkt
         EndZeitpunkt = Messpunkte(AnzahlMesspunkte - 1)
+        KurzVorZeitpunkt = KurzEndZeitpunkt
         KurzEndZeitpunkt = AnzahlMesspunkte - 1
 
         stb.AppendLine("Comparison of Experimental and Predicted Yield " & VorZeitpunkt.ToString & " - " & EndZeitpunkt.ToString)
@@ -470,7 +472,7 @@ Partial Public Class CalibrationResultForm
 
         For j = 0 To AnzahlKonzentrationen - 1
             PredYield(j) = ErgebnisMatrix(EndZeitpunkt * 1 / Schrittweite, j) - ErgebnisMatrix(VorZeitpunkt * 1 / Schrittweite, j)
-            ExpYield(j) = AnzahlFrondsExp(KurzEndZeitpunkt, j) - AnzahlFrondsExp(VorZeitpunkt, j)
+            ExpYield(j) = AnzahlFrondsExp(KurzEndZeitpunkt, j) - AnzahlFrondsExp(KurzVorZeitpunkt, j)
 
         Next
         stb.Append("Exp" & vbTab)
@@ -493,7 +495,7 @@ Partial Public Class CalibrationResultForm
         stb.AppendLine()
         For j = 0 To AnzahlKonzentrationen - 1
             PredAveGrowth(j) = (Math.Log(ErgebnisMatrix(EndZeitpunkt * 1 / Schrittweite, j)) - Math.Log(ErgebnisMatrix(VorZeitpunkt * 1 / Schrittweite, j))) / (EndZeitpunkt - VorZeitpunkt)
-            ExpAveGrowth(j) = (Math.Log(AnzahlFrondsExp(KurzEndZeitpunkt, j)) - Math.Log(AnzahlFrondsExp(VorZeitpunkt, j))) / (EndZeitpunkt - VorZeitpunkt)
+            ExpAveGrowth(j) = (Math.Log(AnzahlFrondsExp(KurzEndZeitpunkt, j)) - Math.Log(AnzahlFrondsExp(KurzVorZeitpunkt, j))) / (EndZeitpunkt - VorZeitpunkt)
         Next
 
         stb.Append("Exp" & vbTab)
@@ -511,7 +513,7 @@ Partial Public Class CalibrationResultForm
         ' Tab stops are set every 100 pixels so the tab-separated columns line up. Twelve stops
         ' are defined.
         ReportRTB.SelectionTabs = New Integer() {100, 200, 300, 400, 500, 600, 700, 800, 900, 1000, 1100, 1200}
-        ReportRTB.Text = String.Format(stb.ToString)
+        ReportRTB.Text = stb.ToString
 
     End Sub
 
