@@ -257,7 +257,7 @@ Partial Public Class CalibrationResultForm
                         e7 = -2 * (dragster2(1, 0, 0, 0) - solutionarray(1)) - ChiCrit
 
                         For upperindex = 0 To MaxIterations
-                            StartwerteMEM(upperindex, i) = Startwerte(upperindex)
+                            StartwerteMEM(upperindex, i) = solutionarray(upperindex)
                         Next
 
                     End If
@@ -550,7 +550,7 @@ Partial Public Class CalibrationResultForm
                         e10 = -2 * (dragster2(1, 0, 0, 1) - solutionarray(1)) - ChiCrit
 
                         For upperindex = 0 To MaxIterations
-                            StartwerteMEM2(upperindex, i) = Startwerte(upperindex)
+                            StartwerteMEM2(upperindex, i) = solutionarray(upperindex)
                         Next
 
                     End If
