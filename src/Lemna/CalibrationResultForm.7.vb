@@ -80,7 +80,7 @@ Partial Public Class CalibrationResultForm
         Dim LogNorm(100, 10, 10) As Double
         For s = 1 To NumberStudies
             For i = 0 To KonzentrationenProStudie(s) - 1
-                For k = 0 To MesspunkteProKonz(i, s) - 1
+                For k = 1 To MesspunkteProKonz(i, s)
                     ' Residual of measured count minus model. For example, 12 measured and 10
                     ' modelled gives 2.
                     LogNorm(k, i, s) = MeasuredFronds(k, i, s) - MeanFronds(k, i, s)
@@ -91,7 +91,7 @@ Partial Public Class CalibrationResultForm
         For s = 1 To NumberStudies
             For i = 0 To KonzentrationenProStudie(s) - 1
                 For k = 0 To MesspunkteProKonz(i, s) - 1
-                    DMean(k, i, s) = MeasuredFronds(k, i, s) + MeanFronds(k, i, s) / 2
+                    DMean(k, i, s) = (MeasuredFronds(k, i, s) + MeanFronds(k, i, s)) / 2
                 Next
             Next
         Next
@@ -112,10 +112,10 @@ Partial Public Class CalibrationResultForm
                 AnzahlMesspunkte = MesspunkteProKonz(0, s)
                 For i = 0 To AnzahlKonzentrationen - 1
                     For k = 0 To AnzahlMesspunkte - 1
-                        Messpunkte(k) = MeanConcentations(k, s) 'Übertragen der Zeitpunkte
+                        Messpunkte(k) = MeanConcentations(k + 1, s) 'Übertragen der Zeitpunkte
                         ' The resampled count is the measured count plus the residual times the
                         ' draw. For example, 12 + 2 * 1.5 = 15.
-                        AnzahlFrondsExp(k, i) = MeasuredFronds(k, i, s) + LogNorm(k, i, s) * LogNormal(0, 1) 'Übertragen der Daten in AnzahlFrondsExp
+                        AnzahlFrondsExp(k, i) = MeasuredFronds(k + 1, i, s) + LogNorm(k + 1, i, s) * LogNormal(0, 1) 'Übertragen der Daten in AnzahlFrondsExp
                     Next
                 Next
             Next
