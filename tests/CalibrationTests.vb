@@ -451,11 +451,11 @@ Public Class CalibrationTests
         Assert.StartsWith(Module1.t(168).ToString & vbTab & Module1.ErgebnisMatrix(168, 0).ToString & vbTab, lines(8 + 168))
         ChartMenu(r, r.CopyDataIntoClipboarcToolStripMenuItem)
         Assert.Equal(String.Join(vbLf, lines), Clipboard.GetText().Replace(vbCr, ""))
-        ' Log scale: the frond axis from 10 to 1000.
+        ' Log scale: the frond axis from 1 to 1000, as the model falls below 10 fronds at 300 µg/L.
         ChartMenu(r, r.LogScaleToolStripMenuItem)
         Dim y = r.CaliChart.ChartAreas(0).AxisY
         Assert.True(y.IsLogarithmic)
-        Assert.Equal({10.0, 1000}, {y.Minimum, y.Maximum})
+        Assert.Equal({1.0, 1000}, {y.Minimum, y.Maximum})
         ChartMenu(r, r.LogScaleToolStripMenuItem)
         Assert.False(r.CaliChart.ChartAreas(0).AxisY.IsLogarithmic)
 

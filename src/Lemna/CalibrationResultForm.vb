@@ -263,16 +263,15 @@ Partial Public Class CalibrationResultForm
             Else
                 MinValue_chart = ErgebnisMatrix(MinDayIndex, MinConcIndex)
             End If
-            MinValue_chart = ErgebnisMatrix(MinDayIndex, MinConcIndex)
-            ' A logarithmic axis cannot show negative values, so a negative minimum becomes 1.
-            If (MinValue_chart < 0) Then
+            ' A logarithmic axis cannot show values of zero or below, so such a minimum becomes 1.
+            If (MinValue_chart <= 0) Then
                 MinValue_chart = 1
             End If
 
             Dim _ChartMin As Double = 0
-            ' The exponent is rounded to the nearest integer by CInt, e.g. a minimum of 20 gives
+            ' The exponent is rounded down, e.g. a minimum of 50 gives
             ' 10^1 = 10.
-            _ChartMin = Math.Pow(10, CInt(Math.Log(MinValue_chart) / Math.Log(10)))
+            _ChartMin = Math.Pow(10, Math.Floor(Math.Log(MinValue_chart) / Math.Log(10)))
             Dim _ChartMax As Double = 0
             CaliChart.ChartAreas(0).AxisY.Minimum = _ChartMin
             ' This gives the next power of ten above MaxValue, e.g. 130 gives 1000, and exactly
