@@ -31,6 +31,8 @@ Public Class ChangeColorConcForm
 
     End Sub
     Private Sub ConcColorDataGridView_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ConcColorDataGridView.CellContentClick
+        ' The label column does not open the color dialog.
+        If e.ColumnIndex = 0 Then Exit Sub
         ' Any result other than Cancel accepts the picked color.
         If ColorDialog1.ShowDialog <> Windows.Forms.DialogResult.Cancel Then
             ConcColorDataGridView.Item(2, ConcColorDataGridView.CurrentRow.Index).Style.BackColor = ColorDialog1.Color
