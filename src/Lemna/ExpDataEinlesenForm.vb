@@ -53,7 +53,9 @@ Public Class ExpDataEinlesenForm
             myConnection2.Close()
 
         Catch ex As Exception
+            myConnection2.Close()
             MsgBox(ex.ToString)
+            Return
         End Try
 
         'NEUE VIEW FÜR LISTVIEW EXPDATA STELLT COLOUMEN AUF DETAILVIEW
@@ -141,23 +143,26 @@ Public Class ExpDataEinlesenForm
                     SpaltenAnzahl = SpaltenAnzahl & "Conc" & (AnzahlKonzentrationen - 1) & " DOUBLE, Number" & (AnzahlKonzentrationen - 1) & " INTEGER"
 
                     Dim myConnection3 As New SQLiteConnection("Data Source=" & Quelle)
-                    myData3.Clear()
+                    myData3 = New DataTable
                     myConnection3.Open()
 
-                    'ANGEGEBENE STRING IN SQL COMMAND PACKEN:
-                    myCommand = New SQLiteCommand("CREATE TABLE IF NOT EXISTS " & Tabellenname & " (" & SpaltenAnzahl & "); " &
-                                            "SELECT * FROM " & Tabellenname, myConnection3)
-                    ' The table is created if it is missing, so a study with no stored
-                    ' measurements gives an empty grid with its columns instead of a failed
-                    ' SELECT.
-                    myAdapter.SelectCommand = myCommand
-                    myAdapter.Fill(myData3)
-                    ' The grid is bound before styling so that its Columns collection exists for
-                    ' the loops below.
-                    ValidationForm1.ExperimentalDataGrid.DataSource = myData3
+                    Try
+                        'ANGEGEBENE STRING IN SQL COMMAND PACKEN:
+                        myCommand = New SQLiteCommand("CREATE TABLE IF NOT EXISTS " & Tabellenname & " (" & SpaltenAnzahl & "); " &
+                                                "SELECT * FROM " & Tabellenname, myConnection3)
+                        ' The table is created if it is missing, so a study with no stored
+                        ' measurements gives an empty grid with its columns instead of a failed
+                        ' SELECT.
+                        myAdapter.SelectCommand = myCommand
+                        myAdapter.Fill(myData3)
+                        ' The grid is bound before styling so that its Columns collection exists for
+                        ' the loops below.
+                        ValidationForm1.ExperimentalDataGrid.DataSource = myData3
 
-                    myCommand.Dispose()
-                    myConnection3.Close()
+                    Finally
+                        myCommand.Dispose()
+                        myConnection3.Close()
+                    End Try
                     expDataEingelesen = True
                     'experimental data Form STYLE?
                     With ValidationForm1.ExperimentalDataGrid
