@@ -249,10 +249,11 @@ Public Class Form41
         DbTable2.Clear()
 
         conn2.Open()
-        cmd2 = New SQLiteCommand("INSERT INTO Modelparameter (Substance,Species,GUTS-SD_k_d,GUTS-SD_killingrate,GUTS-SD_threshold,Reference) VALUES ('Cardinal','Alex Sample',@kd,@killingrate,@threshold,'Norway'); ", conn2)
+        cmd2 = New SQLiteCommand("INSERT INTO Modelparameter (Substance,Species,[GUTS-SD_k_d],[GUTS-SD_killingrate],[GUTS-SD_threshold],Reference) VALUES ('Cardinal','Alex Sample',@kd,@killingrate,@threshold,'Norway'); ", conn2)
         cmd2.Parameters.AddWithValue("@kd", calisol(2))
         cmd2.Parameters.AddWithValue("@killingrate", calisol(3))
         cmd2.Parameters.AddWithValue("@threshold", calisol(4))
+        cmd2.ExecuteNonQuery()
         da2.SelectCommand = cmd2
         cmd2.Dispose()
         conn2.Close()
