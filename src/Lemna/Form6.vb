@@ -117,13 +117,22 @@ Public Class Form6
         myfilechart.FileName = "Calibration Details"
 
         If myfilechart.ShowDialog() = DialogResult.OK Then
-            Using msnew = New IO.MemoryStream()
+            Using msnew = New IO.MemoryStream(), msnew2 = New IO.MemoryStream()
                 Parameter1Chart.SaveImage(msnew, System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg)
-                Parameter2Chart.SaveImage(msnew, System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg)
-                ' The bitmap reads from msnew, so it is nested inside that Using and disposed
-                ' before the stream closes.
-                Using img As System.Drawing.Image = New Bitmap(msnew)
-                    img.Save(myfilechart.FileName)
+                Parameter2Chart.SaveImage(msnew2, System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg)
+                msnew.Position = 0
+                msnew2.Position = 0
+                ' The bitmaps read from msnew and msnew2, so they are nested inside that Using and
+                ' disposed before the streams close.
+                Using b1 As New Bitmap(msnew), b2 As New Bitmap(msnew2)
+                    Using img As New Bitmap(Math.Max(b1.Width, b2.Width), b1.Height + b2.Height)
+                        Using g As Graphics = Graphics.FromImage(img)
+                            g.Clear(Color.White)
+                            g.DrawImage(b1, 0, 0, b1.Width, b1.Height)
+                            g.DrawImage(b2, 0, b1.Height, b2.Width, b2.Height)
+                        End Using
+                        img.Save(myfilechart.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    End Using
                 End Using
             End Using
         End If
