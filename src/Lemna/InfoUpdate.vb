@@ -52,7 +52,8 @@ Public Class InfoUpdate
         My.Computer.Network.DownloadFile(Update_Link, currentDirectory & "\" & CurrentAvailableVersion & ".exe")
 
         Dim Strb As New System.Text.StringBuilder
-        Strb.AppendLine("kill MoLePo.exe")
+        Strb.AppendLine("cd /d ""%~dp0""")
+        Strb.AppendLine("taskkill /F /IM MoLePo.exe")
 
         Strb.AppendLine("runas.exe /env /noprofile /user:root unins000.exe /SILENT")
 
@@ -63,12 +64,12 @@ Public Class InfoUpdate
         Strb.AppendLine("start MoLePo.exe")
 
         Strb.AppendLine("del UpdateMoLePo.bat")
-        IO.File.WriteAllText("UpdateMoLePo.bat", Strb.ToString)
+        IO.File.WriteAllText(currentDirectory & "\UpdateMoLePo.bat", Strb.ToString)
 
 
         Dim str As String = "The new version has been downloaded!" & vbCrLf
         str = str & "MoLePo will now exit. Please call it again if it does not start automatically."
-        MsgBox(str, MsgBoxStyle.OkCancel)
+        If MsgBox(str, MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
 
         Call System.Diagnostics.Process.Start(currentDirectory & "\UpdateMoLePo.bat", CStr(1))
 
