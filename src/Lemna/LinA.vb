@@ -34,7 +34,7 @@ Public Class LinA
     ''' <param name="value">Added value.</param>
     ''' <returns></returns>
     Public Function AddEntry(Vector() As Double, VectorLength As Integer, VectorIndex As Integer, value As Double) As Double()
-        Dim NewVector(VectorLength + 1) As Double           ' NewVector of VectorLenth + 1 defined
+        Dim NewVector(VectorLength) As Double           ' NewVector of VectorLenth + 1 defined
         For i As Integer = 0 To VectorIndex - 1             ' for-loop for values before IndexVector
             NewVector(i) = Vector(i)
         Next
@@ -52,7 +52,7 @@ Public Class LinA
     ''' Vector1 and Vector2 each need at least VectorLength entries.
     ''' </summary>
     Public Function Addition(Vector1() As Double, Vector2() As Double, VectorLength As Integer) As Double()
-        Dim NewVector(VectorLength) As Double
+        Dim NewVector(VectorLength - 1) As Double
 
         For i As Integer = 0 To VectorLength - 1
             NewVector(i) = Vector1(i) + Vector2(i)
@@ -66,7 +66,7 @@ Public Class LinA
     ''' Same length rule as Addition; each entry is Vector1 minus Vector2.
     ''' </summary>
     Public Function Substraction(Vector1() As Double, Vector2() As Double, VectorLength As Integer) As Double()
-        Dim NewVector(VectorLength) As Double
+        Dim NewVector(VectorLength - 1) As Double
 
         For i As Integer = 0 To VectorLength - 1
             NewVector(i) = Vector1(i) - Vector2(i)
