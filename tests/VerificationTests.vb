@@ -173,20 +173,20 @@ Public Class VerificationTests
         ' days 1 to 7, 4 degrees of freedom; the study pools concentrations 1 to 3.
         Dim stats1 = File.ReadAllText(Path.Combine(OutDir, "Statistics_Study1.txt"))
         For Each row In {"Chi-Quadrat	0.753	0.447	0.659	0.311	",
-                         "Model Error (χ²)	3.650	3.753	5.511	5.059	",
+                         "Model Error (χ²)	3.650	3.753	5.511	5.056	",
                          "Coefficient of Determination	0.995	0.996	0.978	0.582	",
-                         "Model efficiency	0.995	0.993	0.950	0.551	",
-                         "Absolute Residuals	11.882	10.379	8.406	3.593	",
-                         "Squared Residuals	27.242	24.703	18.845	3.333	",
+                         "Model efficiency	0.995	0.993	0.950	0.552	",
+                         "Absolute Residuals	11.882	10.379	8.405	3.598	",
+                         "Squared Residuals	27.242	24.705	18.843	3.329	",
                          "Scaled Root Mean Squared Error	0.042	0.044	0.064	0.059	",
                          "Scaled Total Error	0.037	0.034	0.047	0.044	",
-                         "Chi-Quadrat	1.417	1.335	2.752	",
-                         "Model Error (χ²)	4.762	4.446	4.769	"}
+                         "Chi-Quadrat	1.417	1.339	2.756	",
+                         "Model Error (χ²)	4.761	4.461	4.775	"}
             Assert.Contains(row, stats1)
         Next
         Dim stats2 = File.ReadAllText(Path.Combine(OutDir, "Statistics_Study2.txt"))
         Assert.Contains("Study" & vbTab & "VS2", stats2)
-        Assert.Contains("Chi-Quadrat	0.766	0.759	0.296	0.280	", stats2)
+        Assert.Contains("Chi-Quadrat	0.766	0.764	0.296	0.280	", stats2)
         Assert.Equal("1.417", v.StatistikStudyDataGrid.Item(0, 0).Value)
         Assert.Equal("All Data", v.StatistikStudyDataGrid.Columns(2).HeaderText)
         ' The chosen study is loaded again after the report.
@@ -275,7 +275,7 @@ Public Class VerificationTests
         Next
         Assert.Contains("Study" & vbTab & "VS1", File.ReadAllText(Path.Combine(folder, "Report_Verification_Study1.txt")))
         Assert.Contains("Study" & vbTab & "VS2", File.ReadAllText(Path.Combine(folder, "Report_Verification_Study2.txt")))
-        Assert.Contains("Chi-Quadrat	0.766	0.759	0.296	0.280	", File.ReadAllText(Path.Combine(folder, "Statistics_Study2.txt")))
+        Assert.Contains("Chi-Quadrat	0.766	0.764	0.296	0.280	", File.ReadAllText(Path.Combine(folder, "Statistics_Study2.txt")))
         Assert.True(File.Exists(Path.Combine(folder, "StatisticDetails.txt")))
         Assert.True(File.Exists(Path.Combine(folder, "ScriptFile.xlsx")))
     End Sub
@@ -322,7 +322,7 @@ Public Class VerificationTests
         Dim control = details.Substring(details.IndexOf("Study 1 - Conc 0"))
         control = control.Substring(0, control.IndexOf(vbLf & vbLf))
         Assert.Equal({"1", "2", "3", "5", "6", "7"}, control.Split(CChar(vbLf)).Skip(2).Select(Function(l) l.Split(CChar(vbTab))(0)))
-        Assert.Contains("Chi-Quadrat	0.766	0.759	0.296	0.280	", File.ReadAllText(Path.Combine(OutDir, "Statistics_Study1.txt")))
+        Assert.Contains("Chi-Quadrat	0.766	0.764	0.296	0.280	", File.ReadAllText(Path.Combine(OutDir, "Statistics_Study1.txt")))
     End Sub
 
     ''' <summary>

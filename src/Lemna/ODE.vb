@@ -87,8 +87,8 @@ Public Module ODE
                 neuesEC50(ZeitIndex) = neuesEC50(ZeitIndex) + (intConcBlends(ZeitIndex, k)) / (intConcBlends(ZeitIndex, 0) * EC50Blends(k))
 
             Next
+            neuesEC50(ZeitIndex) = 1 / (neuesEC50(ZeitIndex))
         End If
-        neuesEC50(ZeitIndex) = 1 / (neuesEC50(ZeitIndex))
         Dim HelpMaxEffect, BlendCoeff As Double
         'berechnung neuer hillkoeffizient
         HelpMaxEffect = 0
@@ -345,7 +345,7 @@ Public Module ODE
                         ' very high nitrate lowers the factor again.
                         PhotoFactor(j, 2) = ((N ^ a_N) / ((N ^ a_N) + (Nitrogen ^ a_N))) * KiN / (KiN + N)
                     Else
-                        PhotoFactor(j, 2) = NitrateConc(j) / (NitrateConc(j) + Nitrogen)
+                        PhotoFactor(j, 2) = N / (N + Nitrogen)
                     End If
 
                 End If
@@ -375,7 +375,7 @@ Public Module ODE
                     If NutrientFunction = 1 Then
                         PhotoFactor(j, 3) = ((P ^ a_p) / ((P ^ a_p) + (Phosphorus ^ a_p))) * KiP / (KiP + P)
                     Else
-                        PhotoFactor(j, 3) = PhosphateConc(j) / (PhosphateConc(j) + Phosphorus)
+                        PhotoFactor(j, 3) = P / (P + Phosphorus)
                     End If
                 End If
                 '-----------------------------------------------------------------
@@ -1090,7 +1090,7 @@ Public Module ODE
                 Else
                     aerror = 0
                 End If
-                If rrerror > 0 Then
+                If LastNeueAdsorbed > 0 Then
                     rrerror = Math.Abs(LastNeueAdsorbed - NeueAdsorbed) / LastNeueAdsorbed
                 Else
                     rrerror = 0
@@ -1136,7 +1136,7 @@ Public Module ODE
                                 PhotoFactor(HelpPagg + 1, foutindex) = foutRatio(foutindex)
 
                             Next
-                            t(HelpPagg + 1) = timevektor(j + 1)
+                            t(HelpPagg + 1) = timevektor(j) + (1 / 24)
                         End If
                     Else
                         intConcMatrix(HelpBmass + 1, k) = LastNeueAdsorbed / (LastBioMass * BMw2Bmd)
@@ -1145,7 +1145,7 @@ Public Module ODE
                         For foutindex = 0 To 6
                             PhotoFactor(HelpBmass, foutindex) = foutRatio(foutindex)
                         Next
-                        t(HelpBmass + 1) = timevektor(j + 1)
+                        t(HelpBmass + 1) = timevektor(j) + (1 / 24)
                     End If
                     ' Each new hour starts again with a single substep.
                     counter = 1
