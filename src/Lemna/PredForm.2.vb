@@ -46,6 +46,8 @@ Partial Public Class PredForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            myConnection.Close()
         End Try
         myData.Dispose()
 
@@ -106,6 +108,8 @@ Partial Public Class PredForm
             myConnection.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            myConnection.Close()
         End Try
         ' Column order follows the SELECT list (Parameter, Value, Unit, Description). Only Value
         ' stays editable, and Description is hidden.
@@ -129,6 +133,8 @@ Partial Public Class PredForm
             myConnection.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            myConnection.Close()
         End Try
 
         ' This is a second, independently filled copy of TKParameter bound to its own source.
@@ -145,6 +151,8 @@ Partial Public Class PredForm
             myConnection.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            myConnection.Close()
         End Try
 
         TKDataGrid.Columns(0).ReadOnly = True
