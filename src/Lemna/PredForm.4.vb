@@ -580,7 +580,7 @@ Partial Public Class PredForm
         For i As Double = 0 To Schritte / Format Step 1
             builder.Append(t(Format * i).ToString("0.000") & vbTab)
             For spalte As Integer = 1 To AnzahlKonzentrationen
-                builder.Append(intC_unboundBlends(Format * i, 0).ToString("0.000") + vbTab)
+                builder.Append(intConcMatrix(Format * i, spalte).ToString("0.000") + vbTab)
             Next
             builder.AppendLine()
         Next
