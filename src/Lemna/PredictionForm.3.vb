@@ -17,6 +17,11 @@ Partial Public Class PredictionForm
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
+        Dim PermeabilityBasis(AnzahlBlends) As Double
+
+        For j = 1 To AnzahlBlends
+            PermeabilityBasis(j) = PermeabilityBlends(j)
+        Next
 
         For i = 0 To Schritte
             t(i + 1) = t(i) + Schrittweite
@@ -110,7 +115,7 @@ Partial Public Class PredictionForm
 
                     For j = 1 To AnzahlBlends
 
-                        PermeabilityBlends(j) = PermeabilityBlends(j) * TempCorrection ^ ((Temperature(i) - 20) / 10)
+                        PermeabilityBlends(j) = PermeabilityBasis(j) * TempCorrection ^ ((Temperature(i) - 20) / 10)
 
                     Next
 
@@ -136,6 +141,10 @@ Partial Public Class PredictionForm
 
             Next
 
+        Next
+
+        For j = 1 To AnzahlBlends
+            PermeabilityBlends(j) = PermeabilityBasis(j)
         Next
 
     End Sub
