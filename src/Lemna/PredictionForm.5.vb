@@ -206,10 +206,10 @@ Partial Public Class PredictionForm
 
         Output.AppendLine()
         For i = 0 To Schritte / Format Step 1
-            ' Area is the frond number multiplied by AperBM, in the same way as biomass above.
-            Output.Append(t(Format * i).ToString("0.000") & vbTab & (ErgebnisMatrix(Format * i, 0) * AperBM).ToString("0.000") & vbTab)
+            ' Area is the biomass, computed as above, multiplied by AperBM.
+            Output.Append(t(Format * i).ToString("0.000") & vbTab & (ErgebnisMatrix(Format * i, 0) * MassperFrond * AperBM).ToString("0.000") & vbTab)
             For j = 1 To AnzahlKonzentrationen Step 1
-                Output.Append((ErgebnisMatrix(Format * i, j) * AperBM).ToString("0.000") & vbTab)
+                Output.Append((ErgebnisMatrix(Format * i, j) * MassperFrond * AperBM).ToString("0.000") & vbTab)
             Next
             Output.AppendLine()
         Next
@@ -245,7 +245,7 @@ Partial Public Class PredictionForm
         For i = 0 To Schritte / Format Step 1
             Output.Append(t(Format * i).ToString("0.000") & vbTab)
             For j = 1 To AnzahlKonzentrationen Step 1
-                Output.Append(intC_unboundBlends((Format * i), 0).ToString("0.000") & vbTab)
+                Output.Append(intConcMatrix((Format * i), j).ToString("0.000") & vbTab)
             Next
             Output.AppendLine()
         Next
