@@ -334,7 +334,7 @@ Partial Public Class PredictionForm
             Else
                 AnzahlBlendsLabel.Visible = False
                 ANzahlBlendsTextBox.Visible = False
-                MultiplicationFactorTextBox.Visible = True
+                MultiplicationFactorCheckBox.Visible = True
                 ' The range fields and scale selector belong to the multiplication-factor option
                 ' and are only shown while it is checked.
                 If MultiplicationFactorCheckBox.Checked = True Then
@@ -345,6 +345,7 @@ Partial Public Class PredictionForm
                     StepLabel.Visible = True
                     ScaleComboBox.Visible = True
                 Else
+                    MultiplicationFactorTextBox.Visible = False
                     UBTextBox.Visible = False
                     LBTextBox.Visible = False
                     BisLabel.Visible = False
