@@ -44,6 +44,8 @@ Partial Public Class PredictionForm
             myConnection.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            myConnection.Close()
         End Try
 
         Dim Zeile As Integer
@@ -405,10 +407,11 @@ Partial Public Class PredictionForm
         Dim Command = New SQLiteCommand()
         Dim da = New SQLiteDataAdapter()
 
-        ' Unlike the loads in Form1_Load, this query has no Try block, so a database error is
+        ' Unlike the loads in Form1_Load, this query has no Catch block, so a database error is
         ' raised out of the click handler.
         myData = New DataTable()
         myData.Clear()
+        Try
         myConnection.Open()
         ' InsertButton_Click reads this grid by column index: 2 to 9 are k_pw through kdam, and 10
         ' is Reference. Keep this select order in step with it.
@@ -419,6 +422,9 @@ Partial Public Class PredictionForm
         DataGridView1.DataSource = TK
         Command.Dispose()
         myConnection.Close()
+        Finally
+            myConnection.Dispose()
+        End Try
         DataGridView1.Visible = True
         InsertButton.Visible = True
         SaveButton.Visible = True
@@ -610,7 +616,8 @@ Partial Public Class PredictionForm
             ' closes the connection itself.
             Dim cb As New SQLiteCommandBuilder(da)
 
-            TK.EndEdit()
+            DataGridView1.EndEdit()
+            Me.BindingContext(DataGridView1.DataSource).EndCurrentEdit()
             da.Update(myData)
 
             MsgBox("All changes saved.")
