@@ -97,8 +97,9 @@ Partial Public Class PredictionForm
             '(2) Den ausgesuchten Pfad dateiname zuweisen und die Datei zum Lesen oeffnen
             '***********************************
             dateiname = OpenFileDialog1.FileName
-            fs = New FileStream(dateiname, FileMode.Open)
+            fs = New FileStream(dateiname, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
             Dim sr As New StreamReader(fs)
+            Try
 
             '************************************
             '(3) Daten einlesen
@@ -121,8 +122,10 @@ Partial Public Class PredictionForm
             Next
 
 
+            Finally
             ' Closing the reader also closes the FileStream underneath it.
             sr.Close()
+            End Try
             MsgBox(dateiname & " was read.")
         End If
 
