@@ -49,6 +49,9 @@ Public Class TKTDDataEinlesenForm
             myAdapter.Fill(myData)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Exit Sub
+        Finally
+            myConnection.Close()
         End Try
 
         'DATEN aus der datatable in den listview überführen
@@ -69,7 +72,7 @@ Public Class TKTDDataEinlesenForm
             Dim myLVI As ListViewItem = ParametersListView.Items.Add(myRow(0))
             'bearbeite ab 1 die übrigen Spalten/Items:
             For i = 1 To myData.Columns.Count - 1
-                myLVI.SubItems.Add(myRow(i))
+                myLVI.SubItems.Add(myRow(i).ToString)
             Next
         Next
 
