@@ -7,6 +7,7 @@ Public Class TKTDParameterDataForm
 
     Dim myAdapter As New SQLiteDataAdapter
     Dim myBindingSource As New BindingSource()
+    Dim calibratedGridRow As DataGridViewRow
 
     Dim Quelle As String
 
@@ -39,6 +40,7 @@ Public Class TKTDParameterDataForm
         myData = New DataTable()
         myData.Clear()
         myConn.Open()
+        Try
         'Statement to load data from database to data grid view myData
         Try
             ' Column order here fixes the indexes used for the headers below and for the calisol
@@ -49,6 +51,7 @@ Public Class TKTDParameterDataForm
             myAdapter.Fill(myData)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Return
         End Try
 
         '______________________________________________________________________________________________________________________________________
@@ -67,7 +70,8 @@ Public Class TKTDParameterDataForm
         '       kmet:       detoxification rate constant (only applicable, if model Ecx->tox->elim is considered)
         '       kstar:      dilution rate constant (only applicable, if model Cint->tox->elim is considered)
 
-        myData.Rows.Add({(myData.Rows.Count + 2).ToString, "Substance",
+        Dim maxRowId As Object = myData.Compute("MAX([" & myData.Columns(0).ColumnName & "])", "")
+        myData.Rows.Add({(If(IsDBNull(maxRowId), 0L, Convert.ToInt64(maxRowId)) + 1).ToString, "Substance",
                          calisol(2).ToString,
                          calisol(3).ToString,
                          calisol(4).ToString,
@@ -79,8 +83,10 @@ Public Class TKTDParameterDataForm
         myBindingSource.DataSource = myData
         Me.DataGridView1.DataSource = myBindingSource
 
+        Finally
         mycommand.Dispose()
         myConn.Close()
+        End Try
         '______________________________________________________________________________________________________________________________________
 
         With Me.DataGridView1
@@ -131,6 +137,7 @@ Public Class TKTDParameterDataForm
         DataGridView1.AutoResizeRowHeadersWidth(DataGridViewRowHeadersWidthSizeMode.AutoSizeToFirstHeader)
 
         'Highlight the last filled row of the datagrid
+        calibratedGridRow = DataGridView1.Rows(DataGridView1.RowCount - 2)
         For j = 0 To DataGridView1.ColumnCount - 1
             ' The grid keeps an empty new-row placeholder at the end, so RowCount - 2 is the last
             ' data row, which is the calibrated row just added. If user row adding is switched
@@ -180,10 +187,9 @@ Public Class TKTDParameterDataForm
 
         'Reset the highlighting of the last filled row of the datagrid
         For j = 0 To DataGridView1.ColumnCount - 1
-            ' Uses the same RowCount - 2 position as Load, so it resets whatever row is last when
-            ' saving.
-            DataGridView1.Item(j, DataGridView1.RowCount - 2).Style.ForeColor = Color.Black
-            DataGridView1.Item(j, DataGridView1.RowCount - 2).Style.Font = New Font("Courier New", 10, FontStyle.Regular)
+            ' Uses the row that Load highlighted, even if rows were added after it.
+            calibratedGridRow.Cells(j).Style.ForeColor = Color.Black
+            calibratedGridRow.Cells(j).Style.Font = New Font("Courier New", 10, FontStyle.Regular)
         Next
     End Sub
 
