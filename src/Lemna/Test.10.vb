@@ -103,7 +103,7 @@ Partial Public Class Test
                 MaxPhotoRate = KontrollMaxPhotoRate(StudyIndex)
             End If
             If LimitDensity = -1 Then
-                MaxPhotoRate = ControlLimitDensity(StudyIndex)
+                LimitDensity = ControlLimitDensity(StudyIndex)
             End If
             For f As Integer = 0 To partmessp
                 PartgrowthRate(f) = MaxPhotoRate
@@ -131,12 +131,12 @@ Partial Public Class Test
                     ' With NutrientFunction 1 the grid value is multiplied by a constant and the
                     ' square root is taken, e.g. 4 and 1 give 2. Otherwise the value is scaled by
                     ' 100.
-                    NitrateConc(j) = Sqrt(CDbl(GrowthGrid.Item(1, 10).Value) * KiP)
-                    PhosphateConc(j) = Sqrt(CDbl(GrowthGrid.Item(1, 11).Value) * KiN)
+                    NitrateConc(j) = Sqrt(CDbl(GrowthGrid.Item(1, 11).Value) * KiN)
+                    PhosphateConc(j) = Sqrt(CDbl(GrowthGrid.Item(1, 10).Value) * KiP)
                 Else
                     'Achtung Sonderzeichen & wird in der Tabelle als  && angezeigt
-                    NitrateConc(j) = CDbl(GrowthGrid.Item(1, 10).Value) * 100
-                    PhosphateConc(j) = CDbl(GrowthGrid.Item(1, 11).Value) * 100
+                    NitrateConc(j) = CDbl(GrowthGrid.Item(1, 11).Value) * 100
+                    PhosphateConc(j) = CDbl(GrowthGrid.Item(1, 10).Value) * 100
                 End If
             Next j
         Else 'nicht optimale Umweltbedingungen
@@ -153,18 +153,18 @@ Partial Public Class Test
             For j = 1 To 24 * AnzahlTage - 1
                 If j >= y Then
                     x = x + 1
-                    y = intMultiplikator(x)
+                    y = intMultiplikator(x + 1)
                 End If
                 Temperature(j) = CleanEnvrionmentalMatrix(x, 1, StudyIndex)
                 Irradation(j) = CleanEnvrionmentalMatrix(x, 2, StudyIndex)
                 NitrateConc(j) = CleanEnvrionmentalMatrix(x, 4, StudyIndex)
                 PhosphateConc(j) = CleanEnvrionmentalMatrix(x, 5, StudyIndex)
             Next j
-            'hier x=letzte Messpunkte Stand 
-            Temperature(24 * AnzahlTage) = CleanEnvrionmentalMatrix(x, 1, StudyIndex)
-            Irradation(24 * AnzahlTage) = CleanEnvrionmentalMatrix(x, 2, StudyIndex)
-            NitrateConc(24 * AnzahlTage) = CleanEnvrionmentalMatrix(x, 4, StudyIndex)
-            PhosphateConc(24 * AnzahlTage) = CleanEnvrionmentalMatrix(x, 5, StudyIndex)
+            ' The end hour takes the last measurement.
+            Temperature(24 * AnzahlTage) = CleanEnvrionmentalMatrix(AnzahlMesspunkte - 1, 1, StudyIndex)
+            Irradation(24 * AnzahlTage) = CleanEnvrionmentalMatrix(AnzahlMesspunkte - 1, 2, StudyIndex)
+            NitrateConc(24 * AnzahlTage) = CleanEnvrionmentalMatrix(AnzahlMesspunkte - 1, 4, StudyIndex)
+            PhosphateConc(24 * AnzahlTage) = CleanEnvrionmentalMatrix(AnzahlMesspunkte - 1, 5, StudyIndex)
         End If
 
         'Lineare Interpolation oder Konstanter Verlauf
@@ -173,9 +173,8 @@ Partial Public Class Test
             KonzentrationsMatrix(0, Conc) = CleanDataMatrix(0, 3 * Conc + 1, StudyIndex)
         Next
         For Conc = 0 To AnzahlKonzentrationen - 1
-            ' The end row uses the x left by the environment step. In the optimal-environment
-            ' branch that x is still 0.
-            KonzentrationsMatrix(24 * AnzahlTage, Conc) = CleanDataMatrix(x, 3 * Conc + 1, StudyIndex)
+            ' The end row uses the last measurement.
+            KonzentrationsMatrix(24 * AnzahlTage, Conc) = CleanDataMatrix(AnzahlMesspunkte - 1, 3 * Conc + 1, StudyIndex)
         Next
         'Interpolieren für die restlichen Abschnitte (Anzahl Messpunkte - 1)*24 - 1
         y = intMultiplikator(1)
