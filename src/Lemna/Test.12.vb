@@ -29,8 +29,8 @@ Partial Public Class Test
                 ' from B4.
                 NumbStudies = xlApp.Range("B2").Value
                 For counter = 1 To NumbStudies Step 1
-                    ' The study index is taken before the per-study Try, so a study whose file
-                    ' fails still uses up an index and still gets its combo box entries below.
+                    ' The study index is taken before the per-study Try; a study whose file
+                    ' fails gives it back in the Catch.
                     NumberStudies = NumberStudies + 1
                     Dim xlApp2 = New Excel.Application
                     Dim frag() As String
@@ -99,6 +99,10 @@ Partial Public Class Test
                     Catch ex As Exception
 
                         MessageBox.Show(ex.ToString())
+                        ' A study that fails gives its index and its row back, and the next one is read.
+                        If StudyNameListView.Items.Count = NumberStudies Then StudyNameListView.Items.RemoveAt(NumberStudies - 1)
+                        NumberStudies = NumberStudies - 1
+                        Continue For
                     Finally
                         ' Quit runs even when reading this study fails, so each per-study Excel
                         ' instance is closed.
@@ -180,9 +184,8 @@ Partial Public Class Test
                     For i = 0 To ObjCheckedListBox.Items.Count - 1
                         ' Only the first 7 characters are compared, and every item that matches is
                         ' checked while all others are cleared. A text shorter than 7 characters
-                        ' throws here and falls to the outer Catch, so the remaining settings are
-                        ' skipped.
-                        If ObjCheckedListBox.GetItemText(ObjCheckedListBox.Items(i)).Substring(0, 7) = DummyString.Substring(0, 7) Then
+                        ' is compared in full.
+                        If Microsoft.VisualBasic.Left(ObjCheckedListBox.GetItemText(ObjCheckedListBox.Items(i)), 7) = Microsoft.VisualBasic.Left(DummyString, 7) Then
                             ObjCheckedListBox.SetItemChecked(i, True)
                         Else : ObjCheckedListBox.SetItemChecked(i, False)
                         End If
@@ -205,6 +208,8 @@ Partial Public Class Test
                 ' Quit runs even after an error, so the index workbook's Excel instance is closed.
                 xlApp.Application.Quit()
             End Try
+        Else
+            xlApp.Application.Quit()
         End If
 
     End Sub
