@@ -672,8 +672,8 @@ Public Class CalibrationTests
             Assert.StartsWith("System.InvalidCastException", dialogs.Messages(0))
             Assert.Contains("""n.d.""", dialogs.Messages(0))
         End Using
-        Assert.Equal(1, Module1.NumberStudies)
-        Assert.Equal("S-A-bad", t.StudyNameListView.Items(0).Text)
+        Assert.Equal(0, Module1.NumberStudies)
+        Assert.Equal(0, t.StudyNameListView.Items.Count)
         t.Close()
     End Sub
 

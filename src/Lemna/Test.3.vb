@@ -420,12 +420,14 @@ Partial Public Class Test
 
             Catch ex As Exception
                 MessageBox.Show(ex.ToString)
-                ' Exit Try still runs the Finally block.
-                Exit Try
+                If StudyNameListView.Items.Count = NumberStudies Then StudyNameListView.Items.RemoveAt(NumberStudies - 1)
+                NumberStudies = NumberStudies - 1
+                ' Exit Sub still runs the Finally block.
+                Exit Sub
             Finally
                 ' The workbook is closed without saving, and Excel is quit, so the instance
                 ' started for this import does not stay open.
-                xlWb.Close(False)
+                If xlWb IsNot Nothing Then xlWb.Close(False)
                 oXL.Application.Quit()
             End Try
             StudyNameListView.Items(NumberStudies - 1).Selected = True
@@ -435,7 +437,7 @@ Partial Public Class Test
             ' index n - 1.
             StudyComboBox.SelectedIndex = NumberStudies - 1
         Else
-
+            oXL.Quit()
         End If
 
     End Sub
