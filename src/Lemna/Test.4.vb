@@ -2,6 +2,7 @@ Imports Microsoft.SolverFoundation.Services
 Imports Microsoft.SolverFoundation.Solvers
 Imports System.Text
 Imports System.IO
+Imports System.Globalization
 Imports RDotNet
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports Microsoft.Solver.Foundation.Solvers
@@ -34,7 +35,7 @@ Partial Public Class Test
         gams.Append("Set ti observation period time index")
         ' The ti set runs in steps of h = 0.001 day, so its upper label is 1000 × the last time
         ' point. With a first point of 0 and a last of 14 it reads "0*14000".
-        gams.Append("/" & Messpunkte(0).ToString & "*" & (1000 * Messpunkte(AnzahlMesspunkte - 1)).ToString & "/" & vbCr)
+        gams.Append("/" & Messpunkte(0).ToString(CultureInfo.InvariantCulture) & "*" & (1000 * Messpunkte(AnzahlMesspunkte - 1)).ToString(CultureInfo.InvariantCulture) & "/" & vbCr)
         gams.Append("	t measurement time (days) / ")
 
 
@@ -42,12 +43,12 @@ Partial Public Class Test
             ' A repeated time point is listed only once, since a set element may not appear twice,
             ' and index 0 is never listed here. The data table and the objective use the same
             ' filter, so all three stay aligned.
-            If Messpunkte(i) - Messpunkte(i - 1) > 0 Then
-                gams.Append(Messpunkte(i).ToString & ",")
+            If Messpunkte(i) - Messpunkte(i - 1) > 0 And Messpunkte(AnzahlMesspunkte - 1) - Messpunkte(i) > 0 Then
+                gams.Append(Messpunkte(i).ToString(CultureInfo.InvariantCulture) & ",")
             End If
 
         Next
-        gams.Append(Messpunkte(AnzahlMesspunkte - 1).ToString & "/" & vbCr)
+        gams.Append(Messpunkte(AnzahlMesspunkte - 1).ToString(CultureInfo.InvariantCulture) & "/" & vbCr)
         ' Concentration index 0 is not part of k, and the table columns below also start at 1.
         gams.AppendLine("	k number of test concentrations / 1*" & (AnzahlKonzentrationen - 1).ToString & "/")
         gams.AppendLine("	tfirst initial value")
@@ -116,9 +117,9 @@ Partial Public Class Test
             ' This must use the same filter as the t set, otherwise a table row would name a label
             ' that t lacks.
             If Messpunkte(i) - Messpunkte(i - 1) > 0 Then
-                gams.Append(Messpunkte(i).ToString)
+                gams.Append(Messpunkte(i).ToString(CultureInfo.InvariantCulture))
                 For j = 1 To AnzahlKonzentrationen - 1
-                    gams.Append(Chr(9) & Format(AnzahlFrondsExp(i, j), "0.00"))
+                    gams.Append(Chr(9) & AnzahlFrondsExp(i, j).ToString("0.00", CultureInfo.InvariantCulture))
                 Next
                 gams.AppendLine()
             End If
@@ -177,7 +178,7 @@ Partial Public Class Test
                 ' 1000 × day because the step size h is 0.001 day. For example, day 7 maps to
                 ' "7000". Predicted biomass becomes fronds by dividing by MassperFrond. If h
                 ' changes, this factor and the one in the ti set must change with it.
-                gams.Append("+ (dat(" & Chr(34) & Messpunkte(i).ToString & Chr(34) & ",k)-Biomass(" & Chr(34) & (1000 * Messpunkte(i)).ToString & Chr(34) & ",k)/MassperFrond)**2")
+                gams.Append("+ (dat(" & Chr(34) & Messpunkte(i).ToString(CultureInfo.InvariantCulture) & Chr(34) & ",k)-Biomass(" & Chr(34) & (1000 * Messpunkte(i)).ToString(CultureInfo.InvariantCulture) & Chr(34) & ",k)/MassperFrond)**2")
 
             End If
 
