@@ -134,7 +134,7 @@ Partial Public Class Test
                     ' Needs the first and last values and both of their times present. Only the
                     ' first and last data rows are used.
                     If .Item(Columnind, NumberTimePoints(StudyIndex) - 1).Value.ToString() <> "-" And .Item(Columnind, 0).Value.ToString() <> "-" And .Item(0, NumberTimePoints(StudyIndex) - 1).Value.ToString() <> "-" And .Item(0, 0).Value.ToString() <> "-" Then
-                        GrowthrateList(Columnind) = (Log(.Item(Columnind, NumberTimePoints(StudyIndex) - 1).Value) - Log(.Item(Columnind, 0).Value)) / .Item(0, NumberTimePoints(StudyIndex) - 1).Value - .Item(0, 0).Value
+                        GrowthrateList(Columnind) = (Log(.Item(Columnind, NumberTimePoints(StudyIndex) - 1).Value) - Log(.Item(Columnind, 0).Value)) / (.Item(0, NumberTimePoints(StudyIndex) - 1).Value - .Item(0, 0).Value)
                         .Item(Columnind, NumberTimePoints(StudyIndex) + 2).Value = GrowthrateList(Columnind).ToString("0.00")
                     Else
                         .Item(Columnind, NumberTimePoints(StudyIndex) + 2).Value = "-"
@@ -237,7 +237,7 @@ Partial Public Class Test
                 ' frond numbers.
                 If .Item(0, k).Value = .Item(0, k - 1).Value Then
 
-                    If .Item(2, k - 1).Value <> .Item(2, k).Value Then
+                    If .Item(2, k - 1).Value.ToString() <> "-" AndAlso .Item(2, k).Value.ToString() <> "-" AndAlso .Item(2, k - 1).Value <> .Item(2, k).Value Then
                         If j = 0 Then
                             InfoStudyTextBox.Text = "The control frond number is reset to "
                         End If
@@ -397,7 +397,7 @@ Partial Public Class Test
 
         End If
         MassPerFrondTextBox.Text = "0.1"
-        GrowthRateLabel.Text = "Average Specific Growth Rate (" + ExpDataGrid.Item(0, 0).Value.ToString + "-" + ExpDataGrid.Item(0, ExpDataGrid.RowCount - 1).Value.ToString + " d)"
+        GrowthRateLabel.Text = "Average Specific Growth Rate (" + ExpDataGrid.Item(0, 0).Value.ToString + "-" + ExpDataGrid.Item(0, ExpDataGrid.RowCount - 5).Value.ToString + " d)"
     End Sub
 
     Private Sub AddButton_Click(sender As Object, e As EventArgs) Handles AddButton.Click
