@@ -57,6 +57,7 @@ Partial Public Class Test
         Dim xlWorkSheets As Excel.Sheets
         xlWorkSheets = xlWorkBook.Worksheets
         xlWorkSheet = CType(xlWorkSheets.Item(1), Excel._Worksheet)
+        Try
 
         If CalibrationButtonClick = True Then
             xlWorkSheet.Cells(1, 1) = "Calibration"
@@ -195,10 +196,12 @@ Partial Public Class Test
 
         xlWorkBook.Close(SaveChanges:=True)
 
+        Finally
         xlApp.Quit()
         xlWorkSheet = Nothing
         xlWorkSheets = Nothing
         xlWorkBooks = Nothing
+        End Try
 
     End Sub
     Sub DatenBereinigen()
@@ -302,7 +305,9 @@ Partial Public Class Test
                                 ' = 1) uses exponential interpolation when the second
                                 ' InterPolCextComboBox entry is chosen. All other columns always
                                 ' use linear interpolation.
-                                If (TreatmentCounter Mod 3 = 1) Then
+                                If TimePointCounter = 0 Then
+                                    CleanDataMatrix(0, TreatmentCounter, StudyCounter) = CleanDataMatrix(DataTimePointCounter, TreatmentCounter, StudyCounter)
+                                ElseIf (TreatmentCounter Mod 3 = 1) Then
                                     If InterPolCextComboBox.SelectedIndex = 1 Then
                                         CleanDataMatrix(TimePointCounter, TreatmentCounter, StudyCounter) = ExpoINT(New Double() {CleanEnvrionmentalMatrix(TimePointCounter - 1, 0, StudyCounter), CleanEnvrionmentalMatrix(DataTimePointCounter, 0, StudyCounter)}, New Double() {CleanDataMatrix(TimePointCounter - 1, TreatmentCounter, StudyCounter), CleanDataMatrix(DataTimePointCounter, TreatmentCounter, StudyCounter)}, CleanEnvrionmentalMatrix(TimePointCounter, 0, StudyCounter))
                                     Else
@@ -400,7 +405,7 @@ Partial Public Class Test
                 ' RespRate is added back to the fitted rate, so for example 0.30 + 0.05 = 0.35 per
                 ' time unit.
                 KontrollMaxPhotoRate(StudyCounter) = params(3) + RespRate
-                GrowthGrid.Item(1, 0).Value = Format(MaxPhotoRate, "0.00")
+                GrowthGrid.Item(1, 0).Value = Format(KontrollMaxPhotoRate(StudyCounter), "0.00")
                 GrowthGrid.Item(1, 1).Value = RespRate.ToString
             Next
         End If
