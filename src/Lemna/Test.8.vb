@@ -29,10 +29,10 @@ Partial Public Class Test
             ReDim Fronds0Counter(AnzahlKonzentrationen - 1)
             For i = 1 To AnzahlMesspunkte - 1
                 For k = 0 To AnzahlKonzentrationen - 1
-                    ' Counts, per concentration, the points that are never scored: negative
-                    ' measured counts, and rows whose time repeats the previous one. Counting
+                    ' Counts, per concentration, the points that are never scored: measured
+                    ' counts that are not positive, and rows whose time repeats the previous one. Counting
                     ' starts at the second point, so the first point is never counted.
-                    If AnzahlFrondsExp(i, k) < 0 Or Messpunkte(i) = Messpunkte(i - 1) Then
+                    If AnzahlFrondsExp(i, k) <= 0 Or Messpunkte(i) = Messpunkte(i - 1) Then
                         Fronds0Counter(k) += 1
                     End If
                 Next
@@ -132,32 +132,35 @@ Partial Public Class Test
             If ObjCheckedListBox.GetItemChecked(8) Then
                 'O9: Lp-Norm
                 Dim PNorm As Integer = CInt(PNormTextBox.Text)
-                ' Negative entries fall back to the L1 norm. Non-numeric text makes CInt throw.
-                If PNorm < 0 Then PNorm = 1
+                ' Entries below one fall back to the L1 norm. Non-numeric text makes CInt throw.
+                If PNorm <= 0 Then PNorm = 1
+                Dim lpSumme As Double = 0
                 For k = 0 To AnzahlKonzentrationen - 1
                     ' In log mode, the simulated and measured counts must be positive. A log of
                     ' zero gives negative infinity.
-                    If Not LogCheckBox.Checked Then dummy += Math.Abs(ErgebnisMatrix(1 / Schrittweite * Messpunkte(0), k) - AnzahlFrondsExp(0, k)) ^ PNorm Else dummy += Math.Abs(Math.Log(ErgebnisMatrix(1 / Schrittweite * Messpunkte(0), k)) - Math.Log(AnzahlFrondsExp(0, k))) ^ PNorm
+                    If Not LogCheckBox.Checked Then lpSumme += Math.Abs(ErgebnisMatrix(1 / Schrittweite * Messpunkte(0), k) - AnzahlFrondsExp(0, k)) ^ PNorm Else lpSumme += Math.Abs(Math.Log(ErgebnisMatrix(1 / Schrittweite * Messpunkte(0), k)) - Math.Log(AnzahlFrondsExp(0, k))) ^ PNorm
                     AnzahlUsedExpData += 1
                 Next
                 For i = 1 To AnzahlMesspunkte - 1
                     If Messpunkte(i) - Messpunkte(i - 1) > 0 Then
                         For k = 0 To AnzahlKonzentrationen - 1
                             If AnzahlFrondsExp(i, k) > 0 Then
-                                If Not LogCheckBox.Checked Then dummy += Math.Abs(ErgebnisMatrix(1 / Schrittweite * Messpunkte(i), k) - AnzahlFrondsExp(i, k)) ^ PNorm Else dummy += Math.Abs(Math.Log(ErgebnisMatrix(1 / Schrittweite * Messpunkte(i), k)) - Math.Log(AnzahlFrondsExp(i, k))) ^ PNorm
+                                If Not LogCheckBox.Checked Then lpSumme += Math.Abs(ErgebnisMatrix(1 / Schrittweite * Messpunkte(i), k) - AnzahlFrondsExp(i, k)) ^ PNorm Else lpSumme += Math.Abs(Math.Log(ErgebnisMatrix(1 / Schrittweite * Messpunkte(i), k)) - Math.Log(AnzahlFrondsExp(i, k))) ^ PNorm
                                 AnzahlUsedExpData += 1
                             End If
                         Next
                     End If
                 Next
                 ' For p = 2, squared deviations of 9 and 16 give (25)^(1/2) = 5.
-                dummy = dummy ^ (1 / PNorm)
+                dummy += lpSumme ^ (1 / PNorm)
             End If
             If ObjCheckedListBox.GetItemChecked(9) Then
                 'O10: Chebyshev distance
                 Dim rest As Double = 0
+                Dim maxAbw As Double = 0
                 For k = 0 To AnzahlKonzentrationen - 1
-                    If Not LogCheckBox.Checked Then dummy = Math.Abs(ErgebnisMatrix(1 / Schrittweite * Messpunkte(0), k) - AnzahlFrondsExp(0, k)) Else dummy = Math.Abs(Math.Log(ErgebnisMatrix(1 / Schrittweite * Messpunkte(0), k)) - Math.Log(AnzahlFrondsExp(0, k)))
+                    If Not LogCheckBox.Checked Then rest = Math.Abs(ErgebnisMatrix(1 / Schrittweite * Messpunkte(0), k) - AnzahlFrondsExp(0, k)) Else rest = Math.Abs(Math.Log(ErgebnisMatrix(1 / Schrittweite * Messpunkte(0), k)) - Math.Log(AnzahlFrondsExp(0, k)))
+                    If rest > maxAbw Then maxAbw = rest
                     AnzahlUsedExpData += 1
                 Next
                 For i = 1 To AnzahlMesspunkte - 1
@@ -166,12 +169,13 @@ Partial Public Class Test
                             If AnzahlFrondsExp(i, k) > 0 Then
                                 If Not LogCheckBox.Checked Then rest = Math.Abs(ErgebnisMatrix(1 / Schrittweite * Messpunkte(i), k) - AnzahlFrondsExp(i, k)) Else rest = Math.Abs(Math.Log(ErgebnisMatrix(1 / Schrittweite * Messpunkte(i), k)) - Math.Log(AnzahlFrondsExp(i, k)))
                                 ' Keeps the largest absolute deviation.
-                                If rest > dummy Then dummy = rest
+                                If rest > maxAbw Then maxAbw = rest
                                 AnzahlUsedExpData += 1
                             End If
                         Next
                     End If
                 Next
+                dummy += maxAbw
             End If
         Next
 
