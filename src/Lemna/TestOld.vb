@@ -1,4 +1,5 @@
 Imports Microsoft.SolverFoundation
+Imports System.Globalization
 
 Namespace Lemna
 Partial Public Class Test
@@ -50,7 +51,7 @@ Partial Public Class Test
         ' This state only seeds the script. cost() builds a fresh state from each study's first
         ' BM.
         SBuilder.AppendLine("state <-c(Mint=0,BM=subset(FrondDataArray$BM, FrondDataArray$Study=='1')[1])")
-        SBuilder.AppendLine("MassperFrond<-" & MassperFrond.ToString)
+        SBuilder.AppendLine("MassperFrond<-" & MassperFrond.ToString(CultureInfo.InvariantCulture))
         SBuilder.AppendLine()
         ReDim ParNames(10)
         ReDim ParNames_BadEst(10)
@@ -89,18 +90,18 @@ Partial Public Class Test
         ' All but the last entry end with a comma, and the last one, written after the loop,
         ' closes the vector.
         For p2 = 1 To q - 1
-            SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(p2)).Value.ToString & " = " & Startwerte(ParEstNamesInitals(p2)).ToString & ",")
+            SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(p2)).Value.ToString & " = " & Startwerte(ParEstNamesInitals(p2)).ToString(CultureInfo.InvariantCulture) & ",")
         Next
-        SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(q)).Value.ToString & " = " & Startwerte(ParEstNamesInitals(q)).ToString & ")")
+        SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(q)).Value.ToString & " = " & Startwerte(ParEstNamesInitals(q)).ToString(CultureInfo.InvariantCulture) & ")")
         SBuilder.AppendLine()
         'untere Grenzen
 
         SBuilder.Append("	lb =c(")
 
         For p1 = 1 To q - 1
-            SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(p1)).Value.ToString & " = " & UntereGrenzen(ParEstNamesInitals(p1)).ToString & ",")
+            SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(p1)).Value.ToString & " = " & UntereGrenzen(ParEstNamesInitals(p1)).ToString(CultureInfo.InvariantCulture) & ",")
         Next
-        SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(q)).Value.ToString & " = " & UntereGrenzen(ParEstNamesInitals(q)).ToString & ")")
+        SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(q)).Value.ToString & " = " & UntereGrenzen(ParEstNamesInitals(q)).ToString(CultureInfo.InvariantCulture) & ")")
         SBuilder.AppendLine()
 
         ' obere Grenzen
@@ -109,10 +110,10 @@ Partial Public Class Test
         SBuilder.Append("	ub =c(")
 
         For p1 = 1 To q - 1
-            SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(p1)).Value.ToString & " = " & ObereGrenzen(ParEstNamesInitals(p1)).ToString & ",")
+            SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(p1)).Value.ToString & " = " & ObereGrenzen(ParEstNamesInitals(p1)).ToString(CultureInfo.InvariantCulture) & ",")
         Next
 
-        SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(q)).Value.ToString & " = " & ObereGrenzen(ParEstNamesInitals(q)).ToString & ")")
+        SBuilder.Append(FitDataGrid.Item(0, ParEstNamesInitals(q)).Value.ToString & " = " & ObereGrenzen(ParEstNamesInitals(q)).ToString(CultureInfo.InvariantCulture) & ")")
 
         SBuilder.AppendLine()
 
@@ -148,15 +149,15 @@ Partial Public Class Test
         SBuilder.AppendLine("	 }	")
 
         ' These constants are written into the body of Model, so they are fixed for the whole fit.
-        SBuilder.AppendLine("BMw2BMd  <-" & BMw2Bmd.ToString)
-        SBuilder.AppendLine("kresp <-" & RespRate.ToString)
-        SBuilder.AppendLine("AperBM<-" & AperBM.ToString)
+        SBuilder.AppendLine("BMw2BMd  <-" & BMw2Bmd.ToString(CultureInfo.InvariantCulture))
+        SBuilder.AppendLine("kresp <-" & RespRate.ToString(CultureInfo.InvariantCulture))
+        SBuilder.AppendLine("AperBM<-" & AperBM.ToString(CultureInfo.InvariantCulture))
 
 
         ' Unchecked parameters become fixed constants inside Model at their start values, so optim
         ' varies only the checked ones.
         For p2 = 1 To z
-            SBuilder.AppendLine(ParNames_BadEst(p2) & " <-" & Startwerte(ParEstNamesInitals_BadEst(p2)).ToString)
+            SBuilder.AppendLine(ParNames_BadEst(p2) & " <-" & Startwerte(ParEstNamesInitals_BadEst(p2)).ToString(CultureInfo.InvariantCulture))
         Next
 
         SBuilder.AppendLine(" if(BM<MassperFrond){dBM <- 0} 	")
@@ -223,7 +224,7 @@ Partial Public Class Test
         SBuilder.AppendLine("	      kmax <<- subset(FrondDataArray$kmax, FrondDataArray$Study==l)[1]	")
         SBuilder.AppendLine("	      BM0<-subset(FrondDataArray$BM,FrondDataArray$Study==l)[1]	")
         SBuilder.AppendLine("	    state <- c(Mint=0,BM=BM0) 	")
-        SBuilder.AppendLine("	    NumConc[l]<- max(FrondDataArray$ConcN,FrondDataArray$Study==l)+1	")
+        SBuilder.AppendLine("	    NumConc[l]<- max(subset(FrondDataArray$ConcN,FrondDataArray$Study==l))+1	")
         SBuilder.AppendLine("	  for (k in 1: NumConc[l]){	")
         ' ConcN in the data files counts treatments from 0, while k counts from 1, hence k-1.
         SBuilder.AppendLine("	       Conc <<- subset(ConcDataArray$Conc, ConcDataArray$Study==l & ConcDataArray$ConcN==k-1)	")
@@ -235,7 +236,7 @@ Partial Public Class Test
         SBuilder.AppendLine("	  out <- ode(y=state, times=TimeFN, func= Model,parms= parameters,""rk4"")	")
         ' Dividing simulated biomass by MassperFrond turns it into a frond number, so the
         ' residuals are in the same units as the FN data.
-        SBuilder.AppendLine("	  c <- c+sum( FNData- out[,""BM""]/MassperFrond)^2	")
+        SBuilder.AppendLine("	  c <- c+sum( (FNData- out[,""BM""]/MassperFrond)^2)	")
         SBuilder.AppendLine("	  }	")
         SBuilder.AppendLine("	  }	")
         SBuilder.AppendLine("		")
@@ -531,13 +532,13 @@ Partial Public Class Test
         Next
         Dim swmean As Double
         swmean = 0
-        For k = 0 To Obj.n
+        For k = 0 To Obj.n - 1
             swmean += Obj.conc(k) / Obj.n
         Next
 
-        ' The second start is set to the mean treatment concentration and the third to 0.5,
-        ' replacing the grid values.
-        fitStarts(1) = swmean
+        ' The second start is set to the mean treatment concentration, when any treatment is used,
+        ' and the third to 0.5, replacing the grid values.
+        If Obj.n > 0 Then fitStarts(1) = swmean
         fitStarts(2) = 0.5
 
         solution = Solvers.NelderMeadSolver.Solve _
