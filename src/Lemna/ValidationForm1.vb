@@ -275,7 +275,7 @@ Public Class ValidationForm1
                 ' Same form as the nitrate factor: uptake term times inhibition term. Both are 0
                 ' at zero concentration when the exponent is positive.
                 PhotoFactor(I, 3) = (((PhosphateConc(I) ^ a_p) / ((PhosphateConc(I) ^ a_p) + (Phosphorus ^ a_p))) * KiP / (KiP + (PhosphateConc(I))))
-                If (Density <= LimitDensity) Then
+                If (Biomass(I) <= LimitDensity) Then
                     ' Falls linearly from 1 at zero biomass to 0 at LimitDensity. Half of
                     ' LimitDensity gives 0.5.
                     PhotoFactor(I, 4) = ((LimitDensity - Biomass(I)) / LimitDensity)
@@ -801,6 +801,7 @@ Public Class ValidationForm1
         End If
         ' Cancelling the file dialog closes this form and returns to Infoscreen.
         If ResultDialog = DialogResult.Cancel Then
+            xl.Application.Quit()
             Infoscreen.Show()
             Me.Close()
         End If
