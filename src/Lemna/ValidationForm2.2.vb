@@ -598,10 +598,10 @@ Partial Public Class ValidationForm2
                 ' cannot show.
                 CaliChart.ChartAreas(0).AxisY.IsStartedFromZero = False
                 y = 0
-                ' CInt rounds the exponent to the nearest whole number rather than down, so the
-                ' minimum is the power of ten nearest to ck on a log scale. Example: ck = 20 gives
-                ' log10 1.30, rounded to 1, so the minimum is 10.
-                y = 10 ^ CInt(Math.Log(ck) / Math.Log(10)) 'Konvertiert ck zu einen 10Ten Potenzwert 'CInt repr. Convert to Integer
+                ' Math.Floor rounds the exponent down, so the minimum is the largest power of ten
+                ' not above ck. Example: ck = 40 gives log10 1.60, rounded down to 1, so the
+                ' minimum is 10.
+                y = 10 ^ Math.Floor(Math.Log(ck) / Math.Log(10)) 'Konvertiert ck zu einen 10Ten Potenzwert 'Math.Floor rundet ab
 
                 ak = 0
                 CaliChart.ChartAreas(0).AxisY.Minimum = y
