@@ -58,6 +58,7 @@ Public Class CalibrationForm2
         Dim SelectCmd As New SQLiteCommand
         Dim daGrowth As New SQLiteDataAdapter
         myData3.Clear()
+        Try
         Connection.Open()
         ' CREATE TABLE IF NOT EXISTS reuses an existing table, and the SELECT in the same command
         ' returns its rows.
@@ -69,7 +70,9 @@ Public Class CalibrationForm2
         ExperimentelleDataGrid.DataSource = myData3
 
         SelectCmd.Dispose()
+        Finally
         Connection.Close()
+        End Try
 
         ' A RowCount of 1 means only the editor's new row, so the table is empty. Inserting
         ' AnzahlMesspunkte - 1 default rows plus that new row shows AnzahlMesspunkte rows.
@@ -344,7 +347,7 @@ Public Class CalibrationForm2
 
         Dim selectedCell As DataGridViewCell = TKDataGrid.SelectedCells(0)
 
-        selectedRowIndex = selectedCell.RowIndex
+        selectedRowIndex = e.RowIndex
         ' TK row 0 has no fit row, so other rows are mirrored into FitDataGrid one row up.
         If selectedRowIndex > 0 Then
             FitDataGrid.Item(1, selectedRowIndex - 1).Value = TKDataGrid.Item(1, selectedRowIndex).Value
@@ -547,7 +550,7 @@ Public Class CalibrationForm2
             iterator = Fix(k / 24)
             If iterator >= time Then
                 m = m + 1
-                time = Messpunkte(m)
+                time = Messpunkte(m + 1)
             End If
             For i As Integer = 0 To AnzahlKonzentrationen - 1
                 KonzentrationsMatrix(k, i) = KonzentrationsMatrixExp(m, i)
@@ -606,12 +609,10 @@ Public Class CalibrationForm2
                     RespFactor(h, 0) = (Qzehn ^ ((Temperature(h) - RefTemp) / 10))
                 End If
 
+                PhotoFactor(h, 1) = (Intercept * Irradation(h) + Slope)
                 If PhotoFactor(h, 1) > 1 Then
 
                     PhotoFactor(h, 1) = 1
-                Else
-
-                    PhotoFactor(h, 1) = (Intercept * Irradation(h) + Slope)
                 End If
                 ' A saturating uptake term times an inhibition term KiN / (KiN + N). The factor is
                 ' 0 with no nitrate and falls again at high nitrate.
@@ -619,7 +620,7 @@ Public Class CalibrationForm2
 
                 PhotoFactor(h, 3) = (PhosphateConc(h) ^ a_p / (PhosphateConc(h) ^ a_p + (Phosphorus ^ a_p))) * KiP / (KiP + PhosphateConc(h))
 
-                If Density <= LimitDensity Then
+                If Biomass(h) <= LimitDensity Then
                     ' Falls linearly as biomass grows. With LimitDensity 100 and biomass 25 it is
                     ' 0.75.
                     PhotoFactor(h, 4) = (LimitDensity - Biomass(h)) / LimitDensity
@@ -867,6 +868,7 @@ Public Class CalibrationForm2
 
                         End If
                     Next
+                    myData3.Rows.Add(number)
 
 
                 End If
@@ -876,6 +878,8 @@ Public Class CalibrationForm2
         Catch ex As FormatException
             MessageBox.Show("The data you pasted is in the wrong format for the cell")
             Return
+        Finally
+            ExperimentelleDataGrid.AllowUserToAddRows = True
         End Try
     End Sub
 
@@ -926,9 +930,10 @@ Public Class CalibrationForm2
                 TemperatureTextBox.Enabled = True
                 Button1.Enabled = True
             End If
-            ' Grays growth rows from 7 onward and locks their values, leaving the last row
-            ' untouched.
+            ' Grays growth rows from 7 onward, except initial biomass, area, frond mass and the
+            ' fresh-to-dry mass ratio, and locks their values, leaving the last row untouched.
             For row As Integer = 7 To GrowthGrid.RowCount - 2
+                If row >= 13 AndAlso row <= 16 Then Continue For
                 For c As Integer = 0 To 2
                     GrowthGrid.Item(c, row).Style.ForeColor = Color.Gray
                 Next
