@@ -70,6 +70,7 @@ Partial Public Class CalibrationResultForm
                 Dim bmp As New Bitmap(w, h)
                 .DrawToBitmap(bmp, New Rectangle(0, 0, w, h))
                 e.Graphics.DrawImage(bmp, 0, 0)
+                bmp.Dispose()
             End With
         End If
 
@@ -87,6 +88,7 @@ Partial Public Class CalibrationResultForm
                 iOffset += 1
                 YPos += st32LineHeight
             End While
+            brushForeground.Dispose()
             If iOffset < iArraySize Then
                 ' Setting HasMorePages makes the print system call this handler again for the next
                 ' page, which resumes at iOffset.
@@ -193,6 +195,7 @@ Partial Public Class CalibrationResultForm
 
     Private Sub CopyDataIntoClipboarcToolStripMenuItem_Click(sender As Object, e As EventArgs)
         My.Computer.Clipboard.Clear()
+        Zwischenablage.Clear()
         ' SourceControl is the chart the context menu was opened on. Any other control adds
         ' nothing before the text is copied.
         If ContextMenuStrip1.SourceControl Is CaliChart Then
