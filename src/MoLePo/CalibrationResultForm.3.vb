@@ -81,7 +81,7 @@ Partial Public Class CalibrationResultForm
 
         For i = 1 To NumberStudies
             For j = 0 To FrondsNumber(i) - 1
-                For k = 0 To AnzMesspunkteMax(j, i) - 1
+                For k = 1 To AnzMesspunkteMax(j, i)
                     ' Residual is measured minus model.
                     Diff(k, j, i) = SimFronds(k, j, i) - AverageFrondConc(k, j, i)
                 Next k
@@ -93,8 +93,8 @@ Partial Public Class CalibrationResultForm
         For i = 1 To NumberStudies
             For j = 0 To FrondsNumber(i) - 1
                 For k = 0 To AnzMesspunkteMax(j, i) - 1
-                    ' Example: measured 40 and model 30 give 40 + 30 / 2 = 55.
-                    FrondsSim(k, j, i) = SimFronds(k, j, i) + AverageFrondConc(k, j, i) / 2
+                    ' Example: measured 40 and model 30 give (40 + 30) / 2 = 35.
+                    FrondsSim(k, j, i) = (SimFronds(k, j, i) + AverageFrondConc(k, j, i)) / 2
                 Next k
             Next j
         Next i
@@ -120,8 +120,8 @@ Partial Public Class CalibrationResultForm
                 For k = 0 To AnzahlKonzentrationen - 1
                     For l = 0 To AnzahlMesspunkte - 1
 
-                        Messpunkte(l) = MesspunkteStudies(l, j)
-                        AnzahlFrondsExp(l, k) = SimFronds(l, k, j) + Diff(l, k, j) * LogNormal(0, 1)
+                        Messpunkte(l) = MesspunkteStudies(l + 1, j)
+                        AnzahlFrondsExp(l, k) = SimFronds(l + 1, k, j) + Diff(l + 1, k, j) * LogNormal(0, 1)
 
                     Next l
                 Next k
