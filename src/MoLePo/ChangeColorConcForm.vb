@@ -18,6 +18,9 @@ Public Class ChangeColorConcForm
                 NumofSeries = AnzahlKonzentrationen
             End If
 
+            For Each col As DataGridViewColumn In .Columns
+                col.SortMode = DataGridViewColumnSortMode.NotSortable
+            Next
             ConcColorDataGridView.RowCount = NumofSeries
             For i = 0 To NumofSeries - 1
                 .Item(0, i).Value = "Conc " + (i).ToString
@@ -29,6 +32,7 @@ Public Class ChangeColorConcForm
 
     Private Sub ConcColorDataGridView_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles ConcColorDataGridView.CellContentClick
         ' Cancel leaves the row unchanged. The chosen colour goes to the current row.
+        If e.ColumnIndex < 0 OrElse Not TypeOf ConcColorDataGridView.Columns(e.ColumnIndex) Is DataGridViewButtonColumn Then Exit Sub
         If ColorDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
 
         ConcColorDataGridView.Item(2, ConcColorDataGridView.CurrentRow.Index).Style.BackColor = ColorDialog1.Color
