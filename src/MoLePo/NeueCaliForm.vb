@@ -296,7 +296,7 @@ Public Class NeueCaliForm
     End Sub
 
     Private Sub StartButton_Click(sender As Object, e As EventArgs) Handles StartButton.Click
-        zaehler = 0
+        If StartButton.Text <> "Stop" Then zaehler = 0
 
         Application.DoEvents()
         If Me.Owner Is Nothing Then
@@ -534,7 +534,7 @@ Public Class NeueCaliForm
 
                 If ExpDataGrid(3 * t + 2, n).Value = "-" Then
                     ' -99 marks a missing frond count. The objective counts it in Messpunkte24,
-                    ' and Least Square skips it.
+                    ' and skips it after the first row.
                     AnzahlFrondsExp(n, t) = -99.0
                 Else
                     AnzahlFrondsExp(n, t) = ExpDataGrid(3 * t + 2, n).Value
@@ -650,7 +650,7 @@ Public Class NeueCaliForm
 
             If j >= k Then
                 m = m + 1
-                k = cpZ(m)
+                k = cpZ(m + 1)
             End If
             Temperature(j) = EnvironExp(m, 1)
             Irradation(j) = EnvironExp(m, 2)
@@ -659,7 +659,8 @@ Public Class NeueCaliForm
 
         Next
         ' The loop above stops one hour short, so the final hour 24 * AnzahlTage is filled here
-        ' with the last row reached.
+        ' with the last row.
+        m = AnzahlMesspunkte - 1
         Temperature(24 * AnzahlTage) = EnvironExp(m, 1)
         Irradation(24 * AnzahlTage) = EnvironExp(m, 2)
         NitrateConc(24 * AnzahlTage) = EnvironExp(m, 4)
@@ -896,7 +897,7 @@ Public Class NeueCaliForm
 
                     For j = 0 To AnzahlKonzentrationen - 1
 
-                        Senke = Senke + 1 / ((AnzahlMesspunkte - Messpunkte24(j))) * (ErgebnisMatrix(24 * Messpunkte(i), j) - AnzahlFrondsExp(i, j)) ^ 2
+                        If AnzahlFrondsExp(i, j) > 0 Then Senke = Senke + 1 / ((AnzahlMesspunkte - Messpunkte24(j))) * (ErgebnisMatrix(24 * Messpunkte(i), j) - AnzahlFrondsExp(i, j)) ^ 2
 
                     Next
                 End If
@@ -917,7 +918,7 @@ Public Class NeueCaliForm
 
                     For j = 0 To AnzahlKonzentrationen - 1
 
-                        Senke = Senke + Math.Sqrt(1 / (AnzahlMesspunkte - Messpunkte24(j)) * ((ErgebnisMatrix(24 * Messpunkte(i), j) - AnzahlFrondsExp(i, j)) ^ 2))
+                        If AnzahlFrondsExp(i, j) > 0 Then Senke = Senke + Math.Sqrt(1 / (AnzahlMesspunkte - Messpunkte24(j)) * ((ErgebnisMatrix(24 * Messpunkte(i), j) - AnzahlFrondsExp(i, j)) ^ 2))
 
                     Next
                 End If
@@ -937,7 +938,7 @@ Public Class NeueCaliForm
                     For j = 0 To AnzahlKonzentrationen - 1
 
 
-                        Senke = Senke + Math.Abs((ErgebnisMatrix(24 * Messpunkte(i), j) - AnzahlFrondsExp(i, j)))
+                        If AnzahlFrondsExp(i, j) > 0 Then Senke = Senke + Math.Abs((ErgebnisMatrix(24 * Messpunkte(i), j) - AnzahlFrondsExp(i, j)))
                     Next
                 End If
             Next
@@ -957,7 +958,7 @@ Public Class NeueCaliForm
 
                     For j = 0 To AnzahlKonzentrationen - 1
 
-                        Senke = Senke + 1 / (AnzahlMesspunkte - Messpunkte24(j)) * (Math.Abs((ErgebnisMatrix(24 * Messpunkte(i), j) - AnzahlFrondsExp(i, j))))
+                        If AnzahlFrondsExp(i, j) > 0 Then Senke = Senke + 1 / (AnzahlMesspunkte - Messpunkte24(j)) * (Math.Abs((ErgebnisMatrix(24 * Messpunkte(i), j) - AnzahlFrondsExp(i, j))))
                     Next
                 End If
             Next
@@ -1180,6 +1181,8 @@ Public Class NeueCaliForm
 
             End Try
 
+        Else
+            oExcel.Quit()
         End If
 
 
