@@ -345,7 +345,7 @@ Namespace MoLePo
                             ' Hill-type saturation times substrate inhibition KiN/(KiN + nitrate).
                             PhotoFactor(tagInd, 2) = (nitrate ^ a_N) / (nitrate ^ a_N + Nitrogen ^ a_N) * KiN / (KiN + nitrate)
                         Else
-                            PhotoFactor(tagInd, 2) = (NitrateConc(tagInd)) / (NitrateConc(tagInd) + Nitrogen)
+                            PhotoFactor(tagInd, 2) = nitrate / (nitrate + Nitrogen)
                         End If
 
                     End If
@@ -362,7 +362,7 @@ Namespace MoLePo
                         If (NutrientFunction = 1) Then
                             PhotoFactor(tagInd, 3) = (phosphate ^ a_p) / (phosphate ^ a_p + Phosphorus ^ a_p) * KiP / (KiP + phosphate)
                         Else
-                            PhotoFactor(tagInd, 3) = (PhosphateConc(tagInd)) / (PhosphateConc(tagInd) + Phosphorus)
+                            PhotoFactor(tagInd, 3) = phosphate / (phosphate + Phosphorus)
                         End If
 
                     End If
@@ -1027,7 +1027,7 @@ Namespace MoLePo
                     Else
                         st_fehler2 = 0
                     End If
-                    If st_fehler3 > 0 Then
+                    If intMNormal_alt > 0 Then
                         st_fehler3 = Math.Abs(intMNormal_alt - intMNormal) / intMNormal_alt
                     Else
                         st_fehler3 = 0
@@ -1106,6 +1106,7 @@ Namespace MoLePo
             Dim porenradius(10) As Double
             Dim AoverR As Double = 0
             Dim i, g, tagInd As Integer
+            Dim MixEffect As Double = 0
 
             DayIndex = -1.0
             TempLINT = 0.0
@@ -1239,6 +1240,7 @@ Namespace MoLePo
 
                     ' PhotoFactorIncludeDamage
                     StatisticCalculationMixTox(tagInd)
+                    MixEffect = PhotoFactor(tagInd, 5)
                     ' StatisticCalculationMixTox must run after the per-blend unbound
                     ' concentrations above, since it reads them and writes column 0.
                     If (delayedTDModel) Then                    ' Bei Berücksichtiung des 'delayed Modells' den 'Hilfsfaktor' PF6 auf den 'delayed' Effekt setzen
@@ -1272,7 +1274,7 @@ Namespace MoLePo
 
                     If delayedTDModel Then
                         ' Without the delayed model, Effect is not integrated here.
-                        Effect(tagInd + 1) = Effect(tagInd) + Schrittweite * (EffectRateIn * PhotoFactor(tagInd, 5) - EffectRateOut * Effect(tagInd))
+                        Effect(tagInd + 1) = Effect(tagInd) + Schrittweite * (EffectRateIn * MixEffect - EffectRateOut * Effect(tagInd))
                     End If
 
                     'Bestimmung der Konzentration im Medium,
