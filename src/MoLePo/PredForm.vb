@@ -47,6 +47,7 @@ Partial Public Class PredForm
             'myData contains all name of DB 'GrowthDatenbank_Names' in a table format
 
         Catch ex As Exception
+            myConnection.Close()
             MsgBox(ex.ToString)
         End Try
 
@@ -143,6 +144,7 @@ Partial Public Class PredForm
             myConnection.Close()
 
         Catch ex As Exception
+            myConnection.Close()
             ' Loading continues after the message. If the grid got no columns, the Columns(0)
             ' access below throws.
             MsgBox(ex.ToString)
@@ -182,6 +184,7 @@ Partial Public Class PredForm
             myConnection.Close()
 
         Catch ex As Exception
+            myConnection.Close()
             MsgBox(ex.ToString)
         End Try
 
@@ -203,8 +206,10 @@ Partial Public Class PredForm
             myConnection.Close()
 
         Catch ex As Exception
+            myConnection.Close()
             MsgBox(ex.ToString)
         End Try
+        myConnection.Dispose()
 
         'only value colum can be changed
         TKDataGrid.Columns(0).ReadOnly = True
