@@ -39,6 +39,7 @@ Partial Public Class PredictionForm
             dateiStream = New FileStream(dateiname, FileMode.Open)
             Dim datei As New StreamReader(dateiStream)
             Dim zeile, s As String, i As Integer
+            Try
             i = -1
             Do While datei.Peek <> -1
                 i += 1
@@ -57,7 +58,9 @@ Partial Public Class PredictionForm
                 time(i) = 0
             Next
 
-            datei.Close()
+            Finally
+                datei.Close()
+            End Try
             MsgBox(dateiname & " was read.")
         End If
 
