@@ -293,15 +293,15 @@ Partial Public Class PredictionForm
                 PhotoFactor(i, 6) = PhotoFactor(i, 5) * PhotoFactor(i, 4) * PhotoFactor(i, 3) * PhotoFactor(i, 2) * PhotoFactor(i, 1) * PhotoFactor(i, 0)
             End If
 
+            Dim PermeabilityT As Double = Permeability
             If TempPerm = True Then
                 Dim StokesRadius As Double
                 Dim Diffusionskoeffizient As Double
 
                 StokesRadius = ((0.307 * Molweight) / 1.4) + 95
                 Diffusionskoeffizient = (Math.Exp((10 * StokesRadius) / 0.008314 / 90000))
-                ' Permeability is rescaled in place on every step, so the temperature factor
-                ' compounds from hour to hour instead of being applied once to the read value.
-                Permeability = Permeability * ((Diffusionskoeffizient) ^ ((Temperature(i) - 20) / 10))
+                ' The temperature factor is applied once per step to the read permeability.
+                PermeabilityT = Permeability * ((Diffusionskoeffizient) ^ ((Temperature(i) - 20) / 10))
 
             End If
 
@@ -321,7 +321,7 @@ Partial Public Class PredictionForm
             ' Uptake scales with the surface area, AperBM times biomass, and with the gap between
             ' external and unbound internal concentration. Losses follow respiration plus
             ' degradation.
-            intM(i + 1) = intM(i) + Schrittweite * (Permeability * AperBM * Biomass(i) * (externeKonzentration(i) - intC_unbound(i)) - (intConc(i) * FreshBiomass) * (RespRate + MetabolicDegradation))
+            intM(i + 1) = intM(i) + Schrittweite * (PermeabilityT * AperBM * Biomass(i) * (externeKonzentration(i) - intC_unbound(i)) - (intConc(i) * FreshBiomass) * (RespRate + MetabolicDegradation))
 
             ' Internal mass is clamped at zero, so an outward flux can never make it negative.
             If intM(i + 1) < 0 Then
@@ -408,13 +408,14 @@ Partial Public Class PredictionForm
                 End If
 
 
+                Dim PermeabilityT As Double = Permeability
                 If TempPerm = True Then
                     Dim StokesRadius As Double
                     Dim Diffusionskoeffizient As Double
 
                     StokesRadius = ((0.307 * Molweight) / 1.4) + 95
                     Diffusionskoeffizient = (Math.Exp((10 * StokesRadius) / 0.008314 / 90000))
-                    Permeability = Permeability * ((Diffusionskoeffizient) ^ ((Temperature(i) - 20) / 10))
+                    PermeabilityT = Permeability * ((Diffusionskoeffizient) ^ ((Temperature(i) - 20) / 10))
 
                 End If
 
@@ -429,7 +430,7 @@ Partial Public Class PredictionForm
 
                 ' Each column j takes its external course from KonzentrationsMatrix instead of the
                 ' single externeKonzentration series.
-                intM(i + 1) = intM(i) + Schrittweite * (Permeability * AperBM * Biomass(i) * (KonzentrationsMatrix(i, j) - intC_unbound(i)) - (intConc(i) * FreshBiomass) * (RespRate + MetabolicDegradation))
+                intM(i + 1) = intM(i) + Schrittweite * (PermeabilityT * AperBM * Biomass(i) * (KonzentrationsMatrix(i, j) - intC_unbound(i)) - (intConc(i) * FreshBiomass) * (RespRate + MetabolicDegradation))
 
                 If intM(i + 1) < 0 Then
                     intM(i + 1) = 0
