@@ -32,6 +32,8 @@ Partial Public Class PredictionForm
 
             Catch ex As Exception
                 MsgBox(ex.ToString)
+            Finally
+                SQLiteConn.Close()
             End Try
 
 
@@ -58,6 +60,9 @@ Partial Public Class PredictionForm
 
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
+                Finally
+                    SQLiteConn.Dispose()
                 End Try
 
 
@@ -84,6 +89,9 @@ Partial Public Class PredictionForm
 
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
+                Finally
+                    SQLiteConn.Dispose()
                 End Try
 
             End If
@@ -120,8 +128,8 @@ Partial Public Class PredictionForm
             Next
 
 
-        Else
-            ' When nothing is selected, the first entry is selected, which raises this event again
+        ElseIf GrowthDataBaseListBox.Items.Count > 0 Then
+            ' When nothing is selected and the list has entries, the first entry is selected, which raises this event again
             ' and loads its values.
             GrowthDataBaseListBox.SelectedIndex = 0
         End If
@@ -135,6 +143,7 @@ Partial Public Class PredictionForm
         Dim SIndex As Int32 = GrowthDataBaseListBox.Items.IndexOf(selecccted)
 
         Dim NewValue As String = InputBox("Edit This Item", "")
+        If NewValue = "" Then Exit Sub
         GrowthDataBaseListBox.Items.Remove(GrowthDataBaseListBox.SelectedItem)
         GrowthDataBaseListBox.Items.Insert(SIndex, NewValue)
 
@@ -226,6 +235,8 @@ Partial Public Class PredictionForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            SQLiteConn.Dispose()
         End Try
         myData.Dispose()
     End Sub
