@@ -41,6 +41,9 @@ Public Class ReleaseForm
             MyConnection.Dispose()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            MyCommand.Dispose()
+            MyConnection.Dispose()
         End Try
 
         ' If opening or querying the database failed, DT is still empty and the form opens with no
