@@ -30,6 +30,9 @@ Partial Public Class Test
         'x4 = Hill Coefficient
 
         Dim ziel As Double = 0
+        Dim pnormSumme As Double = 0
+        Dim pnormP As Integer = 1
+        Dim maxNorm As Double = 0
 
         'Permeability
         Permeability = x(0)
@@ -300,14 +303,14 @@ Partial Public Class Test
 
                         'Zeit 0 ist nicht in Messpunkte, darum immer zusaetzliche summe addieren
                         'Fehlerterm für den Ersten Messpunkt festlegen
-                        ziel += Math.Abs(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(0), j) - AnzahlFrondsExp(0, j)) ^ p
+                        pnormSumme += Math.Abs(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(0), j) - AnzahlFrondsExp(0, j)) ^ p
 
                     Else
 
                         ' Compares on a log scale, so ratios count: 20 against 10 adds |ln 2|^p,
                         ' about 0.693 for p = 1. Both values must be positive. Math.Log gives
                         ' -Infinity for 0 and NaN for negatives.
-                        ziel += Math.Abs(Math.Log(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(0), j)) - Math.Log(AnzahlFrondsExp(0, j))) ^ p
+                        pnormSumme += Math.Abs(Math.Log(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(0), j)) - Math.Log(AnzahlFrondsExp(0, j))) ^ p
 
                     End If
 
@@ -329,10 +332,10 @@ Partial Public Class Test
 
                                 If (LogCheckBox.Checked = False) Then
 
-                                    ziel += Math.Abs(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(i), j) - AnzahlFrondsExp(i, j)) ^ p
+                                    pnormSumme += Math.Abs(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(i), j) - AnzahlFrondsExp(i, j)) ^ p
                                 Else
 
-                                    ziel += Math.Abs(Math.Log(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(i), j)) - Math.Log(AnzahlFrondsExp(i, j))) ^ p
+                                    pnormSumme += Math.Abs(Math.Log(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(i), j)) - Math.Log(AnzahlFrondsExp(i, j))) ^ p
 
                                 End If
 
@@ -343,15 +346,15 @@ Partial Public Class Test
                     End If
                 Next
 
-                ' Takes the p-th root of the accumulated sum. With p = 2, a sum of 9 becomes 3.
-                ziel = ziel ^ (1 / p)
+                ' Keeps p for the p-th root of the summed terms, taken after all studies. With p = 2, a sum of 9 becomes 3.
+                pnormP = p
 
             End If
 
             'MaxNorm
             If (ObjCheckedListBox.GetItemChecked(9) = True) Then
 
-                ' e holds the deviation of the current point. ziel keeps the largest one seen.
+                ' e holds the deviation of the current point. maxNorm keeps the largest one seen.
                 Dim e As Double = 0
 
                 'Zeit 0 ist nicht in Messpunkte, darum immer zusaetzliche summe addieren
@@ -360,12 +363,16 @@ Partial Public Class Test
 
                     If (LogCheckBox.Checked = False) Then
 
-                        ziel = Math.Abs(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(0), j) - AnzahlFrondsExp(0, j))
+                        e = Math.Abs(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(0), j) - AnzahlFrondsExp(0, j))
 
                     Else
 
-                        ziel = Math.Abs(Math.Log(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(0), j)) - Math.Log(AnzahlFrondsExp(0, j)))
+                        e = Math.Abs(Math.Log(ErgebnisMatrix(1 / (Schrittweite) * Messpunkte(0), j)) - Math.Log(AnzahlFrondsExp(0, j)))
 
+                    End If
+
+                    If (e > maxNorm) Then
+                        maxNorm = e
                     End If
 
                     AnzahlUsedExpData += 1
@@ -393,9 +400,9 @@ Partial Public Class Test
                                 End If
 
                                 ' Keeps the maximum deviation, not a sum.
-                                If (e > ziel) Then
+                                If (e > maxNorm) Then
 
-                                    ziel = e
+                                    maxNorm = e
 
                                 End If
 
@@ -411,6 +418,14 @@ Partial Public Class Test
             End If
 
         Next
+
+        If (ObjCheckedListBox.GetItemChecked(8) = True) Then
+            ziel += pnormSumme ^ (1 / pnormP)
+        End If
+
+        If (ObjCheckedListBox.GetItemChecked(9) = True) Then
+            ziel += maxNorm
+        End If
 
         ' Counts evaluations and wraps to 0 after 10000. Setting Value outside Minimum..Maximum
         ' throws, so Maximum must be at least 10000.
