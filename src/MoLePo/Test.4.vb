@@ -26,6 +26,8 @@ Partial Public Class Test
         ' Only x(0) is read. It sets Kappa before any study is simulated.
         Kappa = x(0)
 
+        Dim SumErrLik As Double = 0
+        Dim AnzahlLik As Double = 0
         For Zaehler1 As Integer = 1 To NumberStudies
 
 
@@ -257,8 +259,10 @@ Partial Public Class Test
                     Next
                 Next
             End If
-            ' Measure 7 first sums squared errors, then transforms the total below.
+            ' Measure 7 first sums squared errors, then transforms its own sum after the last study.
             If ObjCheckedListBox.GetItemChecked(7) = True Then
+                Dim SumVor As Double = SumErr
+                Dim AnzahlVor As Double = AnzahlUsedExpData
                 For j As Integer = 0 To AnzahlKonzentrationen - 1
                     If LogCheckBox.Checked = False Then
                         SumErr = SumErr + ((ErgebnisMatrix(1 / Schrittweite * Messpunkte(0), j) - AnzahlFrondsExp(0, j)) ^ 2)
@@ -283,14 +287,17 @@ Partial Public Class Test
                     End If
 
                 Next
-                ' Replaces the whole running total with (n / 2) * ln(SumErr), where n counts every
-                ' term added so far in this call. For example, n = 20 and SumErr = 50 give about
-                ' 39.1. A total of 0 gives -Infinity. This runs once per study, so the next study
-                ' adds its terms onto the transformed value.
-                SumErr = (AnzahlUsedExpData / 2) * Math.Log(SumErr)
+                ' Moves this study's measure 7 terms out of the running total. After the last study
+                ' they are transformed once as (n / 2) * ln(sum), where n counts the measure 7 terms
+                ' of all studies. For example, n = 20 and sum = 50 give about 39.1. A sum of 0 gives
+                ' -Infinity.
+                SumErrLik = SumErrLik + (SumErr - SumVor)
+                AnzahlLik = AnzahlLik + (AnzahlUsedExpData - AnzahlVor)
+                SumErr = SumVor
             End If
 
         Next
+        If ObjCheckedListBox.GetItemChecked(7) = True Then SumErr = SumErr + (AnzahlLik / 2) * Math.Log(SumErrLik)
         ' Setting Value above the bar's Maximum throws, so Maximum must be at least 10000. At
         ' 10000 the bar wraps to 0.
         If CaliProgressBar.Value = 10000 Then CaliProgressBar.Value = 0 Else CaliProgressBar.Value = CaliProgressBar.Value + 1
