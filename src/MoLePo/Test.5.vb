@@ -124,7 +124,7 @@ Partial Public Class Test
             End If
 
             If LimitDensity = -1 Then
-                MaxPhotoRate = ControlLimitDensity(StudyIndex)
+                LimitDensity = ControlLimitDensity(StudyIndex)
             End If
 
             For iAnzahlMessungen = 0 To TempSt
@@ -153,11 +153,11 @@ Partial Public Class Test
                 ' With NutrientFunction = 1 the grid value is combined with the Ki constant under
                 ' a square root. Otherwise it is scaled by 100.
                 If NutrientFunction = 1 Then
-                    NitrateConc(iEnvirementalentries) = Math.Sqrt(CDbl(GrowthGrid(1, 10).Value) * KiP)
-                    PhosphateConc(iEnvirementalentries) = Math.Sqrt(CDbl(GrowthGrid(1, 11).Value) * KiN)
+                    NitrateConc(iEnvirementalentries) = Math.Sqrt(CDbl(GrowthGrid(1, 11).Value) * KiN)
+                    PhosphateConc(iEnvirementalentries) = Math.Sqrt(CDbl(GrowthGrid(1, 10).Value) * KiP)
                 Else
-                    NitrateConc(iEnvirementalentries) = CDbl(GrowthGrid(1, 10).Value) * 100
-                    PhosphateConc(iEnvirementalentries) = CDbl(GrowthGrid(1, 11).Value) * 100
+                    NitrateConc(iEnvirementalentries) = CDbl(GrowthGrid(1, 11).Value) * 100
+                    PhosphateConc(iEnvirementalentries) = CDbl(GrowthGrid(1, 10).Value) * 100
                 End If
             Next
         Else
@@ -175,18 +175,18 @@ Partial Public Class Test
             For iEnvirementalentries = 1 To (24 * AnzahlTage - 1)
                 If iEnvirementalentries >= LastEntry Then
                     IndexMP = IndexMP + 1
-                    LastEntry = SmallTimePointMatrix(IndexMP)
+                    LastEntry = SmallTimePointMatrix(IndexMP + 1)
                 End If
                 Temperature(iEnvirementalentries) = CleanEnvrionmentalMatrix(IndexMP, 1, StudyIndex)
                 Irradation(iEnvirementalentries) = CleanEnvrionmentalMatrix(IndexMP, 2, StudyIndex)
                 NitrateConc(iEnvirementalentries) = CleanEnvrionmentalMatrix(IndexMP, 4, StudyIndex)
                 PhosphateConc(iEnvirementalentries) = CleanEnvrionmentalMatrix(IndexMP, 5, StudyIndex)
             Next
-            ' The final hour repeats the last row that the loop reached.
-            Temperature(24 * AnzahlTage) = CleanEnvrionmentalMatrix(IndexMP, 1, StudyIndex)
-            Irradation(24 * AnzahlTage) = CleanEnvrionmentalMatrix(IndexMP, 2, StudyIndex)
-            NitrateConc(24 * AnzahlTage) = CleanEnvrionmentalMatrix(IndexMP, 4, StudyIndex)
-            PhosphateConc(24 * AnzahlTage) = CleanEnvrionmentalMatrix(IndexMP, 5, StudyIndex)
+            ' The final hour takes the last row.
+            Temperature(24 * AnzahlTage) = CleanEnvrionmentalMatrix(AnzahlMesspunkte - 1, 1, StudyIndex)
+            Irradation(24 * AnzahlTage) = CleanEnvrionmentalMatrix(AnzahlMesspunkte - 1, 2, StudyIndex)
+            NitrateConc(24 * AnzahlTage) = CleanEnvrionmentalMatrix(AnzahlMesspunkte - 1, 4, StudyIndex)
+            PhosphateConc(24 * AnzahlTage) = CleanEnvrionmentalMatrix(AnzahlMesspunkte - 1, 5, StudyIndex)
         End If
 
         'Schreiben der Startkonzentration in die Matrix KonzentrationsMatrix (0, Iteration)
@@ -196,9 +196,8 @@ Partial Public Class Test
 
         'Schreiben der Endkonzentration der ExpKonzentrationsMatrix in die Konzentrationsmatrix (24*AnzahlTage, Iteration)
         For iEndingconzentration = 0 To AnzahlKonzentrationen - 1
-            ' IndexMP is the value left over from the conditions step. When OptEnviroCheckBox is
-            ' checked it is still 0, so this step must stay after that block.
-            KonzentrationsMatrix(24 * AnzahlTage, iEndingconzentration) = CleanDataMatrix(IndexMP, 3 * iEndingconzentration + 1, StudyIndex)
+            ' The end concentration is taken from the last measurement row.
+            KonzentrationsMatrix(24 * AnzahlTage, iEndingconzentration) = CleanDataMatrix(AnzahlMesspunkte - 1, 3 * iEndingconzentration + 1, StudyIndex)
         Next
 
         'Lineare Interpolation der Konzentrationen in Tab[KonzentrationsMatrix(Punkte,Iteration), iStunden]
