@@ -501,9 +501,9 @@ Partial Public Class ValidationForm2
                 End If
 
                 ' For whole numbers this rounds up to a multiple of ten: 37 gives 40, 40 stays 40.
-                ' A fractional value rounds by the same formula: 40.5 gives 40. The log branch
+                ' A fractional value rounds up the same way: 40.5 gives 50. The log branch
                 ' below replaces this maximum.
-                CaliChart.ChartAreas(0).AxisY.Maximum = Floor((maxdata + 9) / 10) * 10
+                CaliChart.ChartAreas(0).AxisY.Maximum = Ceiling(maxdata / 10) * 10
 
                 CaliChart.Series.Add(New Windows.Forms.DataVisualization.Charting.Series("Exp" & i & "     " & KonzentrationsMatrix(0, i) & " (µg/L)")) ' Name und Start-Konzentration einfügen
                 CaliChart.Series(2 * i + 1).ChartType = DataVisualization.Charting.SeriesChartType.Point
@@ -604,15 +604,17 @@ Partial Public Class ValidationForm2
                 If max <= 0 Then
                     max = 1
                 End If
+                If (RadioButton2.Checked) Then max = MassperFrond * max
+                If (RadioButton3.Checked) Then max = AperBM * MassperFrond * max
 
                 ' A logarithmic axis cannot start at zero, so the automatic start at zero is
                 ' turned off.
                 CaliChart.ChartAreas(0).AxisY.IsStartedFromZero = False
 
                 Dim min1 As Double = 0
-                ' CInt rounds log10 to the nearest integer rather than down. 250 gives 10^2 = 100
-                ' and 400 gives 10^3 = 1000, while a minimum of 1 gives 1.
-                min1 = 10 ^ CInt(Math.Log(max) / Math.Log(10))
+                ' Floor rounds log10 down to an integer. 250 gives 10^2 = 100
+                ' and 400 gives 10^2 = 100, while a minimum of 1 gives 1.
+                min1 = 10 ^ Math.Floor(Math.Log(max) / Math.Log(10))
 
                 Dim max1 As Double = 0
                 CaliChart.ChartAreas(0).AxisY.Minimum = min1
