@@ -242,9 +242,9 @@ Partial Public Class ValidationForm2
         Call CalculatingStatistics()
 
 
-        ' The grid is filled for the study selected in the combo box, converted to the 1-based
-        ' study index. The header above uses the StudyIndex parameter.
-        Call DGVStatisticArray(StudyComboBox.SelectedIndex + 1)
+        ' The grid is filled for the 1-based StudyIndex parameter, the same study named in the
+        ' header above.
+        Call DGVStatisticArray(StudyIndex)
 
         Call DGVStatisticStudyArray()
 
