@@ -320,8 +320,9 @@ Public Class NeueCaliForm
 
 
         Application.DoEvents()
-        ' The counter is reset before the owner check, so each run counts its own evaluations.
-        zaehler = 0
+        ' The counter is reset before the owner check, so each run counts its own evaluations; a
+        ' click on Stop during a run leaves it.
+        If StartButton.Text <> "Stop" Then zaehler = 0
         If Owner Is Nothing Then
         Else
             Dim MessageIdentifier As Boolean = True
@@ -619,8 +620,8 @@ Public Class NeueCaliForm
             For i As Integer = 0 To Schritte
                 Temperature(i) = GrowthGrid(1, 4).Value
                 Irradation(i) = GrowthGrid(1, 7).Value
-                NitrateConc(i) = Math.Sqrt(CDbl(GrowthGrid(1, 10).Value) * KiP) 'Konzentration sind stoffmenge dividiert mit Volume
-                PhosphateConc(i) = Math.Sqrt(CDbl(GrowthGrid(1, 11).Value) * KiN)
+                NitrateConc(i) = Math.Sqrt(CDbl(GrowthGrid(1, 11).Value) * KiN) 'Konzentration sind stoffmenge dividiert mit Volume
+                PhosphateConc(i) = Math.Sqrt(CDbl(GrowthGrid(1, 10).Value) * KiP)
             Next i
         End If
 
@@ -659,7 +660,7 @@ Public Class NeueCaliForm
         For i As Integer = 1 To 24 * AnzahlTage - 1
             If i >= S2 Then
                 L += 1
-                S2 = JT(L)
+                S2 = JT(L + 1)
 
             End If
 
@@ -670,7 +671,7 @@ Public Class NeueCaliForm
             PhosphateConc(i) = EnvironExp(L, 5)
         Next i
 
-
+        L = AnzahlMesspunkte - 1
         Temperature(24 * AnzahlTage) = EnvironExp(L, 1)
         Irradation(24 * AnzahlTage) = EnvironExp(L, 2)
         NitrateConc(24 * AnzahlTage) = EnvironExp(L, 4)
@@ -800,7 +801,7 @@ Public Class NeueCaliForm
 
                 'PhotoFactor 4 Selbstbeschattung
 
-                If Density <= LimitDensity Then PhotoFactor(i, 4) = (LimitDensity - Biomass(i)) / LimitDensity Else PhotoFactor(i, 4) = 0
+                If Biomass(i) <= LimitDensity Then PhotoFactor(i, 4) = (LimitDensity - Biomass(i)) / LimitDensity Else PhotoFactor(i, 4) = 0
 
 
                 'PhotoFactor 5 Toxität 
@@ -909,7 +910,7 @@ Public Class NeueCaliForm
             For LPunkt As Integer = 1 To AnzahlMesspunkte - 1
                 If Messpunkte(LPunkt) - Messpunkte(LPunkt - 1) > 0 Then
                     For Konzentrationszaehler As Integer = 0 To AnzahlKonzentrationen - 1
-                        MKQ_Wert += 1 / ((AnzahlMesspunkte) - LineZaehler(Konzentrationszaehler)) * (ErgebnisMatrix(CInt(24 * Messpunkte(LPunkt)), Konzentrationszaehler) - AnzahlFrondsExp(LPunkt, Konzentrationszaehler)) ^ 2
+                        If AnzahlFrondsExp(LPunkt, Konzentrationszaehler) > 0 Then MKQ_Wert += 1 / ((AnzahlMesspunkte) - LineZaehler(Konzentrationszaehler)) * (ErgebnisMatrix(CInt(24 * Messpunkte(LPunkt)), Konzentrationszaehler) - AnzahlFrondsExp(LPunkt, Konzentrationszaehler)) ^ 2
                     Next
                 End If
             Next
@@ -926,7 +927,7 @@ Public Class NeueCaliForm
             For LPunkt As Integer = 1 To AnzahlMesspunkte - 1
                 If Messpunkte(LPunkt) - Messpunkte(LPunkt - 1) > 0 Then
                     For Konzentrationszaehler As Integer = 0 To AnzahlKonzentrationen - 1
-                        MKQ_Wert += Math.Sqrt(1 / ((AnzahlMesspunkte) - LineZaehler(Konzentrationszaehler)) * (ErgebnisMatrix(CInt(24 * Messpunkte(LPunkt)), Konzentrationszaehler) - AnzahlFrondsExp(LPunkt, Konzentrationszaehler)) ^ 2)
+                        If AnzahlFrondsExp(LPunkt, Konzentrationszaehler) > 0 Then MKQ_Wert += Math.Sqrt(1 / ((AnzahlMesspunkte) - LineZaehler(Konzentrationszaehler)) * (ErgebnisMatrix(CInt(24 * Messpunkte(LPunkt)), Konzentrationszaehler) - AnzahlFrondsExp(LPunkt, Konzentrationszaehler)) ^ 2)
                     Next
                 End If
             Next
@@ -941,7 +942,7 @@ Public Class NeueCaliForm
             For LPunkt As Integer = 1 To AnzahlMesspunkte - 1
                 If Messpunkte(LPunkt) - Messpunkte(LPunkt - 1) > 0 Then
                     For Konzentrationszaehler As Integer = 0 To AnzahlKonzentrationen - 1
-                        MKQ_Wert += Math.Abs(ErgebnisMatrix(CInt(24 * Messpunkte(LPunkt)), Konzentrationszaehler) - AnzahlFrondsExp(LPunkt, Konzentrationszaehler))
+                        If AnzahlFrondsExp(LPunkt, Konzentrationszaehler) > 0 Then MKQ_Wert += Math.Abs(ErgebnisMatrix(CInt(24 * Messpunkte(LPunkt)), Konzentrationszaehler) - AnzahlFrondsExp(LPunkt, Konzentrationszaehler))
                     Next
                 End If
             Next
@@ -956,7 +957,7 @@ Public Class NeueCaliForm
             For LPunkt As Integer = 1 To AnzahlMesspunkte - 1
                 If Messpunkte(LPunkt) - Messpunkte(LPunkt - 1) > 0 Then
                     For Konzentrationszaehler As Integer = 0 To AnzahlKonzentrationen - 1
-                        MKQ_Wert += 1 / ((AnzahlMesspunkte) - LineZaehler(Konzentrationszaehler)) * Math.Abs(ErgebnisMatrix(CInt(24 * Messpunkte(LPunkt)), Konzentrationszaehler) - AnzahlFrondsExp(LPunkt, Konzentrationszaehler))
+                        If AnzahlFrondsExp(LPunkt, Konzentrationszaehler) > 0 Then MKQ_Wert += 1 / ((AnzahlMesspunkte) - LineZaehler(Konzentrationszaehler)) * Math.Abs(ErgebnisMatrix(CInt(24 * Messpunkte(LPunkt)), Konzentrationszaehler) - AnzahlFrondsExp(LPunkt, Konzentrationszaehler))
                     Next
                 End If
             Next
@@ -1150,6 +1151,8 @@ Public Class NeueCaliForm
                 ' The Excel instance started above is closed whether reading succeeds or fails.
                 appXLS.Application.Quit()
             End Try
+        Else
+            appXLS.Application.Quit()
         End If
 
     End Sub
