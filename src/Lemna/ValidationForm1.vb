@@ -439,7 +439,7 @@ Public Class ValidationForm1
         For I = 24 To (24 * AnzahlTage) - 1
             If (Fix(I \ 24) >= Messtakt) Then
                 KonzentrationsZaehler += 1
-                Messtakt = Messpunkte(KonzentrationsZaehler)
+                Messtakt = Messpunkte(KonzentrationsZaehler + 1)
             End If
             For J = 0 To AnzahlKonzentrationen - 1
                 KonzentrationsMatrix(I, J) = KonzentrationsMatrixExp(KonzentrationsZaehler, J)
@@ -762,14 +762,18 @@ Public Class ValidationForm1
                 For j As Integer = 0 To (3 * AnzahlKonzentrationen)
                     ' Only the first column of each triplet is gap-filled. Values come from the
                     ' row before and the next filled row, with the times in column 0 passed to
-                    ' LINT. The row above a gap must hold a value. Gaps with no filled row below
-                    ' stay "-".
+                    ' LINT. Gaps with no filled row below stay "-".
                     If j Mod 3 = 1 Then
                         For i As Integer = 0 To AnzahlMesspunkte - 1
                             If (NeueCaliForm.ExpDataGrid.Item(j, i).Value = "-") Then
                                 Dim e As Integer = i + 1
                                 For y As Integer = e To AnzahlMesspunkte - 1
                                     If (NeueCaliForm.ExpDataGrid.Item(j, y).Value = "-") Then
+                                    ElseIf i = 0 Then
+                                        ' A blank first row takes the first measured value below it.
+                                        NeueCaliForm.ExpDataGrid.Item(j, 0).Value = NeueCaliForm.ExpDataGrid.Item(j, y).Value
+                                        y = AnzahlMesspunkte - 1
+                                        i = -1
                                     Else
 
                                         NeueCaliForm.ExpDataGrid.Item(j, i).Value = LINT({NeueCaliForm.ExpDataGrid.Item(0, i - 1).Value, NeueCaliForm.ExpDataGrid.Item(0, y).Value}, {NeueCaliForm.ExpDataGrid.Item(j, i - 1).Value, NeueCaliForm.ExpDataGrid.Item(j, y).Value}, NeueCaliForm.ExpDataGrid.Item(0, i).Value).ToString()
