@@ -220,7 +220,7 @@ Partial Public Class PredictionForm
 
             PhotoFactor(i, 3) = ((((PhosphateConc(i) ^ a_p) / ((PhosphateConc(i) ^ a_p) + Phosphorus ^ a_p)))) * KiP / (KiP + PhosphateConc(i))
 
-            If Density <= LimitDensity Then
+            If Biomass(i) <= LimitDensity Then
                 ' Crowding factor falls linearly from 1 at zero biomass to 0 at LimitDensity.
                 PhotoFactor(i, 4) = (LimitDensity - Biomass(i)) / LimitDensity
             Else
