@@ -76,6 +76,7 @@ Public Class CalibrationForm2
         ' and the columns of a data set shown before go too.
         myData3 = New DataTable
 
+        Try
         dbConn.Open()
         ' An existing table keeps the columns it was created with, while the SELECT lists columns
         ' for the current concentration count.
@@ -85,7 +86,9 @@ Public Class CalibrationForm2
         da3.Fill(myData3)
         ExperimentelleDataGrid.DataSource = myData3
         dbCmd.Dispose()
+        Finally
         dbConn.Close()
+        End Try
         ' A row count of 1 means the table is empty. It is then seeded with one empty row per
         ' point, e.g. 8 for 8 points (under Mono a row typed into the grid's new-entry row is lost).
         If ExperimentelleDataGrid.RowCount = 1 Then
@@ -380,7 +383,7 @@ Public Class CalibrationForm2
 
     Private Sub TKDataGrid_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles TKDataGrid.CellValueChanged
         Dim I As Integer
-        I = TKDataGrid.SelectedCells(0).RowIndex
+        I = e.RowIndex
 
         If I > 0 Then
 
@@ -1146,8 +1149,11 @@ Public Class CalibrationForm2
                 Button1.Enabled = True
             End If
 
-            ' Greys out the growth rows from 7 up to, but not including, the last one.
+            ' Greys out the growth rows from 7 up to, but not including, the last one, except
+            ' initial biomass, area, frond mass and the fresh-to-dry mass ratio, which the model
+            ' still uses.
             For I = 7 To GrowthGrid.RowCount - 2
+                If I >= 13 AndAlso I <= 16 Then Continue For
 
                 For j = 0 To 2
 
