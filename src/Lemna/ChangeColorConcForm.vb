@@ -22,6 +22,10 @@ Public Class ChangeColorConcForm
         End If
         ' The rows must exist before the cells below are filled; with no new-entry row each is a series.
         ConcColorDataGridView.AllowUserToAddRows = False
+        ' OK reads the colours back by row position, so a header click must not reorder the rows.
+        For Each col As DataGridViewColumn In ConcColorDataGridView.Columns
+            col.SortMode = DataGridViewColumnSortMode.NotSortable
+        Next
         ConcColorDataGridView.RowCount = NumofSeries
         For j = 0 To NumofSeries - 1
             ConcColorDataGridView.Item(0, j).Value = "Conc " & j.ToString
