@@ -442,7 +442,7 @@ Public Class BlendsForm
             If System.IO.File.Exists(dateiname) = False Then
                 MessageBox.Show("Datei " & dateiname & " existiert nicht")
             Else
-                Dim Stream = New System.IO.FileStream(dateiname, IO.FileMode.Open)
+                Dim Stream = New System.IO.FileStream(dateiname, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
                 Dim leser = New System.IO.StreamReader(Stream)
                 Dim index As Integer = -1
                 Dim s As String

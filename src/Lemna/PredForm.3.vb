@@ -478,7 +478,7 @@ Partial Public Class PredForm
         'Dialog schliessen aus Dateiauswahl,
         If FileName.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             dateiname = FileName.FileName
-            Dim datei As New IO.FileStream(dateiname, IO.FileMode.Open)
+            Dim datei As New IO.FileStream(dateiname, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
             Dim Reader As New IO.StreamReader(datei)
             Dim Zeile As String
             Dim Zeilennummer As Integer = -1
