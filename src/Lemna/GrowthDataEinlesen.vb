@@ -337,7 +337,7 @@ Public Class GrowthDataEinlesen
                 column.SortMode = DataGridViewColumnSortMode.NotSortable
             Next
 
-        Else
+        ElseIf GrowthDataBaseListBox.Items.Count > 0 Then
 
             ' A removal that leaves no selection ends up here, and set 0 is selected and shown
             ' again.
@@ -361,9 +361,9 @@ Public Class GrowthDataEinlesen
         '' nun die Indexposition bestimmen
         MeinIntId0 = Me.GrowthDataBaseListBox.SelectedIndex
 
-        ' Cancel and an empty entry both give an empty string, and that string is stored as the
-        ' new name.
+        ' Cancel and an empty entry both give an empty string, and the name stays.
         Dim newName As String = InputBox("Edit This Item", , "")
+        If newName = "" Then Exit Sub
         Me.GrowthDataBaseListBox.Items.RemoveAt(MeinIntId0)
         ' The new name goes back to the old position, so it still matches rowid MeinIntId0 + 1 and
         ' Value{MeinIntId0}.

@@ -28,6 +28,8 @@ Partial Public Class PredictionForm
                 m_dbConnection.Close()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+            Finally
+                m_dbConnection.Close()
             End Try
             Dim myDatatable As New DataTable
             ' For example, with three columns, index 2 gives 3 >= 3 and reads Value2, while index
@@ -48,6 +50,9 @@ Partial Public Class PredictionForm
                     m_dbConnection.Close()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
+                Finally
+                    m_dbConnection.Dispose()
                 End Try
             Else
                 Try
@@ -64,6 +69,9 @@ Partial Public Class PredictionForm
                     m_dbConnection.Close()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
+                    Exit Sub
+                Finally
+                    m_dbConnection.Dispose()
                 End Try
             End If
             mytable.Dispose()
@@ -92,7 +100,7 @@ Partial Public Class PredictionForm
             For Each column As DataGridViewColumn In GrowthDataBaseGrid.Columns
                 column.SortMode = DataGridViewColumnSortMode.NotSortable
             Next
-        Else
+        ElseIf GrowthDataBaseListBox.Items.Count > 0 Then
             ' With nothing selected, the first entry is selected, which raises this event again
             ' and loads set 0.
             GrowthDataBaseListBox.SelectedIndex = 0
@@ -106,9 +114,9 @@ Partial Public Class PredictionForm
         Dim SelItem As Object = GrowthDataBaseListBox.Items(OldIndex)
         Dim NewIndex As Integer = GrowthDataBaseListBox.Items.IndexOf(SelItem)
         Dim NewName As String
-        ' If the box is cancelled, InputBox returns an empty string, and that empty name is shown
-        ' and stored.
+        ' If the box is cancelled, InputBox returns an empty string, and the name stays.
         NewName = InputBox("Edit This Item")
+        If NewName = "" Then Exit Sub
         GrowthDataBaseListBox.Items.Remove(GrowthDataBaseListBox.SelectedItem)
         GrowthDataBaseListBox.Items.Insert(NewIndex, NewName)
 
@@ -179,6 +187,8 @@ Partial Public Class PredictionForm
             MsgBox("All changes saved.", MsgBoxStyle.OkOnly)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            m_dbConnection.Dispose()
         End Try
         myData.Dispose()
     End Sub
