@@ -467,6 +467,8 @@ Public Module ODE
             Next j
 
         Next k
+        ' The temperature-corrected permeability goes back to its stored value for the next run.
+        Permeability = stockpermeability
     End Sub
     ''' <summary>
     ''' Same model as GrowthModel2, but the state is kept in scalars, and results are recorded only
@@ -745,6 +747,8 @@ Public Module ODE
             Next j
 
         Next k
+        ' The temperature-corrected permeability goes back to its stored value for the next run.
+        Permeability = stockpermeability
 
     End Sub
     ''' <summary>
@@ -1164,6 +1168,8 @@ Public Module ODE
             Next j
 
         Next k
+        ' The temperature-corrected permeability goes back to its stored value for the next run.
+        Permeability = stockpermeability
 
     End Sub
     ''' <summary>
@@ -1392,6 +1398,10 @@ Public Module ODE
             Next j
 
         Next k
+        ' The temperature-corrected permeabilities go back to their stored values for the next run.
+        For i As Integer = 1 To AnzahlBlends
+            PermeabilityBlends(i) = PermeabilityBlendsFix(i)
+        Next
     End Sub
 #End Region
 
