@@ -48,13 +48,13 @@ Partial Public Class Test
             PasseDatenAn(stud)
             GrowthModel()
 
-            ' Counts, per concentration, the later time points that are negative or repeat the
+            ' Counts, per concentration, the later time points that are not positive or repeat the
             ' previous time. The array is created fresh for each study, and index 0 is never
             ' counted.
             Dim FehlKon(AnzahlKonzentrationen - 1) As Integer
             For stelle = 1 To AnzahlMesspunkte - 1
                 For konz = 0 To AnzahlKonzentrationen - 1
-                    If AnzahlFrondsExp(stelle, konz) < 0 Or Messpunkte(stelle) = Messpunkte(stelle - 1) Then FehlKon(konz) = FehlKon(konz) + 1
+                    If AnzahlFrondsExp(stelle, konz) <= 0 Or Messpunkte(stelle) = Messpunkte(stelle - 1) Then FehlKon(konz) = FehlKon(konz) + 1
                 Next
             Next
 

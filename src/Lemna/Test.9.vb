@@ -40,9 +40,9 @@ Partial Public Class Test
                     ' This counts, per concentration, the points that the sums below skip.
                     ' AnzahlMesspunkte minus this count is the number of points kept. Point 0 is
                     ' never counted, so that number is at least 1 and the divisions below stay
-                    ' finite. For example, 6 points with one negative count and one repeated time
+                    ' finite. For example, 6 points with one count that is not positive and one repeated time
                     ' give 1/4.
-                    If (AnzahlFrondsExp(leaf, conc) < 0 Or Messpunkte(leaf) = Messpunkte(leaf - 1)) Then
+                    If (AnzahlFrondsExp(leaf, conc) <= 0 Or Messpunkte(leaf) = Messpunkte(leaf - 1)) Then
                         Anzahlfehlend(conc) += 1
                     End If
                 Next
