@@ -494,11 +494,11 @@ Partial Public Class ValidationForm2
 
 
                 End If
-                ' For whole numbers this rounds up to the next multiple of ten: 123 gives
-                ' floor(13.2) * 10 = 130, and 120 stays 120. It is set on every pass of the loop,
+                ' This rounds up to the next multiple of ten: 123 gives 130, 120.5 gives 130 and 120
+                ' stays 120. It is set on every pass of the loop,
                 ' but a, c, m and n do not change inside the loop, so every pass writes the same
                 ' value.
-                CaliChart.ChartAreas(0).AxisY.Maximum = Math.Floor((HighestNumberofFronds + 9) / 10) * 10
+                CaliChart.ChartAreas(0).AxisY.Maximum = Math.Ceiling(HighestNumberofFronds / 10) * 10
 
                 CaliChart.Series.Add(New Series("Exp" & i & "     " & KonzentrationsMatrix(0, i) & " (µg/L)"))
                 CaliChart.Series(2 * i + 1).ChartType = DataVisualization.Charting.SeriesChartType.Point
@@ -593,6 +593,9 @@ Partial Public Class ValidationForm2
                 If ck <= 0 Then
                     ck = 1
                 End If
+                ' Scaled like the plotted values for biomass or area.
+                If RadioButton2.Checked Then ck = MassperFrond * ck
+                If RadioButton3.Checked Then ck = AperBM * MassperFrond * ck
 
                 ' Keeps automatic scaling from pulling the axis down to zero, which a log scale
                 ' cannot show.
