@@ -328,13 +328,13 @@ Public Class PredictionResultForm
                 Next
                 Minimum = 0
                 Minimum = ErgebnisMatrix(MinZeile, MinSpalte)
-                If Minimum < 0 Then
+                If Minimum <= 0 Then
                     Minimum = 1
                 End If
                 AchsenMinimum = 0
-                ' The exponent is rounded to the nearest integer: a minimum of 20 gives log10
-                ' 1.30, exponent 1, axis minimum 10.
-                AchsenMinimum = 10 ^ CInt(Math.Log(Minimum) / Math.Log(10))
+                ' The exponent is rounded down: a minimum of 40 gives log10 1.60, exponent 1, axis
+                ' minimum 10.
+                AchsenMinimum = 10 ^ Math.Floor(Math.Log(Minimum) / Math.Log(10))
                 PredictionChart.ChartAreas(0).AxisY.Minimum = AchsenMinimum
                 PredictionChart.ChartAreas(0).AxisY.LogarithmBase = 10
                 PredictionChart.ChartAreas(0).AxisY.IsMarginVisible = True
