@@ -59,6 +59,7 @@ Partial Public Class CalibrationResultForm
                 Dim GridBild As New Bitmap(Breite, Laenge)
                 StatistikDataGrid.DrawToBitmap(GridBild, New Rectangle(0, 0, Breite, Laenge))
                 e.Graphics.DrawImage(GridBild, 0, 0)
+                GridBild.Dispose()
             End With
         End If
 
@@ -79,6 +80,7 @@ Partial Public Class CalibrationResultForm
                 iOffset += 1
                 Y += lineheight
             Loop
+            sBrush.Dispose()
 
             ' See if more pages are needed.
             If iOffset < iArraySize Then e.HasMorePages = True
