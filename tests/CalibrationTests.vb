@@ -84,9 +84,13 @@ Public Class CalibrationTests
     Public Sub CancelReturnsToCalibrationAndClosingItToTheStartForm()
         Dim t = OpenCalibration()
         AddStudies(t, "StudyA.xlsx")
+        ' A brace in the study name is plain text in the report.
+        t.StudyNameListView.Items(0).Text = "S-{A}"
         t.StartButton.PerformClick()
         Dim r = My.MyProject.Forms.CalibrationResultForm
         Assert.True(r.Visible And Not t.Visible And Not My.MyProject.Forms.Infoscreen.Visible)
+        Assert.Equal("S-{A}" & vbTab & "Static test, 7 d", r.StudyNameTextBox.Text)
+        Assert.Contains("S-{A}", r.ReportRTB.Text)
         r.CancelButton3.PerformClick()
         Assert.True(t.Visible)
         Assert.True(r.IsDisposed)
@@ -604,6 +608,26 @@ Public Class CalibrationTests
         leastSquares = Objective(t, 0, x)
         Assert.Equal(40, Module1.AnzahlUsedExpData)
         Assert.Equal(20 * Math.Log(leastSquares), Objective(t, 7, x), 9)
+        t.Close()
+    End Sub
+
+    <Fact>
+    Public Sub StudyDataAreCleanedAndTakenOverHourByHour()
+        Dim t = OpenCalibration()
+        AddStudies(t, "StudyA.xlsx")
+        ' An empty first frond count of the 10 µg/L treatment takes the next measured one (day 3).
+        Dim matrix = Function(name As String) DirectCast(GetType(Test).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(t), Double(,,))
+        matrix("DataMatrix")(0, 5, 1) = -999
+        t.ParameterWerteEinlesen()
+        t.DatenBereinigen()
+        Assert.Equal(39.0, matrix("CleanDataMatrix")(0, 5, 1))
+        ' Temperatures of days 0, 3, 5, 7: 23.6, 24.1, 24.0, 24.3, each from its own day on.
+        t.PasseDatenAn(1)
+        Assert.Equal({23.6, 24.1, 24.1, 24.0, 24.3}, {0, 72, 119, 120, 168}.Select(Function(h) Module1.Temperature(h)))
+        ' Optimal environment: nitrate from the nitrogen row (0.05), phosphate from the phosphorus row (0.01).
+        t.OptEnviroCheckBox.Checked = True
+        t.PasseDatenAn(1)
+        Assert.Equal({5.0, 1.0}, {Math.Round(Module1.NitrateConc(0), 9), Math.Round(Module1.PhosphateConc(0), 9)})
         t.Close()
     End Sub
 

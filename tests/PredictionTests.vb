@@ -197,6 +197,8 @@ Public Class PredictionTests
         p.DaysComboBox.SelectedItem = 7
         p.StartButton.PerformClick()
         Dim cold = Module1.intConcMatrix(168, 1)
+        ' The run leaves the permeability as typed, for the safety-margin runs that follow it.
+        Assert.Equal(CDbl(p.TKDataGrid.Item(1, 1).Value), Module1.Permeability)
         Assert.Equal({0.0, 300, 0.001}, {Module1.Interpolation, Module1.Molweight, Module1.DeltaDeviationODE})
         Dim text = Report(p, False)
         Assert.Contains("linear interpolated", text)
