@@ -76,6 +76,7 @@ Public Class CalibrationForm2
         ' and the columns of a data set shown before go too.
         myData3 = New DataTable
 
+        Try
         dbConn.Open()
         ' An existing table keeps the columns it was created with, while the SELECT lists columns
         ' for the current concentration count.
@@ -85,7 +86,9 @@ Public Class CalibrationForm2
         da3.Fill(myData3)
         ExperimentelleDataGrid.DataSource = myData3
         dbCmd.Dispose()
+        Finally
         dbConn.Close()
+        End Try
         ' A row count of 1 means the table is empty. It is then seeded with one empty row per
         ' point, e.g. 8 for 8 points (under Mono a row typed into the grid's new-entry row is lost).
         If ExperimentelleDataGrid.RowCount = 1 Then
@@ -104,7 +107,7 @@ Public Class CalibrationForm2
             da21.SelectCommand = dacmd
             da21.Fill(myData3)
             ExperimentelleDataGrid.DataSource = myData3
-            dbCmd.Dispose()
+            dacmd.Dispose()
             dbConn.Close()
         End If
         Dim rowNumber As Integer = 1
@@ -380,7 +383,7 @@ Public Class CalibrationForm2
 
     Private Sub TKDataGrid_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles TKDataGrid.CellValueChanged
         Dim I As Integer
-        I = TKDataGrid.SelectedCells(0).RowIndex
+        I = e.RowIndex
 
         If I > 0 Then
 
@@ -702,7 +705,7 @@ Public Class CalibrationForm2
 
             If einschub >= timedays Then
                 u += 1
-                timedays = Messpunkte(u)
+                timedays = Messpunkte(u + 1)
             End If
 
             For i = 0 To AnzahlKonzentrationen - 1
@@ -797,19 +800,17 @@ Public Class CalibrationForm2
                 End If
 
 
+                ' Irradiation links einlesen
+                PhotoFactor(i, 1) = (Intercept * Irradation(i) + Slope)
                 If PhotoFactor(i, 1) > 1 Then
                     PhotoFactor(i, 1) = 1
-                Else
-                    ' Irradiation links einlesen
-                    PhotoFactor(i, 1) = (Intercept * Irradation(i) + Slope)
-
                 End If
                 ' Nitrate
                 PhotoFactor(i, 2) = (((NitrateConc(i) ^ a_N) / ((NitrateConc(i) ^ a_N) + (Nitrogen ^ a_N))) * KiN / (KiN + NitrateConc(i)))
                 ' Phosphate
                 PhotoFactor(i, 3) = (((PhosphateConc(i) ^ a_p) / ((PhosphateConc(i) ^ a_p) + (Phosphorus ^ a_p))) * KiP / (KiP + PhosphateConc(i)))
                 ' Biomass
-                If Density <= LimitDensity Then
+                If Biomass(i) <= LimitDensity Then
                     ' Limits growth linearly. The factor is 1 at zero biomass and 0 when the
                     ' biomass equals LimitDensity.
                     PhotoFactor(i, 4) = (LimitDensity - Biomass(i)) / LimitDensity
@@ -1076,6 +1077,7 @@ Public Class CalibrationForm2
                             Zeilenstrings(j) = strings(j - clickedColumn)
                         End If
                     Next
+                    myData3.Rows.Add(Zeilenstrings)
                 End If
 
 
@@ -1086,6 +1088,8 @@ Public Class CalibrationForm2
             ' Display error message
             MessageBox.Show("The data you pasted is in the wrong format for the cell")
 
+        Finally
+            Me.ExperimentelleDataGrid.AllowUserToAddRows = True
         End Try
 
     End Sub
@@ -1145,8 +1149,11 @@ Public Class CalibrationForm2
                 Button1.Enabled = True
             End If
 
-            ' Greys out the growth rows from 7 up to, but not including, the last one.
+            ' Greys out the growth rows from 7 up to, but not including, the last one, except
+            ' initial biomass, area, frond mass and the fresh-to-dry mass ratio, which the model
+            ' still uses.
             For I = 7 To GrowthGrid.RowCount - 2
+                If I >= 13 AndAlso I <= 16 Then Continue For
 
                 For j = 0 To 2
 

@@ -22,6 +22,10 @@ Public Class ChangeColorConcForm
         End If
         ' The rows must exist before the cells below are filled; with no new-entry row each is a series.
         ConcColorDataGridView.AllowUserToAddRows = False
+        ' OK reads the colours back by row position, so a header click must not reorder the rows.
+        For Each col As DataGridViewColumn In ConcColorDataGridView.Columns
+            col.SortMode = DataGridViewColumnSortMode.NotSortable
+        Next
         ConcColorDataGridView.RowCount = NumofSeries
         For j = 0 To NumofSeries - 1
             ConcColorDataGridView.Item(0, j).Value = "Conc " & j.ToString
@@ -31,6 +35,8 @@ Public Class ChangeColorConcForm
 
     End Sub
     Private Sub ConcColorDataGridView_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ConcColorDataGridView.CellContentClick
+        ' The label column does not open the color dialog.
+        If e.ColumnIndex = 0 Then Exit Sub
         ' Any result other than Cancel accepts the picked color.
         If ColorDialog1.ShowDialog <> Windows.Forms.DialogResult.Cancel Then
             ConcColorDataGridView.Item(2, ConcColorDataGridView.CurrentRow.Index).Style.BackColor = ColorDialog1.Color
