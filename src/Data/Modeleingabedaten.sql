@@ -145,7 +145,7 @@ INSERT INTO TKTDDatenbank (Substance, k_pw, P, Emax, EC50int, b, kmet, kstar, kd
     ('Sample substance A (photosynthesis inhibitor type)', 3.5, 0.04,  1,    40,  2,   0, 1, 0.5, 'Illustrative sample values, not from a study'),
     ('Sample substance B (ALS inhibitor type)',            0.8, 0.009, 0.95, 0.5, 1.2, 0, 1, 0.3, 'Illustrative sample values, not from a study');
 
--- Backup used by "Restore" in PredictionForm.7.vb (INSERT INTO TKTDDatenbank SELECT * FROM ...),
+-- Backup used by "Restore" in PredictionForm.LoadAndDatabase.vb (INSERT INTO TKTDDatenbank SELECT * FROM ...),
 -- so it has the same columns in the same order.
 CREATE TABLE TKTDDatenbank_Sicherung (
     Substance TEXT,
