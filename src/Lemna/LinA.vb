@@ -6,19 +6,19 @@ Imports Microsoft.SolverFoundation.Solvers
 Namespace Lemna
 Public Class LinA
     ''' <summary>
-    ''' Deletes a Entry from VectorLength with VectorLength > 1 and returns the changed Vector with VectorLength - 1
+    ''' Deletes a Entry from a Vector whose last index is LastIndex > 0 and returns the changed Vector with last index LastIndex - 1
     ''' </summary>
     ''' <param name="Vector">Vector which to delete the entry from.</param>
-    ''' <param name="VectorLength">Length of the Vector.</param>
+    ''' <param name="LastIndex">Last index of the Vector.</param>
     ''' <param name="VectorIndex">Index of the Vector Entry which should be deleted.</param>
     ''' <returns></returns>
-    Public Function DeleteEntry(Vector() As Double, VectorLength As Integer, VectorIndex As Integer) As Double()
-        Dim NewVector(VectorLength - 1) As Double           ' NewVector of VectorLenth - 1 defined
+    Public Function DeleteEntry(Vector() As Double, LastIndex As Integer, VectorIndex As Integer) As Double()
+        Dim NewVector(LastIndex - 1) As Double           ' NewVector with last index LastIndex - 1 defined
         For i As Integer = 0 To VectorIndex - 1             ' for-loop for values before IndexVector
             NewVector(i) = Vector(i)
         Next
 
-        For i As Integer = VectorIndex To VectorLength - 1      ' for-loop for values after IndexVector
+        For i As Integer = VectorIndex To LastIndex - 1      ' for-loop for values after IndexVector
             NewVector(i) = Vector(i + 1)
         Next
         Return NewVector
