@@ -65,8 +65,6 @@ Public Class CalibrationForm1
             ' skipped.
             da.Fill(myData2)
             ExperimentalDataGrid.DataSource = myData2
-            cmd.Dispose()
-            conn.Close()
         Catch ex As Exception
             MsgBox(ex.ToString) ' catch problems here
             Return

@@ -42,7 +42,6 @@ Partial Public Class PredForm
             cmd = New SQLiteCommand("SELECT Names FROM GrowthDatenbank_Names", myConnection)
             SQLdataAdapter.SelectCommand = cmd
             SQLdataAdapter.Fill(myData)
-            myConnection.Close()
 
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -105,7 +104,6 @@ Partial Public Class PredForm
             GrowthGridBindingSource.DataSource = GrowthGridDataTable
             GrowthGrid.DataSource = GrowthGridBindingSource
             cmd.Dispose()
-            myConnection.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
@@ -130,7 +128,6 @@ Partial Public Class PredForm
             TKDataGridBindingSource.DataSource = TKDataGridTable
             TKDataGrid.DataSource = TKDataGridBindingSource
             cmd.Dispose()
-            myConnection.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
@@ -148,7 +145,6 @@ Partial Public Class PredForm
             TKDataGridTableAdapter2.SelectCommand = cmd
             TKDataGridTableAdapter2.Fill(TKDataGridTable2)
             TKDataGridBindingSource2.DataSource = TKDataGridTable2
-            myConnection.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally

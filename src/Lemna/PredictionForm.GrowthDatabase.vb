@@ -25,7 +25,6 @@ Partial Public Class PredictionForm
                 mydataadapter.SelectCommand = command
                 mydataadapter.Fill(mytable)
                 command.Dispose()
-                m_dbConnection.Close()
             Catch ex As Exception
                 MsgBox(ex.ToString)
             Finally
@@ -47,7 +46,6 @@ Partial Public Class PredictionForm
                     mydataadapter.Fill(myDatatable)
                     GrowthDataBaseBindingSource.DataSource = myDatatable
                     command.Dispose()
-                    m_dbConnection.Close()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
                     Exit Sub
@@ -66,7 +64,6 @@ Partial Public Class PredictionForm
                     mydataadapter.Fill(myDatatable)
                     GrowthDataBaseBindingSource.DataSource = myDatatable
                     command.Dispose()
-                    m_dbConnection.Close()
                 Catch ex As Exception
                     MsgBox(ex.ToString)
                     Exit Sub

@@ -41,7 +41,6 @@ Partial Public Class PredictionForm
             da.SelectCommand = Command
             da.Fill(myData)
 
-            myConnection.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
@@ -421,7 +420,6 @@ Partial Public Class PredictionForm
         TK.DataSource = myData
         DataGridView1.DataSource = TK
         Command.Dispose()
-        myConnection.Close()
         Finally
             myConnection.Dispose()
         End Try

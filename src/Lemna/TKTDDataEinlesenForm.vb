@@ -77,7 +77,6 @@ Public Class TKTDDataEinlesenForm
         Next
 
         myCommand.Dispose()
-        myConnection.Close()
 
         'DATENARMATUR des Listview einrichten
         ParametersListView.Columns(0).Text = "Data set"

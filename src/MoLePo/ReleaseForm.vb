@@ -36,9 +36,6 @@ Public Class ReleaseForm
             MyCommand = New SQLiteCommand("SELECT Date, Version, Note FROM Version", MyConnection)
             da.SelectCommand = MyCommand
             da.Fill(DT)
-            MyCommand.Dispose()
-            MyConnection.Close()
-            MyConnection.Dispose()
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
