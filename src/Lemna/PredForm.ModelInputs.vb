@@ -483,8 +483,10 @@ Partial Public Class PredForm
             Dim Zeile As String
             Dim Zeilennummer As Integer = -1
             Do While Not Reader.Peek = -1
-                Zeilennummer = Zeilennummer + 1
                 Zeile = Reader.ReadLine()
+                ' A line without a tab, such as a blank last line, holds no pair and is skipped.
+                If InStr(1, Zeile, vbTab) = 0 Then Continue Do
+                Zeilennummer = Zeilennummer + 1
                 'Einlesen der Zahl von time_Vektor in einen Array
                 time(Zeilennummer) = zahl(Trim(Mid(Zeile, 1, InStr(1, Zeile, vbTab) - 1)))
                 Zeile = Mid(Zeile, (InStr(1, Zeile, vbTab) + 1), 1000)

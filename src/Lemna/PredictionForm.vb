@@ -106,9 +106,11 @@ Partial Public Class PredictionForm
             '************************************
             i = -1                          'i-counts also from 0 on
             While sr.Peek <> -1
-                i = i + 1
                 strZeile = sr.ReadLine()
-                ' Each line must hold a tab. The time is the trimmed text before the first tab.
+                ' A line without a tab, such as a blank last line, holds no pair and is skipped.
+                If InStr(1, strZeile, vbTab) = 0 Then Continue While
+                i = i + 1
+                ' The time is the trimmed text before the first tab.
                 time(i) = zahl(Trim(Mid(strZeile, 1, InStr(1, strZeile, vbTab) - 1)))
                 ' Everything after the first tab, up to 1000 characters, is kept as the
                 ' measurement text.

@@ -42,10 +42,11 @@ Partial Public Class PredictionForm
             Try
             i = -1
             Do While datei.Peek <> -1
-                i += 1
                 zeile = datei.ReadLine
-                ' Each line must contain a tab. The trimmed text before the first tab becomes the
-                ' time value.
+                ' A line without a tab, such as a blank last line, holds no pair and is skipped.
+                If InStr(1, zeile, vbTab) = 0 Then Continue Do
+                i += 1
+                ' The trimmed text before the first tab becomes the time value.
                 time(i) = zahl((Trim(Mid(zeile, 1, InStr(1, zeile, vbTab) - 1))))
                 ' The measured value is everything after the first tab, up to 1000 characters.
                 s = Mid(zeile, InStr(1, zeile, vbTab) + 1, 1000)
