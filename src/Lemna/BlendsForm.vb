@@ -388,6 +388,8 @@ Public Class BlendsForm
     Private Sub ChooseInputFileButton1_Click(sender As Object, e As EventArgs) Handles ChooseInputFileButton1.Click, ChooseInputFileButton2.Click
 
         txtDateiInput()
+        ' A cancelled dialog reads no file, so the substance keeps its typed concentration.
+        If System.IO.File.Exists(dateiname) = False Then Exit Sub
         ' This marks the substance on the selected tab (1-based) as file-driven, so
         ' Parametereinlesen keeps these hourly values instead of overwriting them with a constant.
         extCvariable(TabControl1.SelectedIndex + 1) = True
@@ -447,9 +449,11 @@ Public Class BlendsForm
                 Dim index As Integer = -1
                 Dim s As String
                 Do While leser.Peek <> -1
-                    index = index + 1
                     'Text aus einer Text-Datei auslesen
                     s = leser.ReadLine()
+                    ' A line without a tab, such as a blank last line, holds no pair and is skipped.
+                    If InStr(1, s, vbTab) = 0 Then Continue Do
+                    index = index + 1
                     'den ersten Eintrag umwandeln
                     time(index) = zahl(Trim(Mid(s, 1, InStr(1, s, vbTab) - 1)))
                     'den zweiten Eintrag umwandeln
