@@ -85,8 +85,12 @@ Public Class FormateAxisForm
             ' Row i holds the value for label i, so index 0 to 2 is X (min, max, interval) and 3
             ' to 5 is Y.
             For i As Integer = 0 To 5
-                ' Non-numeric text makes CDbl throw, and the parse follows the current culture's
-                ' decimal separator.
+                ' Non-numeric text is rejected and the axes stay as they are. The parse follows the
+                ' current culture's decimal separator.
+                If Not IsNumeric(DGV(1, i).Value) Then
+                    MsgBox(DGV(0, i).Value & ": please enter a number.")
+                    Exit Sub
+                End If
                 Format(i) = CDbl(DGV(1, i).Value)
             Next
 

@@ -14,6 +14,8 @@ Public Class KpwCalculator
         If LogKowTextBox.Text = "" Then
             LogKowTextBox.Text = 0
         End If
+        ' Text that is not yet a number, such as a lone minus sign, waits for the next keystroke.
+        If Not IsNumeric(LogKowTextBox.Text) Then Exit Sub
 
         ' kpwcal True means LogKowTextBox holds a LogKow and Kp:w is computed; False means the
         ' labels are swapped, so that box holds a Kp:w and the LogKow result goes into KpwTextBox.
