@@ -439,7 +439,7 @@ Public Class GrowthDataEinlesen
             For Loe As Integer = 0 To GrowthDataBaseGrid.RowCount - 1 Step 1
                 ' Values are bound as text. The DOUBLE column gives them numeric affinity in
                 ' SQLite, so numeric text is stored as a number.
-                sqlCom.Parameters.AddWithValue("@Value" + Loe.ToString, GrowthDataBaseGrid.Item(2, Loe).Value.ToString)
+                sqlCom.Parameters.AddWithValue("@Value" + Loe.ToString, GrowthDataBaseGrid.Item(2, Loe).Value)
             Next
             sqlDataAdapt.SelectCommand = sqlCom
             sqlDataAdapt.Fill(myData)

@@ -107,14 +107,14 @@ Partial Public Class PredictionForm
     Private Sub EditButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditButton.Click
         ' OldIndex and NewIndex are the same position, so the renamed item goes back where the old
         ' one was.
-        Dim OldIndex As Integer = GrowthDataBaseListBox.Items.IndexOf(GrowthDataBaseListBox.SelectedItem)
+        Dim OldIndex As Integer = GrowthDataBaseListBox.SelectedIndex
         Dim SelItem As Object = GrowthDataBaseListBox.Items(OldIndex)
-        Dim NewIndex As Integer = GrowthDataBaseListBox.Items.IndexOf(SelItem)
+        Dim NewIndex As Integer = OldIndex
         Dim NewName As String
         ' If the box is cancelled, InputBox returns an empty string, and the name stays.
         NewName = InputBox("Edit This Item")
         If NewName = "" Then Exit Sub
-        GrowthDataBaseListBox.Items.Remove(GrowthDataBaseListBox.SelectedItem)
+        GrowthDataBaseListBox.Items.RemoveAt(OldIndex)
         GrowthDataBaseListBox.Items.Insert(NewIndex, NewName)
 
         Dim SelItem2 As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
@@ -153,14 +153,14 @@ Partial Public Class PredictionForm
     Private Sub SaveDataButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDataButton.Click
         Dim query As String
         query = ""
-        Dim values As New List(Of String)
+        Dim values As New List(Of Object)
         ' One UPDATE per grid row is built into a single batch, with parameters @Value0, @Value1
         ' and so on matching values(i).
         For i As Integer = 0 To GrowthDataBaseGrid.RowCount - 1
             query = query & "UPDATE GrowthDatenbank SET Value" & (GrowthDataBaseListBox.SelectedIndex).ToString & " = @Value" & i.ToString & " WHERE rowid = " & (i + 1).ToString & ";"
-            ' Values are passed as text. SQLite's numeric affinity stores numeric-looking text in
-            ' the DOUBLE column as a number.
-            values.Add(GrowthDataBaseGrid.Item(2, i).Value.ToString)
+            ' Values are passed as the grid holds them, so a Double is stored as a number whatever
+            ' the culture's decimal separator.
+            values.Add(GrowthDataBaseGrid.Item(2, i).Value)
         Next
         Dim cmd As SQLiteCommand
         Dim SelItem2 As String = Path.GetDirectoryName(Application.ExecutablePath) & "/Data/Modeleingabedaten.sqlite"
