@@ -813,9 +813,9 @@ Public Class SensitivityForm
             If Owner Is My.Forms.m_ValidationForm2 Then
 
 
-                ' Indexed by run number, so these hold runs 1 to 10000.
-                Dim Kumulativmatrix(10000) As Double
-                Dim Kumulativ2(10000) As Double
+                ' Indexed by run number, so these hold runs 1 to AnzahlSimulationen.
+                Dim Kumulativmatrix(AnzahlSimulationen) As Double
+                Dim Kumulativ2(AnzahlSimulationen) As Double
                 Test.ObjCheckedListBox.SetItemChecked(0, True)
 
                 sb.Append("Scn" & vbTab)
@@ -862,7 +862,7 @@ Public Class SensitivityForm
                 Dim zufallsrechnung(100) As Double
                 Dim zufallsrechnung2(100) As Double
 
-                Dim Kumulativ3(10000) As Double
+                Dim Kumulativ3(AnzahlSimulationen) As Double
                 ' Minuslog-Likelihood-Funktion von dem Erweiterungsterm von Minimum objective function value bei allen Simulationen
                 For LaufindexSimulation = 1 To AnzahlSimulationen
                     ' Difference to the best run, so the best run gives 0 and all others are at
@@ -937,10 +937,10 @@ Public Class SensitivityForm
                 Dim RAusFix As Integer = 0
                 sb.AppendLine("Fix:" & vbTab & Zufallsvariablen)
 
-                ' The last row with Fix checked wins, and 0 is used if none is checked. That row
-                ' is the profiled parameter.
+                ' The last row with Fix unchecked, the sampled one, wins, and 0 is used if all are
+                ' fixed. That row is the profiled parameter.
                 For r = 0 To TKDataGrid.RowCount - 1
-                    If TKDataGrid.Item(4, r).Value = True Then RAusFix = r
+                    If TKDataGrid.Item(4, r).Value = False Then RAusFix = r
                 Next
 
                 sb.Append("Scn" & vbTab)
@@ -1023,7 +1023,7 @@ Public Class SensitivityForm
 
                 ' Profile Likelihood Rechnung
                 For LaufindexSimulation = 1 To AnzahlSimulationen
-                    Objfun(LaufindexSimulation) = 2 * (Objfun_01 - Daten2(1, LaufindexSimulation))
+                    Objfun(LaufindexSimulation) = 2 * (Daten2(1, LaufindexSimulation) - Objfun_01)
                 Next
 
                 Dim Chiquantil As Double
