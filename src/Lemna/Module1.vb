@@ -412,14 +412,14 @@ Module Module1
         ' observations.
         sum += 1 / (AnzahlMesspunkte - zaehler(j)) * AnzahlFrondsExp(0, j)
         For y = 1 To AnzahlMesspunkte - 1
-            If AnzahlFrondsExp(y, j) < 0 Or Messpunkte(y) - Messpunkte(y - 1) > 0 Then
+            If AnzahlFrondsExp(y, j) >= 0 And Messpunkte(y) - Messpunkte(y - 1) > 0 Then
                 sum += 1 / (AnzahlMesspunkte - zaehler(j)) * AnzahlFrondsExp(y, j)
             End If
         Next y
         sum_short = 0
         sum_short += (AnzahlFrondsExp(0, j) - sum) ^ 2
         For i = 1 To AnzahlMesspunkte - 1
-            If AnzahlFrondsExp(i, j) < 0 Or Messpunkte(i) - Messpunkte(i - 1) > 0 Then
+            If AnzahlFrondsExp(i, j) >= 0 And Messpunkte(i) - Messpunkte(i - 1) > 0 Then
                 sum_short += (AnzahlFrondsExp(i, j) - sum) ^ 2
             End If
         Next i

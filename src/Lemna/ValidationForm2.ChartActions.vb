@@ -228,9 +228,9 @@ Partial Public Class ValidationForm2
         t = 1 / (1 + p * Math.Abs(x))
         ' In Visual Basic ^ binds tighter than unary minus, so -x ^ 2 is -(x squared). res
         ' approximates the complementary error function of |x|.
-        res = t * Exp(-x ^ 2 - 1.26551223 + 1.02368 * t + 0.37409196 * t ^ 2 + 0.09678418 * t ^ 3 - _
+        res = t * Exp(-x ^ 2 - 1.26551223 + 1.00002368 * t + 0.37409196 * t ^ 2 + 0.09678418 * t ^ 3 - _
                       0.18628806 * t ^ 4 + 0.27886807 * t ^ 5 - 1.13520398 * t ^ 6 + _
-                      1.48851587 * t ^ 7 - 0.82215223 * t ^ 8 + 0.1787277 * t ^ 9)
+                      1.48851587 * t ^ 7 - 0.82215223 * t ^ 8 + 0.17087277 * t ^ 9)
 
         ' The error function is odd, so for negative x the result is -(1 - res) = res - 1. Results
         ' stay between -1 and 1.
