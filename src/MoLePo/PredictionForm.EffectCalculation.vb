@@ -14,7 +14,12 @@ Partial Public Class PredictionForm
         Dim m As Integer
         Dim TempArrheniusParameter As Double
         Dim TempEffect As Double
+        Dim PermeabilityBasis(AnzahlBlends) As Double
         'Für das TKTD-Modell
+
+        For j = 1 To AnzahlBlends
+            PermeabilityBasis(j) = PermeabilityBlends(j)
+        Next
 
         i = 0
         ' The loop writes t(Schritte + 1), so t needs Schritte + 2 entries. The external
@@ -122,9 +127,8 @@ Partial Public Class PredictionForm
                     TempArrheniusParameter = ((0.307 * Molweight) / 1.4) + 95
                     TempEffect = Exp((10 * TempArrheniusParameter) / 0.008314 / 90000)
                     For j = 1 To AnzahlBlends
-                        ' This changes PermeabilityBlends in place at every step, so the factors
-                        ' multiply across steps and concentrations. At 20 degrees the factor is 1.
-                        PermeabilityBlends(j) = PermeabilityBlends(j) * TempEffect ^ ((Temperature(i) - 20) / 10)
+                        ' Each step scales the base value kept above. At 20 degrees the factor is 1.
+                        PermeabilityBlends(j) = PermeabilityBasis(j) * TempEffect ^ ((Temperature(i) - 20) / 10)
                     Next
                 End If
 
@@ -149,6 +153,10 @@ Partial Public Class PredictionForm
                 intConcMatrix(i, m) = intConc(i)
                 ErgebnisMatrix(i, m) = NumberFrondsPredicted(i)
             Next
+        Next
+
+        For j = 1 To AnzahlBlends
+            PermeabilityBlends(j) = PermeabilityBasis(j)
         Next
     End Sub
 

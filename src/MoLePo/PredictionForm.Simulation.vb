@@ -125,7 +125,8 @@ Partial Public Class PredictionForm
             ' Schritt intervals give Schritt + 1 concentrations. For example, Schritt 8 gives 9.
             AnzahlKonzentrationen = CInt((Schritt + 1))
 
-            ReDim FaktorVektor(AnzahlKonzentrationen)
+            ' At least up to index 9, which the fixed factors below fill.
+            ReDim FaktorVektor(Math.Max(AnzahlKonzentrationen, 9))
             FaktorVektor(1) = 1
 
             If ScaleComboBox.SelectedIndex = 1 Then
@@ -145,9 +146,8 @@ Partial Public Class PredictionForm
                 Next h
             End If
 
-            ' These fixed factors replace the values computed above for indices 0 to 9, so
-            ' FaktorVektor must reach index 9, which needs Schritt of at least 8. Each factor is
-            ' about 1.78 times the previous one, giving four steps per decade from 1 to 100.
+            ' These fixed factors replace the values computed above for indices 0 to 9. Each factor
+            ' is about 1.78 times the previous one, giving four steps per decade from 1 to 100.
             FaktorVektor(0) = 0
             FaktorVektor(1) = 1
             FaktorVektor(2) = 1.78
