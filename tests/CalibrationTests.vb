@@ -170,6 +170,8 @@ Public Class CalibrationTests
         ' log Kow 3: Kp:w = 10^(0.73*3 - 1.37) + 0.71 = 7.317, P = 0.0061*e^(0.7492*3) = 0.0577.
         t.KpwButton.PerformClick()
         Dim calc = My.MyProject.Forms.KpwCalculator
+        ' A minus sign typed first waits for its number.
+        calc.LogKowTextBox.Text = "-"
         calc.LogKowTextBox.Text = "3"
         Assert.Equal(7.317, CDbl(calc.KpwTextBox.Text), 3)
         Assert.Equal(0.0577, CDbl(calc.PTextBox.Text), 4)

@@ -129,6 +129,20 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub SavedValuesAreNumbersUnderADecimalComma()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim g = OpenGrowthFromTest()
+            g.GrowthDataBaseGrid.Item(2, 0).Value = 0.33
+            g.SaveDataButton.PerformClick()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal({"real|0.33"}, Query("SELECT typeof(Value0), Value0 FROM GrowthDatenbank WHERE rowid = 1"))
+    End Sub
+
+    <Fact>
     Public Sub RestoreGivesBackTheBackup()
         Dim g = OpenGrowthFromTest()
         g.AddButton.PerformClick()

@@ -445,6 +445,10 @@ Public Class PredictionTests
         axes.FormatDataGridView.Item(1, 1).Value = "5"
         axes.OKButton.PerformClick()
         Assert.Equal(5, r.PredictionChart.ChartAreas(0).AxisX.Maximum)
+        ' Text that is no number is refused and the axes stay.
+        axes.FormatDataGridView.Item(1, 1).Value = "six"
+        Assert.Single(Click(axes.OKButton))
+        Assert.Equal(5, r.PredictionChart.ChartAreas(0).AxisX.Maximum)
         axes.Close()
 
         r.ChangeColorsToolStripMenuItem.PerformClick()
@@ -506,14 +510,31 @@ Public Class PredictionTests
     End Sub
 
     <Fact>
-    Public Sub ExposureFileReaderSkipsAHeaderLineAndReadsCommaDecimals()
+    Public Sub ExposureFileReadersSkipAHeaderAndABlankLastLineAndReadCommaDecimals()
         Dim p = OpenPredForm()
         Assert.Equal({Data("badline.txt") & " was read."}, Click(p.ChooseInputFileButton, Data("badline.txt")))
         ' The header reads as time 0 and value 0; the pair it forms with the first point does not
-        ' advance in time and fills nothing.
+        ' advance in time and fills nothing. The blank last line is no point.
         Assert.Equal(5, Module1.Werte)
         Assert.Equal({0, 0.5, 2, 2.25}, {Module1.time(1), Module1.time(2), Module1.time(3), Module1.time(4)})
-        Assert.Equal({0, 5.25, 10.5, 10.5, 5.25, 0}, {0, 6, 12, 30, 51, 54}.Select(Function(h) Math.Round(Module1.externeKonzentration(h), 9)).ToArray())
+        Dim hours = {0, 6, 12, 30, 51, 54}
+        Assert.Equal({0, 5.25, 10.5, 10.5, 5.25, 0}, hours.Select(Function(h) Math.Round(Module1.externeKonzentration(h), 9)).ToArray())
+
+        ' A blend's substance: a cancelled dialog keeps the typed concentration, the file fills it.
+        p.AdditionalBlendToolStripMenuItem.PerformClick()
+        Dim blend = My.MyProject.Forms.BlendsForm
+        blend.extConcTextBox1.Text = "20"
+        Click(blend.ChooseInputFileButton1)
+        Assert.Equal("20", blend.extConcTextBox1.Text)
+        Assert.False(Module1.extCvariable(1))
+        Assert.Equal({Data("badline.txt") & " eingelesen"}, Click(blend.ChooseInputFileButton1, Data("badline.txt")))
+        Assert.Equal({0, 5.25, 10.5, 10.5, 5.25, 0}, hours.Select(Function(h) Math.Round(Module1.externeKonzentrationBlends(h, 1), 9)).ToArray())
+        blend.Close()
+        p.Close()
+
+        ' The older prediction screen's reader.
+        My.MyProject.Forms.Infoscreen.PredictionFormButton.PerformClick()
+        Assert.Equal({Data("badline.txt") & " was read."}, Click(My.MyProject.Forms.PredictionForm.ChooseInputFileButton, Data("badline.txt")))
     End Sub
 
     <Fact>
