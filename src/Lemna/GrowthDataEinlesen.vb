@@ -437,8 +437,8 @@ Public Class GrowthDataEinlesen
             SQLConnection.Open()
             sqlCom = New SQLiteCommand(ManyquVariable, SQLConnection)
             For Loe As Integer = 0 To GrowthDataBaseGrid.RowCount - 1 Step 1
-                ' Values are bound as text. The DOUBLE column gives them numeric affinity in
-                ' SQLite, so numeric text is stored as a number.
+                ' Values are bound as the grid holds them, so a Double is stored as a number
+                ' whatever the culture's decimal separator.
                 sqlCom.Parameters.AddWithValue("@Value" + Loe.ToString, GrowthDataBaseGrid.Item(2, Loe).Value)
             Next
             sqlDataAdapt.SelectCommand = sqlCom

@@ -108,7 +108,6 @@ Partial Public Class PredictionForm
         ' OldIndex and NewIndex are the same position, so the renamed item goes back where the old
         ' one was.
         Dim OldIndex As Integer = GrowthDataBaseListBox.SelectedIndex
-        Dim SelItem As Object = GrowthDataBaseListBox.Items(OldIndex)
         Dim NewIndex As Integer = OldIndex
         Dim NewName As String
         ' If the box is cancelled, InputBox returns an empty string, and the name stays.
