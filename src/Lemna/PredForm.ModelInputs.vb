@@ -249,11 +249,11 @@ Partial Public Class PredForm
                 vergleich(i) = ResultEffectMatrix(i, j)
                 sugarDummy(i) = ErgebnisMatrix(i, j)
 
-                ' Every entry where scenario j lies more than 1 % below column 0 adds 1/24 day,
-                ' whether or not those entries are consecutive. For example, 36 such hours give
-                ' 1.5 days.
+                ' Every entry where scenario j lies more than 1 % below column 0 adds one entry's
+                ' length in days (1/24 up to 485 days, else 1), whether or not those entries are
+                ' consecutive. For example, 36 such hours give 1.5 days.
                 If (ErgebnisMatrix(i, 0) - ErgebnisMatrix(i, j)) > 0.01 * ErgebnisMatrix(i, 0) Then
-                    TimeToRecovery(j) = TimeToRecovery(j) + 1 / 24
+                    TimeToRecovery(j) = TimeToRecovery(j) + AnzahlTage / VectorLength
                 End If
 
             Next

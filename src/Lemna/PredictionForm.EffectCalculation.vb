@@ -194,12 +194,12 @@ Partial Public Class PredictionForm
                 Werte1(i) = ErgebnisMatrix(i, j)
 
 
-                ' Every step where exposed fronds are more than 1% below the control adds 1/24.
-                ' The steps need not be consecutive.
+                ' Every step where exposed fronds are more than 1% below the control adds one
+                ' step's length in days (1/24, or 1 above 485). The steps need not be consecutive.
                 If ErgebnisMatrix(i, 0) - ErgebnisMatrix(i, j) > ErgebnisMatrix(i, 0) * 0.01 Then
 
 
-                    TimeToRecovery(j) = TimeToRecovery(j) + 1 / 24
+                    TimeToRecovery(j) = TimeToRecovery(j) + AnzahlTage / Schritte
                 End If
 
             Next

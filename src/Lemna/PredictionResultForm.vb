@@ -251,12 +251,13 @@ Public Class PredictionResultForm
             For k = 0 To TempSchritte
                 ' Checks the control column only. At the first step whose frond area exceeds the
                 ' threshold in the message below, the loop stops and the plot is cut to the last
-                ' whole day. For example, step 100 gives day 4 and step 96.
+                ' whole day. For example, step 100 gives day 4 and step 96 (hourly steps; above
+                ' 485 days a step is a day).
                 If ErgebnisMatrix(k, 0) * MassperFrond * AperBM > 9.2233720368547758E+18 Then
                     LetzterTag = k
                     k = TempSchritte
-                    LetzterTag = LetzterTag \ 24
-                    LetzterSchritt = LetzterTag * 24
+                    LetzterTag = LetzterTag \ (TempSchritte \ AnzahlTage)
+                    LetzterSchritt = LetzterTag * (TempSchritte \ AnzahlTage)
                 Else
                     LetzterTag = AnzahlTage
                     LetzterSchritt = TempSchritte
@@ -318,7 +319,7 @@ Public Class PredictionResultForm
                 MinSpalte = 0
                 MinZeile = 0
                 MinSpalte = 0
-                For Konz = 0 To AnzahlKonzentrationen - 1
+                For Konz = 0 To AnzahlKonzentrationen
                     For k = 0 To TempSchritte
                         If ErgebnisMatrix(k, Konz) < ErgebnisMatrix(MinZeile, MinSpalte) Then
                             MinZeile = k
@@ -328,6 +329,9 @@ Public Class PredictionResultForm
                 Next
                 Minimum = 0
                 Minimum = ErgebnisMatrix(MinZeile, MinSpalte)
+                ' In the unit plotted: biomass or frond area.
+                If RadioButton2.Checked Then Minimum = Minimum * MassperFrond
+                If RadioButton3.Checked Then Minimum = Minimum * MassperFrond * AperBM
                 If Minimum <= 0 Then
                     Minimum = 1
                 End If
@@ -503,7 +507,7 @@ Public Class PredictionResultForm
             Mittelwert(i) = 0
         Next
 
-        ' CDbl parses with the current culture and throws if the text is not a number.
+        ' CDbl parses with the current culture; the button has checked that the text is a number.
         Zieleffekt = CDbl(EffTextbox.Text)
 
         For i = 0 To AnzahlKonzentrationen
@@ -643,6 +647,11 @@ Public Class PredictionResultForm
     End Sub
 
     Private Sub SafetyMarginButton_Click(sender As Object, e As EventArgs) Handles SafetyMarginButton.Click
+        ' An effect that is no number is refused before anything is run or set.
+        If Not IsNumeric(EffTextbox.Text) Then
+            MsgBox("% Effect: please enter a number.")
+            Exit Sub
+        End If
         CalculateSafetyMargin()
         ' Only the last trial factor of concentration 1 is shown.
         FactorLabel.Text = " A factor of " & Multiplikationsfaktor(1).ToString("0.000")

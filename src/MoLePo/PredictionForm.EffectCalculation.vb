@@ -186,10 +186,10 @@ Partial Public Class PredictionForm
                 ResultEffectMatrix(i, j) = ((ErgebnisMatrix(i, 0) - ErgebnisMatrix(i, j)) / ErgebnisMatrix(i, 0)) * 100
                 EffectArray(i) = ResultEffectMatrix(i, j)
                 BiomasseArray(i) = ErgebnisMatrix(i, j)
-                ' Every hour more than 1% below the control adds 1/24 day, even after a recovery.
-                ' 48 such hours give 2 days.
+                ' Every entry more than 1% below the control adds its length in days (1/24, or 1
+                ' above 485 days), even after a recovery. 48 such hours give 2 days.
                 If ((ErgebnisMatrix(i, 0) - ErgebnisMatrix(i, j)) > (0.01 * ErgebnisMatrix(i, 0))) Then
-                    TimeToRecovery(j) = TimeToRecovery(j) + (1 / 24)
+                    TimeToRecovery(j) = TimeToRecovery(j) + (AnzahlTage / IterationValue)
                 End If
             Next
             MaxArray(j) = MaximumArray(EffectArray, IterationValue)
