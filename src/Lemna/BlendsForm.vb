@@ -199,8 +199,10 @@ Public Class BlendsForm
             AnzahlBlends = AnzahlBlends - 1
             ANzahlBlendsTextBox.Text = AnzahlBlends.ToString
 
-            ' After the decrement, AnzahlBlends is the index of the last page.
+            ' After the decrement, AnzahlBlends is the index of the last page. Its substance
+            ' (AnzahlBlends + 1) is no longer file-driven, so a page added again reads its box.
             TabControl1.TabPages.Remove(TabControl1.TabPages(AnzahlBlends))
+            extCvariable(AnzahlBlends + 1) = False
 
         End If
     End Sub

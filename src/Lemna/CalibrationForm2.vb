@@ -79,7 +79,19 @@ Public Class CalibrationForm2
         Try
         dbConn.Open()
         ' An existing table keeps the columns it was created with, while the SELECT lists columns
-        ' for the current concentration count.
+        ' for the current concentration count. A table made for fewer concentrations gets the
+        ' pairs it lacks.
+        Dim Spalten As New DataTable
+        Using pragma As New SQLiteDataAdapter("PRAGMA table_info(" & Tabellenname & ")", dbConn)
+            pragma.Fill(Spalten)
+        End Using
+        For i = 0 To AnzahlKonzentrationen - 1
+            If Spalten.Rows.Count > 0 AndAlso Spalten.Select("name = 'Conc" & i & "'").Length = 0 Then
+                Using alter As New SQLiteCommand("ALTER TABLE " & Tabellenname & " ADD COLUMN Conc" & i & " DOUBLE; ALTER TABLE " & Tabellenname & " ADD COLUMN Number" & i & " INTEGER", dbConn)
+                    alter.ExecuteNonQuery()
+                End Using
+            End If
+        Next
         dbCmd = New SQLiteCommand("CREATE TABLE IF NOT EXISTS " & Tabellenname & " (" & eng & "); " & "SELECT " & neuSpalten & " FROM " & Tabellenname, dbConn)
 
         da3.SelectCommand = dbCmd

@@ -221,7 +221,7 @@ Public Class GrowthDataEinlesen
             End Try
 
             myDat.Dispose()
-            GrowthDataBaseListBox.Items.Remove(GrowthDataBaseListBox.SelectedItem)
+            GrowthDataBaseListBox.Items.RemoveAt(Loe)
 
         End If
 

@@ -702,8 +702,8 @@ Partial Public Class PredictionForm
             myData.Dispose()
 
             ' The list item is removed after the rebuild, so SelectedIndex above still points at
-            ' the deleted set.
-            GrowthDataBaseListBox.Items.Remove(GrowthDataBaseListBox.SelectedItem)
+            ' the deleted set. It goes by position, as sets may share a name.
+            GrowthDataBaseListBox.Items.RemoveAt(AusgewaehltesGebiet)
         End If
     End Sub
 End Class

@@ -61,7 +61,18 @@ Public Class CalibrationForm2
         Try
         Connection.Open()
         ' CREATE TABLE IF NOT EXISTS reuses an existing table, and the SELECT in the same command
-        ' returns its rows.
+        ' returns its rows. A table made for fewer concentrations gets the pairs it lacks.
+        Dim Spalten As New DataTable
+        Using pragma As New SQLiteDataAdapter("PRAGMA table_info(" & Tabellenname & ")", Connection)
+            pragma.Fill(Spalten)
+        End Using
+        For c As Integer = 0 To AnzahlKonzentrationen - 1
+            If Spalten.Rows.Count > 0 AndAlso Spalten.Select("name = 'Conc" & c & "'").Length = 0 Then
+                Using alter As New SQLiteCommand("ALTER TABLE " & Tabellenname & " ADD COLUMN Conc" & c & " DOUBLE; ALTER TABLE " & Tabellenname & " ADD COLUMN Number" & c & " INTEGER", Connection)
+                    alter.ExecuteNonQuery()
+                End Using
+            End If
+        Next
         SelectCmd = New SQLiteCommand("CREATE TABLE IF NOT EXISTS " & Tabellenname & " (" & Variable & "); SELECT " & Variable2 & " FROM " & Tabellenname, Connection)
 
         daGrowth.SelectCommand = SelectCmd
