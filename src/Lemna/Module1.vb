@@ -934,22 +934,34 @@ Module Module1
         LogNormal = Zufall
     End Function
     ''' <summary>
-    ''' Splits [0, 1] into NumofIterations equal strata. Row i draws inside stratum i in every
-    ''' dimension and scales it to [Lowers(p), Uppers(p)]. For example, with 4 iterations, row 2
-    ''' lies in [0.5, 0.75), which becomes 5 to 7.5 for bounds 0 and 10. The returned array has one
-    ''' extra row and column that stay 0.
+    ''' Splits [0, 1] into NumofIterations equal strata. Each dimension takes the strata in its
+    ''' own random order, so every stratum is used once per dimension, and the draw is scaled to
+    ''' [Lowers(p), Uppers(p)]. For example, with 4 iterations, stratum 2 is [0.5, 0.75), which
+    ''' becomes 5 to 7.5 for bounds 0 and 10. The returned array has one extra row and column that
+    ''' stay 0.
     ''' </summary>
     Public Function LatinHyperCube(ByVal Lowers() As Double, ByVal Uppers() As Double, ByVal dimension As Integer, ByVal NumofIterations As Integer) As Double(,)
-        Dim i, p As Integer
+        Dim i, p, j, Tausch As Integer
         Dim LHC(0 To NumofIterations, 0 To dimension) As Double
         Dim Values(0 To NumofIterations, 0 To dimension) As Double
+        Dim Reihenfolge(0 To NumofIterations, 0 To dimension) As Integer
         Dim Zwischenerg As Double
         Dim Schrittweite As Double
         Zwischenerg = 0
         Schrittweite = 1 / NumofIterations
+        ' Fisher-Yates shuffle of the strata, one order per dimension.
+        For p = 0 To dimension - 1
+            For i = 0 To NumofIterations - 1
+                Reihenfolge(i, p) = i
+            Next i
+            For i = NumofIterations - 1 To 1 Step -1
+                j = Int(Rnd() * (i + 1))
+                Tausch = Reihenfolge(i, p) : Reihenfolge(i, p) = Reihenfolge(j, p) : Reihenfolge(j, p) = Tausch
+            Next i
+        Next p
         For i = 0 To NumofIterations - 1
             For p = 0 To dimension - 1
-                Zwischenerg = i * Schrittweite
+                Zwischenerg = Reihenfolge(i, p) * Schrittweite
                 LHC(i, p) = Zwischenerg + Rnd() * Schrittweite
                 Values(i, p) = LHC(i, p) * (Uppers(p) - Lowers(p)) + Lowers(p)
             Next p
@@ -957,8 +969,9 @@ Module Module1
         LatinHyperCube = Values
     End Function
     ''' <summary>
-    ''' Rejection sampling of a triangular distribution with its peak at Erwartungswert. Note the
-    ''' argument order: upper bound before lower bound.
+    ''' Rejection sampling of a triangular distribution with its peak at Erwartungswert. A draw is
+    ''' kept with probability density / peak density, the peak density being 2 / (upper - lower).
+    ''' Note the argument order: upper bound before lower bound.
     ''' </summary>
     Public Function Triangular(ByVal Erwartungswert As Double, ByVal upperbound As Double, ByVal lowerbound As Double) As Double
         Dim x As Double
@@ -970,7 +983,7 @@ Module Module1
             If (x < Erwartungswert And x >= lowerbound) Then Wahrscheinlichkeitsdichte = 2 * (x - lowerbound) / ((upperbound - lowerbound) * (Erwartungswert - lowerbound))
             If x = Erwartungswert Then Wahrscheinlichkeitsdichte = 2 / (upperbound - lowerbound)
             If (x > Erwartungswert And x <= upperbound) Then Wahrscheinlichkeitsdichte = 2 * (upperbound - x) / ((upperbound - lowerbound) * (upperbound - Erwartungswert))
-        Loop While Not Zufall < Wahrscheinlichkeitsdichte
+        Loop While Not Zufall * 2 / (upperbound - lowerbound) < Wahrscheinlichkeitsdichte
         Triangular = x
     End Function
     ''' <summary>

@@ -612,8 +612,8 @@ Public Class SensitivityForm
 
                 For LaufindexSimulation = 1 To AnzahlSimulationen
                     Application.DoEvents()
-                    ' Only the prediction loop checks stoppen. The profile-likelihood and
-                    ' calibration loops below run to their last simulation.
+                    ' A Stop click sets stoppen; the loop leaves without the save dialog. The
+                    ' loops below leave in the same way.
                     If stoppen = True Then
                         StartButton.Text = "START SIMULATION"
                         Timer1.Enabled = False
@@ -823,6 +823,7 @@ Public Class SensitivityForm
                 For LaufindexSimulation = 1 To AnzahlSimulationen
 
                     Application.DoEvents()
+                    If stoppen = True Then Exit Sub
                     SimulationenTextBox.Text = LaufindexSimulation.ToString
                     IndexZaehler = 0
 
@@ -946,6 +947,7 @@ Public Class SensitivityForm
                 sb.Append("Scn" & vbTab)
                 For LaufindexSimulation = 1 To AnzahlSimulationen
                     Application.DoEvents()
+                    If stoppen = True Then Exit Sub
                     SimulationenTextBox.Text = LaufindexSimulation.ToString
                     IndexZaehler = 0
 
@@ -1037,7 +1039,7 @@ Public Class SensitivityForm
                     If Objfun(LaufindexSimulation) < Chiquantil And Daten2(RAusFix + 2, LaufindexSimulation) < mittelwertObjfunallFix Then
                         realObjfun = Daten2(RAusFix + 2, LaufindexSimulation)
                     End If
-                    If Objfun(LaufindexSimulation) > Chiquantil And Daten2(RAusFix + 2, LaufindexSimulation) > mittelwertObjfunallFix Then
+                    If Objfun(LaufindexSimulation) < Chiquantil And Daten2(RAusFix + 2, LaufindexSimulation) > mittelwertObjfunallFix Then
                         realObjusi = Daten2(RAusFix + 2, LaufindexSimulation)
                     End If
                 Next

@@ -270,7 +270,7 @@ Partial Public Class PredictionForm
             ' factor again when NitrateConc equals KiN.
             PhotoFactor(i, 2) = ((NitrateConc(i) ^ a_N) / ((NitrateConc(i) ^ (a_N)) + Nitrogen ^ a_N)) * KiN / (KiN + NitrateConc(i))
             PhotoFactor(i, 3) = ((PhosphateConc(i) ^ a_p) / ((PhosphateConc(i) ^ (a_p)) + Phosphorus ^ a_p)) * KiP / (KiP + PhosphateConc(i))
-            If Density <= LimitDensity Then
+            If Biomass(i) <= LimitDensity Then
                 ' Crowding falls linearly from 1 at zero biomass to 0 at LimitDensity.
                 PhotoFactor(i, 4) = (LimitDensity - Biomass(i)) / LimitDensity
             Else : PhotoFactor(i, 4) = 0
