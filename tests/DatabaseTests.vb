@@ -119,6 +119,19 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub DeleteOfOneOfTwoSetsOfTheSameNameKeepsTheListInStep()
+        Dim g = OpenGrowthFromTest()
+        g.AddButton.PerformClick()
+        g.GrowthDataBaseListBox.SelectedIndex = 0
+        g.CopyButton.PerformClick()
+        ' A second new set of the day has the same name as the first.
+        g.AddButton.PerformClick()
+        g.GrowthDataBaseListBox.SelectedIndex = 4
+        g.DeleteButton.PerformClick()
+        Assert.Equal(Query("SELECT Names FROM GrowthDatenbank_Names ORDER BY rowid"), g.GrowthDataBaseListBox.Items.Cast(Of String))
+    End Sub
+
+    <Fact>
     Public Sub ClearAndSaveStoreZeros()
         Dim g = OpenGrowthFromTest()
         g.GrowthDataBaseListBox.SelectedIndex = 1

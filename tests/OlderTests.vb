@@ -87,6 +87,15 @@ Public Class OlderTests
         Assert.True(c1.Visible)
         c1.CancelButton2.PerformClick()
         Assert.True(Start.Visible)
+
+        ' Opened again later with a third concentration: the table gets its columns.
+        Start.CalibrationForm1Button.PerformClick()
+        c1 = My.MyProject.Forms.CalibrationForm1
+        c1.ExperimentalDataGrid.CurrentCell = c1.ExperimentalDataGrid(1, 1)
+        c1.ExperimentalDataGrid(5, 1).Value = 3
+        c1.ExperimentalDataButton.PerformClick()
+        Assert.Equal(8, My.MyProject.Forms.CalibrationForm2.ExperimentelleDataGrid.ColumnCount)
+        Assert.Equal("4", DbText("SELECT count(*) FROM Calibration_data1 WHERE Conc2 IS NULL"))
     End Sub
 
     <Fact>

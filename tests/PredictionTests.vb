@@ -347,7 +347,7 @@ Public Class PredictionTests
 
     <Fact>
     Public Sub Job08_ChartViewsShowTheComputedSeries()
-        StartConstant("20", 1, 1)
+        Dim p = StartConstant("20", 1, 1)
         Dim r = My.MyProject.Forms.PredictionResultForm
         Dim chart = r.PredictionChart
         Dim y = Function(series As Integer, point As Integer) chart.Series(series).Points(point).YValues(0)
@@ -371,6 +371,20 @@ Public Class PredictionTests
         r.DiagrammOptionenComboBox.SelectedIndex = 3
         Assert.False(r.GrowthGroupBox.Visible)
         Assert.Equal(Module1.ResultEffectMatrix(168, 2), y(1, 168))
+
+        ' Log scale, the last scenario (2020 µg/L) falling below 10 fronds: the axis starts at or
+        ' below the lowest point, as fronds and as biomass.
+        r.OKButton.PerformClick()
+        p.DataTabControl.SelectedIndex = 0
+        Scenarios(p, 1, 0, 100, False)
+        p.StartButton.PerformClick()
+        r.DiagrammOptionenComboBox.SelectedIndex = 2
+        r.LogScaleToolStripMenuItem.PerformClick()
+        For Each radio In {r.RadioButton1, r.RadioButton2}
+            radio.Checked = True
+            Dim lowest = chart.Series.Cast(Of DataVisualization.Charting.Series)().Min(Function(s) s.Points.Min(Function(pt) pt.YValues(0)))
+            Assert.InRange(chart.ChartAreas(0).AxisY.Minimum, 0, lowest)
+        Next
     End Sub
 
     <Fact>
@@ -394,6 +408,10 @@ Public Class PredictionTests
         p.DaysComboBox.SelectedItem = 7
         p.StartButton.PerformClick()
         Dim r = My.MyProject.Forms.PredictionResultForm
+        ' An effect that is no number is refused.
+        r.EffTextbox.Text = ""
+        Assert.Single(Click(r.SafetyMarginButton))
+        Assert.False(r.FactorLabel.Visible)
         r.EffTextbox.Text = "50"
         r.SafetyMarginButton.PerformClick()
         Dim factor = Module1.Multiplikationsfaktor(1)
@@ -494,6 +512,7 @@ Public Class PredictionTests
     <Fact>
     Public Sub RunsBeyond485DaysChartDailyResultsAgainstTheHourlyExposure()
         Dim p = OpenPredForm()
+        p.ExpoRadioButton.Checked = True
         p.TimeCombo.SelectedIndex = 1
         Assert.Equal(30, p.DaysComboBox.Items.Count)
         p.DaysComboBox.SelectedItem = 2
@@ -507,6 +526,17 @@ Public Class PredictionTests
         Assert.Equal({0, 30, 30, 0}, {100, 101, 110, 111}.Select(Function(k) exposure.Points(k).YValues(0)).ToArray())
         Assert.Equal(0, Module1.ResultEffectMatrix(100, 1), 6)
         Assert.True(Module1.ResultEffectMatrix(111, 1) > 1, Module1.ResultEffectMatrix(111, 1).ToString())
+        ' Each daily entry more than 1 % below the control is a day.
+        Assert.Equal(Enumerable.Range(0, 731).Count(Function(i) Module1.ResultEffectMatrix(i, 1) > 1), Module1.TimeToRecovery(1))
+        ' The growth view ends on the last day whose frond area the chart can hold.
+        Dim shown As List(Of String)
+        Using d As New Dialogs()
+            r.DiagrammOptionenComboBox.SelectedIndex = 2
+            shown = d.Messages
+        End Using
+        Dim lastDay = Enumerable.Range(0, 731).First(Function(k) Module1.ErgebnisMatrix(k, 0) * Module1.MassperFrond * Module1.AperBM > 9.2233720368547758E+18)
+        Assert.Contains("only until day " & lastDay & ". ", Assert.Single(shown))
+        Assert.Equal(lastDay + 1, r.PredictionChart.Series(0).Points.Count)
     End Sub
 
     <Fact>
@@ -529,6 +559,16 @@ Public Class PredictionTests
         Assert.False(Module1.extCvariable(1))
         Assert.Equal({Data("badline.txt") & " eingelesen"}, Click(blend.ChooseInputFileButton1, Data("badline.txt")))
         Assert.Equal({0, 5.25, 10.5, 10.5, 5.25, 0}, hours.Select(Function(h) Math.Round(Module1.externeKonzentrationBlends(h, 1), 9)).ToArray())
+        ' A third substance read from the file, its tab removed and added again: its typed
+        ' concentration counts.
+        blend.IncreaseButton.PerformClick()
+        blend.TabControl1.SelectedIndex = 2
+        Click(blend.TabControl1.TabPages(2).Controls("ChooseInputFileButton3"), Data("badline.txt"))
+        blend.DecreaseButton.PerformClick()
+        blend.IncreaseButton.PerformClick()
+        blend.TabControl1.TabPages(2).Controls("extConcTextBox3").Text = "7"
+        blend.InsertButton.PerformClick()
+        Assert.Equal(7, Module1.externeKonzentrationBlends(12, 3))
         blend.Close()
         p.Close()
 

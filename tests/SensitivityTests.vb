@@ -250,6 +250,19 @@ Public Class SensitivityTests
         Assert.InRange(best, 26, 34)
         Dim interval = Row(lines, "EC50int")
         Assert.True(interval(0) < 30 AndAlso 30 < interval(1), String.Join(" ", interval))
+
+        ' Stop after the second run: the runs end and no summary is offered.
+        Using answers As New Dialogs(), stopper As New Timer With {.Interval = 10}
+            AddHandler stopper.Tick, Sub()
+                                         If s.SimulationenTextBox.Text <> "2" Then Return
+                                         stopper.Stop()
+                                         s.StartButton.PerformClick()
+                                     End Sub
+            stopper.Start()
+            s.StartButton.PerformClick()
+        End Using
+        Assert.Equal("START SIMULATION", s.StartButton.Text)
+        Assert.InRange(CInt(s.SimulationenTextBox.Text), 2, 9)
     End Sub
 
     ''' <summary>
