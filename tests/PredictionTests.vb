@@ -374,10 +374,8 @@ Public Class PredictionTests
 
         ' Log scale, the last scenario (2020 µg/L) falling below 10 fronds: the axis starts at or
         ' below the lowest point, as fronds and as biomass.
-        r.OKButton.PerformClick()
-        p.DataTabControl.SelectedIndex = 0
         Scenarios(p, 1, 0, 100, False)
-        p.StartButton.PerformClick()
+        StartAgain(p)
         r.DiagrammOptionenComboBox.SelectedIndex = 2
         r.LogScaleToolStripMenuItem.PerformClick()
         For Each radio In {r.RadioButton1, r.RadioButton2}
